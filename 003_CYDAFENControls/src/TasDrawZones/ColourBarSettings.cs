@@ -62,7 +62,7 @@ namespace CYDAFEN.Controls.TasDrawZones
                     case ColourMaps.Spring:
                         return colmap.Spring();
                     case ColourMaps.Summer:
-                        return colmap.Spring();
+                        return colmap.Summer();
                     case ColourMaps.Winter:
                         return colmap.Winter();
                     case ColourMaps.Custom:

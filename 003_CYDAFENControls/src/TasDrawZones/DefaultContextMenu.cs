@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Windows.Forms;
 
-using TasConversion;
 
 namespace CYDAFEN.Controls.TasDrawZones
 {
@@ -173,9 +172,8 @@ namespace CYDAFEN.Controls.TasDrawZones
 
             foreach (string s in Enum.GetNames(typeof(ZoneResultDisplays)))
             {
-                // Throws KeyNotFoundException if a ZoneResultDisplays value has no menu item in
-                // the lookup.
-                zoneDisplayResultMenuItems[s].Checked = currentDisplay.ToString() == s;
+                if (zoneDisplayResultMenuItems.TryGetValue(s, out ToolStripMenuItem item))
+                    item.Checked = currentDisplay.ToString() == s;
             }
 
             // The CBDM parent shows as checked when the current result's name contains "CBDM", for

@@ -87,7 +87,7 @@ namespace CYDAFEN.Controls.TasDrawZones
                     return;
                 case RightClickMenuType.Default:
                     {
-                        ContextMenu menu = DefaultContextMenu.getContextMenu(this);
+                        ContextMenuStrip menu = DefaultContextMenu.getContextMenu(this);
                         menu.Show(this, new Point(e.X, e.Y));
                         break;
                     }
@@ -261,7 +261,7 @@ namespace CYDAFEN.Controls.TasDrawZones
 
             float x_samp, y_samp;
             // In Dynamic mode the range is found once and then kept until DisplayResults is called
-            // again. Later paints reuse cmapMin and cmapMax even if the data changes. Fixed mode
+            // again. Later paints reuse cmapMin and cmapMax even if the data changes. Static mode
             // copies the settings on every paint while the flag stays false.
             if(!currentDisplayValid)
             {
@@ -280,7 +280,7 @@ namespace CYDAFEN.Controls.TasDrawZones
                         if (i.V < cmapMin) cmapMin = i.V;
                     }
                 }
-                else if(DisplaySettings.ColourBar.Mode==RangeMode.Fixed)
+                else if(DisplaySettings.ColourBar.Mode==RangeMode.Static)
                 {
                     cmapMax = DisplaySettings.ColourBar.MaxVal;
                     cmapMin = DisplaySettings.ColourBar.MinVal;
@@ -316,7 +316,7 @@ namespace CYDAFEN.Controls.TasDrawZones
                     // 500 and 255 as the last row, V = 300 gives 0.5 × 255 = 127.5, which rounds
                     // to row 128. When max equals min, the division gives NaN or infinity.
                     int col_im = (int)System.Math.Round(((double)(data[i, j].V - this.cmapMin) / (double)(cmapMax - cmapMin)) * num_col_samps, 0);
-                    // Clamped because values outside the range are possible, either in Fixed mode
+                    // Clamped because values outside the range are possible, either in Static mode
                     // or with data added after the range was cached.
                     if (col_im > num_col_samps) col_im = num_col_samps;
                     if (col_im < 0) col_im = 0;

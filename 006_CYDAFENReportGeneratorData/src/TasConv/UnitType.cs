@@ -3,7 +3,6 @@ namespace TasConv
     /// <summary>
     /// Basic Unit Types
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("d82cfff5-5bc1-4fad-911e-61363cdbb5a5", "TasConv.UnitType")]
     public enum UnitType {
         /// <summary>
         /// The unit type codes are grouped in tens by physical family, for example distance in the
