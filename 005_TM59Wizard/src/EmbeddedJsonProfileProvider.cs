@@ -86,7 +86,7 @@ namespace TM59Wizard
                         displayName,
                         profileType,
                         values,
-                        isDefault: false
+                        isCustom: false
                     );
                 }
             }

@@ -9,7 +9,6 @@ using CYDAFEN.Controls.Tree;
 using CYDAFEN.Controls.Tree.NodeControls;
 using CYDAFEN.ReportGenerator;
 using CYDAFEN.ReportGenerator.Data;
-using CYDAFEN.ReportGenerator.Data.ReportItems.TablePresets;
 using CYDAFEN.ReportGenerator.reportEnums;
 using TM59Wizard.Data;
 using TM59Wizard.Other;
@@ -88,7 +87,7 @@ namespace TM59Wizard.Panels
             // reportGlobals is shared static state, so the args and the single-file list must be
             // set before createTM59Report reads them.
             reportGlobals.args = _args;
-            pnlMain1.SetReportType(ReportType.tm59iesve2014);
+            pnlMain1.SetReportType(ReportType.DomesticOverheating_2017);
 
             reportGlobals.FilesList.Clear();
             reportGlobals.FilesList.Add(filepath);
@@ -166,17 +165,15 @@ namespace TM59Wizard.Panels
                 }
 
                 if (kvp.Value.RoomType == TM59Wizard.Data.RoomType.SingleBedroom
-                    || kvp.Value.RoomType == TM59Wizard.Data.RoomType.DoubleBedroom
-                    || kvp.Value.RoomType == TM59Wizard.Data.RoomType.Bedroom)
+                    || kvp.Value.RoomType == TM59Wizard.Data.RoomType.DoubleBedroom)
                 {
                     tmpZItem.roomUseInt = 0;
                     tmpZItem.roomUse = reportGlobals.RM.GetString("pnlDomOverheat_Bedroom");
                 }
                 else if (kvp.Value.RoomType == TM59Wizard.Data.RoomType.HomeOffice)
                 {
-                    // HomeOffice is given code 3 with the communal area label.
                     tmpZItem.roomUseInt = 3;
-                    tmpZItem.roomUse = reportGlobals.RM.GetString("pnlDomOverheat_CommunalArea");
+                    tmpZItem.roomUse = reportGlobals.RM.GetString("pnlDomOverheat_HomeOffice");
                 }
                 else if (kvp.Value.RoomType == TM59Wizard.Data.RoomType.Other)
                 {
