@@ -9,7 +9,7 @@ using CYDAFEN.Controls.Tree;
 using CYDAFEN.Controls.Tree.NodeControls;
 using CYDAFEN.ReportGenerator;
 using CYDAFEN.ReportGenerator.Data;
-using CYDAFEN.ReportGenerator.reportEnums;
+using static CYDAFEN.ReportGenerator.reportEnums;
 using TM59Wizard.Data;
 using TM59Wizard.Other;
 
