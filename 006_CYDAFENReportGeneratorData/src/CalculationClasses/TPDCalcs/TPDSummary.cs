@@ -110,7 +110,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs
         /// <param name="unitType">Units to display the variable in</param>
         /// <param name="notDuty">True if using this function for anything that is not duty</param>
         /// <returns>Summary string</returns>
-        internal static string SummariseSizedVariable(SizedVariable variable, UnitType unitType, bool notDuty)
+        internal static string SummariseSizedVariable(SizedVariable variable, UnitType unitType, bool notDuty = false)
         {
             if (variable == null) { throw new ArgumentNullException("variable"); }
 
@@ -394,7 +394,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs
         /// <param name="displayedLoopString">Loop direction string</param>
         /// <returns>KeyValuePair - Key = Name of data to display (eg. Design pressure drop, or Design capacity)
         /// and a loop direction string, Value = Value as a string</returns>
-        internal static KeyValuePair<string, string> SummariseDesignPressureDrop(double pressure, double capacity, string displayedLoopString)
+        internal static KeyValuePair<string, string> SummariseDesignPressureDrop(double pressure, double capacity, string displayedLoopString = "")
         {
             String key = null;
             String value = null;

@@ -1,6 +1,7 @@
 using System.Collections.Generic;
 using System.Threading.Tasks;
 using TSD;
+using CYDAFEN.ReportGenerator.Data.ResultExtraction.TSDCalc;
 using static CYDAFEN.ReportGenerator.Data.HelperMethods.TSDChecks;
 
 namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs

@@ -3,7 +3,7 @@ using System.Collections.Generic;
 using System.Linq;
 using TSD;
 using System.Threading.Tasks;
-using CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.TM59Strategies;
+using CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.TM59Assessments;
 
 using Ping = CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.TM59;
 using static CYDAFEN.ReportGenerator.Data.HelperMethods.TSDChecks;

@@ -1,5 +1,5 @@
 using CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.TM59;
-using CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.TM59Strategies;
+using CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.TM59Assessments;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using System;
 using System.Linq;

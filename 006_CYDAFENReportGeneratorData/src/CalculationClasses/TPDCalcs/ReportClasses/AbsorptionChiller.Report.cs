@@ -15,6 +15,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     public class AbsorptionChillerReport :
         CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.AbsorptionChiller, ITPDComponentForReports
     {
+        public AbsorptionChillerReport(CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.AbsorptionChiller component) : base((TPD.AbsorptionChiller)component.COMComponent) { }
+
         /// <summary>
         /// Returns labelled design properties; keys are localised labels, so a later assignment to
         /// an equal label overwrites an earlier one.

@@ -7,7 +7,6 @@ using CYDAFEN.ReportGenerator.Data.Enums;
 using TasConv;
 using TPD;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components;
-using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Definitions;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
 
 namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
@@ -19,6 +18,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     public class AirSourceHeatPumpReport :
         CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.AirSourceHeatPump, ITPDComponentForReports
     {
+        public AirSourceHeatPumpReport(CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.AirSourceHeatPump component) : base((TPD.AirSourceHeatPump)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             // Fuel source indices 1, 2 and 3 map to the main, fan and ancillary sources, matching

@@ -15,6 +15,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     public class BoilerReport :
         CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.Boiler, ITPDComponentForReports
     {
+        public BoilerReport(CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.Boiler component) : base((TPD.BoilerPlant)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
 

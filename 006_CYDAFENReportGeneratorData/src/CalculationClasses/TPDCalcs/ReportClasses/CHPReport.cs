@@ -1,9 +1,7 @@
 using System.Collections.Generic;
 using System.Windows.Forms;
-using TPDCalc;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
-using TPD = TPDCalc;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
 
 namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
@@ -14,6 +12,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class CHPReport : CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.CHP, ITPDComponentForReports
     {
+        public CHPReport(CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.CHP component) : base((TPD.CHP)component.COMComponent) { }
+
         #region IComponentProperties
         public Dictionary<string, string> GetPropertySummary()
         {

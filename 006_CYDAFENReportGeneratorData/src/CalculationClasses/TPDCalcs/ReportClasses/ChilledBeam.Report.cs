@@ -15,6 +15,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     public class ChilledBeamReport :
         CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSide.ChilledBeam, ITPDComponentForReports
     {
+        public ChilledBeamReport(CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSide.ChilledBeam component) : base((TPD.ChilledBeam)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             Dictionary<string, string> retProps = new Dictionary<string, string>()

@@ -17,6 +17,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     public class ChillerReport :
         CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.Chiller, ITPDComponentForReports
     {
+        public ChillerReport(CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.Chiller component) : base((TPD.Chiller)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             Dictionary<string, string> retProps = new Dictionary<string, string>()

@@ -1,9 +1,7 @@
 using System.Collections.Generic;
 using System.Windows.Forms;
-using TPDCalc;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
-using TPD = TPDCalc;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSide;
 
 namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
@@ -14,6 +12,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class CoolingCoilReport : CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSide.CoolingCoil, ITPDComponentForReports
     {
+        public CoolingCoilReport(CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSide.CoolingCoil component) : base((TPD.CoolingCoil)component.COMComponent) { }
+
         #region IComponentProperties
         /// <summary>
         /// Initialiser adds would throw on a duplicate key, so every resource key here must be

@@ -1,9 +1,7 @@
 using System.Collections.Generic;
 using System.Windows.Forms;
-using TPDCalc;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
-using TPD = TPDCalc;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSide;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components;
@@ -16,6 +14,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class CoolingGroupReport : CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.CoolingGroup, ITPDComponentForReports
     {
+        public CoolingGroupReport(CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.CoolingGroup component) : base((TPD.CoolingGroup)component.COMComponent) { }
+
         #region IComponentProperties
         public Dictionary<string, string> GetPropertySummary()
         {

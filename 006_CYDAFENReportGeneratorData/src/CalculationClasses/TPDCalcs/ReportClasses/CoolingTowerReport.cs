@@ -1,11 +1,8 @@
 using System;
 using System.Collections.Generic;
 using System.Windows.Forms;
-using TPDCalc;
-using CYDAFEN.ReportGenerator.Data.ConstsEtc;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
-using TPD = TPDCalc;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
 
 namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
@@ -16,6 +13,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class CoolingTowerReport : CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.CoolingTower, ITPDComponentForReports
     {
+        public CoolingTowerReport(CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.CoolingTower component) : base((TPD.CoolingTower)component.COMComponent) { }
+
         #region IComponentProperties
         public Dictionary<string, string> GetPropertySummary()
         {

@@ -1,9 +1,7 @@
 using System.Collections.Generic;
 using System.Windows.Forms;
-using TPDCalc;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
-using TPD = TPDCalc;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
 
 namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
@@ -14,6 +12,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class DHWGroupReport : CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.DHWGroup, ITPDComponentForReports
     {
+        public DHWGroupReport(CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.DHWGroup component) : base((TPD.DHWGroup)component.COMComponent) { }
+
         #region IComponentProperties
         public Dictionary<string, string> GetPropertySummary()
         {

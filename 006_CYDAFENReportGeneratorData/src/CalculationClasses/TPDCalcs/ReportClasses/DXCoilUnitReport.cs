@@ -1,7 +1,6 @@
 using System.Collections.Generic;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
-using CYDAFEN.ReportGenerator.Data.ResultExtraction.IesCore;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSide;
 using TasConv;
 using static CYDAFEN.ReportGenerator.Data.HelperMethods.RM;
@@ -13,6 +12,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class DXCoilUnitReport : DXCoilUnit, ITPDComponentForReports
     {
+        public DXCoilUnitReport(DXCoilUnit component) : base((TPD.DXCoilUnit)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             var summary = new Dictionary<string, string>

@@ -1,7 +1,6 @@
 using System.Collections.Generic;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
-using CYDAFEN.ReportGenerator.Data.ResultExtraction.IesCore;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
 using TasConv;
 using static CYDAFEN.ReportGenerator.Data.HelperMethods.RM;
@@ -14,6 +13,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class DryCoolerReport : DryCooler, ITPDComponentForReports
     {
+        public DryCoolerReport(DryCooler component) : base((TPD.DryCooler)component.COMComponent) { }
+
         /// <summary>
         /// Rows depend on calc method, sizing mode, pre-cooling and heating, so the row set varies
         /// between components.

@@ -1,7 +1,6 @@
 using System.Collections.Generic;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
-using CYDAFEN.ReportGenerator.Data.ResultExtraction.IesCore;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
 using TasConv;
 using static CYDAFEN.ReportGenerator.Data.HelperMethods.RM;
@@ -13,6 +12,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class ElectricalGroupReport : ElectricalGroup, ITPDComponentForReports
     {
+        public ElectricalGroupReport(ElectricalGroup component) : base((TPD.ElectricalGroup)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             return new Dictionary<string, string>

@@ -6,7 +6,6 @@ using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
 using TPD;
 using TasConv;
 using UnitType = TasConv.UnitType;
-using CYDAFEN.ReportGenerator.Data.CalculationClasses.ToolClasses;
 using CYDAFEN.ReportGenerator.Data.Enums;
 
 namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
@@ -17,6 +16,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
 	/// </summary>
 	public class FanCoilUnitReport : FanCoilUnit, ITPDComponentForReports
 	{
+		public FanCoilUnitReport(FanCoilUnit component) : base((TPD.FanCoilUnit)component.COMComponent) { }
+
 		public Dictionary<string, string> GetPropertySummary()
 		{
 			// Collection initialiser calls Add, so two resource keys resolving to the same text

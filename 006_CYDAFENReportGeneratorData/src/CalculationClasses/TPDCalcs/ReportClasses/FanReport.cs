@@ -1,5 +1,4 @@
 using System.Collections.Generic;
-using CYDAFEN.ReportGenerator.Data.CalculationClasses.ToolClasses;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components;
@@ -13,6 +12,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
 	/// </summary>
 	public class FanReport : Fan, ITPDComponentForReports
 	{
+		public FanReport(Fan component) : base((TPD.Fan)component.COMComponent) { }
+
 		public Dictionary<string, string> GetPropertySummary()
 		{
 			var propertySummary = new Dictionary<string, string>

@@ -3,7 +3,6 @@ using CYDAFEN.ReportGenerator.Data.HelperMethods;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
 using TasConv;
 using UnitType = TasConv.UnitType;
-using CYDAFEN.ReportGenerator.Data.CalculationClasses.ToolClasses;
 using CYDAFEN.ReportGenerator.Data.Enums;
 
 namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
@@ -13,6 +12,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class FuelGroupReport : FuelGroup, ITPDComponentForReports
     {
+        public FuelGroupReport(FuelGroup component) : base((TPD.FuelGroup)component.COMComponent) { }
+
 		public Dictionary<string, string> GetPropertySummary()
 		{
 			var propertySummary = new Dictionary<string, string>

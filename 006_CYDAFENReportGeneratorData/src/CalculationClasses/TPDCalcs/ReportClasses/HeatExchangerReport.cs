@@ -4,7 +4,6 @@ using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
 using TPD;
 using UnitType = TasConv.UnitType;
-using CYDAFEN.ReportGenerator.Data.CalculationClasses.ToolClasses;
 
 namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
 {
@@ -13,6 +12,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
 	/// </summary>
 	public class HeatExchangerReport : HeatExchanger, ITPDComponentForReports
 	{
+		public HeatExchangerReport(HeatExchanger component) : base((TPD.HeatExchanger)component.COMComponent) { }
+
 		public Dictionary<string, string> GetPropertySummary()
 		{
 			var propertySummary = new Dictionary<string, string>();

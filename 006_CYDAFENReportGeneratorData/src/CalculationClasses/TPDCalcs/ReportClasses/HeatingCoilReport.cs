@@ -1,5 +1,4 @@
 using System.Collections.Generic;
-using CYDAFEN.ReportGenerator.Data.CalculationClasses.ToolClasses;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components;
@@ -14,6 +13,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
 	/// </summary>
 	public class HeatingCoilReport : HeatingCoil, ITPDComponentForReports
 	{
+		public HeatingCoilReport(HeatingCoil component) : base((TPD.HeatingCoil)component.COMComponent) { }
+
 		public Dictionary<string, string> GetPropertySummary()
 		{
 			var propertySummary = new Dictionary<string, string>

@@ -1,5 +1,4 @@
 using System.Collections.Generic;
-using CYDAFEN.ReportGenerator.Data.CalculationClasses.ToolClasses;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
@@ -12,6 +11,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
 	/// </summary>
 	public class HeatingGroupReport : HeatingGroup, ITPDComponentForReports
 	{
+		public HeatingGroupReport(HeatingGroup component) : base((TPD.HeatingGroup)component.COMComponent) { }
+
 		public Dictionary<string, string> GetPropertySummary()
 		{
 			Dictionary<string, string> propertySummary = new Dictionary<string, string>();

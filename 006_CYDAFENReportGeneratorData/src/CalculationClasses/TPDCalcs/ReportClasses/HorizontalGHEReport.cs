@@ -13,6 +13,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class HorizontalGHEReport : HorizontalGHE, ITPDComponentForReports
     {
+        public HorizontalGHEReport(HorizontalGHE component) : base((TPD.HorizontalGHE)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             var propertyDict = new Dictionary<string, string>();

@@ -3,7 +3,6 @@ using CYDAFEN.ReportGenerator.Data.HelperMethods;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSide;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
-using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.TPDGraph;
 using System;
 using System.Collections.Generic;
 using System.Text;
@@ -16,6 +15,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class IceStorageChillerReport : IceStorageChiller, ITPDComponentForReports
     {
+        public IceStorageChillerReport(IceStorageChiller component) : base((TPD.IceStorageChiller)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             // Fuel sources are read by index. Index 1 feeds both the main and the ancillary rows,

@@ -12,6 +12,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class LoadComponentReport : LoadComponent, ITPDComponentForReports
     {
+        public LoadComponentReport(LoadComponent component) : base((TPD.LoadComponent)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             return new Dictionary<string, string>

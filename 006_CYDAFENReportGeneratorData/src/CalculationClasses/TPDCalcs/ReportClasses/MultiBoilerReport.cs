@@ -14,6 +14,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class MultiBoilerReport : MultiBoiler, ITPDComponentForReports
     {
+        public MultiBoilerReport(MultiBoiler component) : base((TPD.MultiBoiler)component.COMComponent) { }
+
         /// <summary>
         /// The interface method has no boiler number, so it always reports boiler 1.
         /// </summary>

@@ -13,6 +13,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class MultiChillerReport : MultiChiller, ITPDComponentForReports
     {
+        public MultiChillerReport(MultiChiller component) : base((TPD.MultiChiller)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             // The interface method takes no chiller number, so it always reports chiller 1.

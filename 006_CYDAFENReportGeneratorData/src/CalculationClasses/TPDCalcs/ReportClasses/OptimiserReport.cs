@@ -12,6 +12,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class OptimiserReport : CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSide.Optimiser, ITPDComponentForReports
     {
+        public OptimiserReport(CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSide.Optimiser component) : base((TPD.Optimiser)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             var propertyDict = new Dictionary<string, string>

@@ -9,6 +9,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class PVPanelReport : PVPanel, ITPDComponentForReports
     {
+        public PVPanelReport(PVPanel component) : base((TPD.PVPanel)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             var summary = new Dictionary<string, string>();

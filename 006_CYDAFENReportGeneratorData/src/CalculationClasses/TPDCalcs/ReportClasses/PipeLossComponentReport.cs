@@ -14,6 +14,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class PipeLossComponentReport : PipeLossComponent, ITPDComponentForReports
     {
+        public PipeLossComponentReport(PipeLossComponent component) : base((TPD.PipeLossComponent)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             var propertyDict = new Dictionary<string, string>();

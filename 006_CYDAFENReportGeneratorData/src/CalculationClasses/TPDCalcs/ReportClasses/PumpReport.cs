@@ -9,6 +9,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class PumpReport : Pump, ITPDComponentForReports
     {
+        public PumpReport(Pump component) : base((TPD.Pump)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             // Part load is always reported as using a modifier; no curve values are shown.

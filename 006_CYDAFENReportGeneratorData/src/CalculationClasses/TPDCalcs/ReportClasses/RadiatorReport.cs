@@ -11,6 +11,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class RadiatorReport : Radiator, ITPDComponentForReports
     {
+        public RadiatorReport(Radiator component) : base((TPD.Radiator)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             var summary = new Dictionary<string, string>

@@ -10,6 +10,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class RefrigerantGroupReport : RefrigerantGroup, ITPDComponentForReports
     {
+        public RefrigerantGroupReport(RefrigerantGroup component) : base((TPD.RefrigerantGroup)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             return new Dictionary<string, string>

@@ -10,6 +10,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class SlinkyCoilReport : SlinkyCoil, ITPDComponentForReports
     {
+        public SlinkyCoilReport(SlinkyCoil component) : base((TPD.SlinkyCoil)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             var summary = new Dictionary<string, string>();

@@ -10,6 +10,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class SolarPanelReport : SolarPanel, ITPDComponentForReports
     {
+        public SolarPanelReport(SolarPanel component) : base((TPD.SolarPanel)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             var summary = new Dictionary<string, string>();

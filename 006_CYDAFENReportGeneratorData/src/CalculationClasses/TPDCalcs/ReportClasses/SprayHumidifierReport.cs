@@ -10,6 +10,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class SprayHumidifierReport : SprayHumidifier, ITPDComponentForReports
     {
+        public SprayHumidifierReport(SprayHumidifier component) : base((TPD.SprayHumidifier)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             var summary = new Dictionary<string, string>
@@ -17,7 +19,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
                 {RM.GetString("Component_Schedule"), TPDSummary.SummariseSchedule(Schedule)},
                 {RM.GetString("Component_ElectricalCollection"), TPDSummary.SummarisePlantGroup(GetPrimaryCollection())},
                 {RM.GetString("Component_Effectiveness"), TPDSummary.SummariseProfileData(Effectiveness, TasConv.UnitType.typeDimensionless)},
-                {RM.GetString("Component_WaterFlowCapacity"), TPDSummary.SummariseSizedVariable(WaterFlowCapacity, TasConv.UnitType.typeMassFlowRateSmall, important:true)},
+                {RM.GetString("Component_WaterFlowCapacity"), TPDSummary.SummariseSizedVariable(WaterFlowCapacity, TasConv.UnitType.typeMassFlowRateSmall, notDuty:true)},
                 {RM.GetString("Component_ElectricalLoad"), TPDSummary.SummariseProfileData(ElectricalLoad, TasConv.UnitType.typeElectricalPower)}
             };
 
@@ -26,7 +28,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
             if (IsDirectEvaporativeCooler)
             {
                 summary.Add(RM.GetString("Component_Setpoint"), TPDSummary.SummariseProfileDataWithController(this, Setpoint, 1, TasConv.UnitType.typeTemperature));
-                summary.Add(RM.GetString("Component_TankVolume"), TPDSummary.SummariseSizedVariable(TankVolume, TasConv.UnitType.typeVolumeSmall, important:true));
+                summary.Add(RM.GetString("Component_TankVolume"), TPDSummary.SummariseSizedVariable(TankVolume, TasConv.UnitType.typeVolumeSmall, notDuty:true));
                 var purge = TankHours;
                 // Zero purge hours means the tank is never purged, so a text label replaces the
                 // number.

@@ -10,6 +10,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class SteamHumidifierReport : SteamHumidifier, ITPDComponentForReports
     {
+        public SteamHumidifierReport(SteamHumidifier component) : base((TPD.SteamHumidifier)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             return new Dictionary<string, string>
@@ -18,7 +20,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
                 {RM.GetString("Component_ElectricalCollection"), TPDSummary.SummarisePlantGroup(GetPrimaryCollection())},
                 {RM.GetString("Component_WaterSupplyTemperature"), TPDSummary.SummariseProfileData(WaterSupplyTemp, TasConv.UnitType.typeTemperature)},
                 {RM.GetString("Component_Setpoint"), TPDSummary.SummariseProfileDataWithController(this, Setpoint, 1, TasConv.UnitType.typePercentage)},
-                {RM.GetString("Component_Duty"), TPDSummary.SummariseSizedVariable(Duty, TasConv.UnitType.typeElectricalPowerLarge, important:false)}
+                {RM.GetString("Component_Duty"), TPDSummary.SummariseSizedVariable(Duty, TasConv.UnitType.typeElectricalPowerLarge, notDuty:false)}
             };
         }
 

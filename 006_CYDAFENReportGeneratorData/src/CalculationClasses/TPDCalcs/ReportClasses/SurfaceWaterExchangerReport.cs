@@ -10,6 +10,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class SurfaceWaterExchangerReport : SurfaceWaterExchanger, ITPDComponentForReports
     {
+        public SurfaceWaterExchangerReport(SurfaceWaterExchanger component) : base((TPD.SurfaceWaterExchanger)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             var summary = new Dictionary<string, string>();

@@ -8,6 +8,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
 {
     public class SystemZoneReport : SystemZone, ITPDComponentForReports
     {
+        public SystemZoneReport(SystemZone component) : base((TPD.SystemZone)component.COMComponent) { }
+
 
         /// <summary>
         /// Lists the zone's three plant groups (DHW, equipment, lighting), each as one summarised

@@ -3,7 +3,6 @@ using CYDAFEN.ReportGenerator.Data.HelperMethods;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
-using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.HelperClasses;
 using System.Collections.Generic;
 using System.Windows.Forms;
 
@@ -11,6 +10,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
 {
     public class TankReport : Tank, ITPDComponentForReports
     {
+        public TankReport(Tank component) : base((TPD.Tank)component.COMComponent) { }
+
 
         public Dictionary<string, string> GetPropertySummary()
         {

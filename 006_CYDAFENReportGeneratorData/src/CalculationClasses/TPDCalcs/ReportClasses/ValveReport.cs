@@ -8,6 +8,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
 {
     public class ValveReport : Valve, ITPDComponentForReports
     {
+        public ValveReport(Valve component) : base((TPD.Valve)component.COMComponent) { }
+
 
         /// <summary>
         /// The schedule is added first; later rows use the indexer, so a matching key would

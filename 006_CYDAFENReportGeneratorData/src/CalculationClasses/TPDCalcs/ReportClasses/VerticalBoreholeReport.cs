@@ -8,6 +8,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
 {
     public class VerticalBoreholeReport: VerticalBorehole, ITPDComponentForReports
     {
+        public VerticalBoreholeReport(VerticalBorehole component) : base((TPD.GroundSource)component.COMComponent) { }
+
 
         public Dictionary<string, string> GetPropertySummary()
         {

@@ -12,6 +12,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class WaterSourceChillerReport : WaterSourceChiller, ITPDComponentForReports
     {
+        public WaterSourceChillerReport(WaterSourceChiller component) : base((TPD.WaterSourceChiller)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             Dictionary<string, string> dict = new Dictionary<string, string>
@@ -37,7 +39,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
 
             dict[RM.GetString("Component_Efficiency")] = TPDSummary.SummariseProfileData(this.Efficiency, TasConv.UnitType.typeDimensionless);
             // The duty is shown without its enable or disable state.
-            dict[RM.GetString("Component_Duty")] = TPDSummary.SummariseSizedVariable(this.Duty, TasConv.UnitType.typeThermalPowerLarge, showEnableDisable: false);
+            dict[RM.GetString("Component_Duty")] = TPDSummary.SummariseSizedVariable(this.Duty, TasConv.UnitType.typeThermalPowerLarge, notDuty: false);
             
             // Motor efficiency is left out for direct absorption chillers.
             if(!this.IsDirectAbsChiller)
@@ -82,10 +84,10 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
             var resDict = new Dictionary<string, string>
             {
                 { SystemsResultType.CoolingDemand.ToFullString(),
-                    TPDSummary.SummariseAnnualResult(this as PlantComponent, SystemsResultType.CoolingDemand, isEnergy: true, TasConv.UnitType.typeThermalEnergyLarge) },
+                    TPDSummary.SummariseAnnualResult(this as PlantComponent, SystemsResultType.CoolingDemand, turnIntoKWH: true, TasConv.UnitType.typeThermalEnergyLarge) },
 
                 {SystemsResultType.TotalConsumption.ToFullString(),
-                    TPDSummary.SummariseAnnualResult(this as PlantComponent, SystemsResultType.TotalConsumption, isEnergy: true, TasConv.UnitType.typeThermalEnergyLarge) },
+                    TPDSummary.SummariseAnnualResult(this as PlantComponent, SystemsResultType.TotalConsumption, turnIntoKWH: true, TasConv.UnitType.typeThermalEnergyLarge) },
             };
 
             if (this.IsDirectAbsChiller)
@@ -93,18 +95,18 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
                 // This is the only row requested with isEnergy false.
                 resDict[SystemsResultType.PrimaryConsumption.ToFullString()]
                     = TPDSummary.SummariseAnnualResult(this as PlantComponent, SystemsResultType.PrimaryConsumption,
-                        isEnergy: false, TasConv.UnitType.typeThermalEnergyLarge);
+                        turnIntoKWH: false, TasConv.UnitType.typeThermalEnergyLarge);
             }
             else
             {
                 resDict[SystemsResultType.CompressorLoad.ToFullString()]
                     = TPDSummary.SummariseAnnualResult(this as PlantComponent, SystemsResultType.CompressorLoad,
-                        isEnergy: true, TasConv.UnitType.typeThermalEnergyLarge);
+                        turnIntoKWH: true, TasConv.UnitType.typeThermalEnergyLarge);
             }
 
             resDict[SystemsResultType.AncillaryLoad.ToFullString()]
                 = TPDSummary.SummariseAnnualResult(this as PlantComponent, SystemsResultType.AncillaryLoad,
-                    isEnergy: true, TasConv.UnitType.typeThermalEnergyLarge);
+                    turnIntoKWH: true, TasConv.UnitType.typeThermalEnergyLarge);
 
             return resDict;
         }

@@ -8,6 +8,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
 {
     public class WaterToWaterHeatPumpReport : WaterToWaterHeatPump, ITPDComponentForReports
     {
+        public WaterToWaterHeatPumpReport(WaterToWaterHeatPump component) : base((TPD.WaterToWaterHeatPump)component.COMComponent) { }
+
 
         /// <summary>
         /// Fuel source 1 is the main fuel and source 2 the ancillary fuel. The pressure drop keys
@@ -42,8 +44,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
 
             dict[RM.GetString("Component_HeatingEfficiency")] = TPDSummary.SummariseProfileData(this.HeatingEfficiency, TasConv.UnitType.typeDimensionless);
             dict[RM.GetString("Component_CoolingEfficiency")] = TPDSummary.SummariseProfileData(this.CoolingEfficiency, TasConv.UnitType.typeDimensionless);
-            dict[RM.GetString("Component_HeatingDuty")] = TPDSummary.SummariseSizedVariable(this.HeatingDuty, TasConv.UnitType.typeThermalPowerLarge, showEnableDisable: false);
-            dict[RM.GetString("Component_CoolingDuty")] = TPDSummary.SummariseSizedVariable(this.CoolingDuty, TasConv.UnitType.typeThermalPowerLarge, showEnableDisable: false);
+            dict[RM.GetString("Component_HeatingDuty")] = TPDSummary.SummariseSizedVariable(this.HeatingDuty, TasConv.UnitType.typeThermalPowerLarge, notDuty: false);
+            dict[RM.GetString("Component_CoolingDuty")] = TPDSummary.SummariseSizedVariable(this.CoolingDuty, TasConv.UnitType.typeThermalPowerLarge, notDuty: false);
 
             dict[RM.GetString("Component_MotorEfficiency")] = TPDSummary.SummariseProfileData(this.MotorEfficiency, TasConv.UnitType.typePercentage);
 
@@ -61,19 +63,19 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
             return new Dictionary<string, string>
             {
                 { SystemsResultType.HeatingDemand.ToFullString(),
-                    TPDSummary.SummariseAnnualResult(this as PlantComponent, SystemsResultType.HeatingDemand, isEnergy: true, TasConv.UnitType.typeThermalEnergyLarge) },
+                    TPDSummary.SummariseAnnualResult(this as PlantComponent, SystemsResultType.HeatingDemand, turnIntoKWH: true, TasConv.UnitType.typeThermalEnergyLarge) },
 
                 { SystemsResultType.CoolingDemand.ToFullString(),
-                    TPDSummary.SummariseAnnualResult(this as PlantComponent, SystemsResultType.CoolingDemand, isEnergy: true, TasConv.UnitType.typeThermalEnergyLarge) },
+                    TPDSummary.SummariseAnnualResult(this as PlantComponent, SystemsResultType.CoolingDemand, turnIntoKWH: true, TasConv.UnitType.typeThermalEnergyLarge) },
                 
                 {SystemsResultType.TotalConsumption.ToFullString(),
-                    TPDSummary.SummariseAnnualResult(this as PlantComponent, SystemsResultType.TotalConsumption, isEnergy: true, TasConv.UnitType.typeElectricalEnergyLarge) },
+                    TPDSummary.SummariseAnnualResult(this as PlantComponent, SystemsResultType.TotalConsumption, turnIntoKWH: true, TasConv.UnitType.typeElectricalEnergyLarge) },
 
                 {SystemsResultType.CompressorLoad.ToFullString(),
-                    TPDSummary.SummariseAnnualResult(this as PlantComponent, SystemsResultType.CompressorLoad, isEnergy: true, TasConv.UnitType.typeElectricalEnergyLarge) },
+                    TPDSummary.SummariseAnnualResult(this as PlantComponent, SystemsResultType.CompressorLoad, turnIntoKWH: true, TasConv.UnitType.typeElectricalEnergyLarge) },
 
                 {SystemsResultType.AncillaryLoad.ToFullString(),
-                    TPDSummary.SummariseAnnualResult(this as PlantComponent, SystemsResultType.AncillaryLoad, isEnergy: true, TasConv.UnitType.typeElectricalEnergyLarge) },
+                    TPDSummary.SummariseAnnualResult(this as PlantComponent, SystemsResultType.AncillaryLoad, turnIntoKWH: true, TasConv.UnitType.typeElectricalEnergyLarge) },
             };
         }
     }

@@ -8,6 +8,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
 {
     public class WindTurbineReport : WindTurbine, ITPDComponentForReports
     {
+        public WindTurbineReport(WindTurbine component) : base((TPD.WindTurbine)component.COMComponent) { }
+
         public Dictionary<string, string> GetPropertySummary()
         {
             // Collection initialisers call Add, so two resource strings with the same text would

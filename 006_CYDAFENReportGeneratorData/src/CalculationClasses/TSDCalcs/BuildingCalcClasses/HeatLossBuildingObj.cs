@@ -1,5 +1,5 @@
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TSDCalc;
-using CYDAFEN.TSD;
+using TSD;
 namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.BuildingCalcClasses
 {
     /// <summary>

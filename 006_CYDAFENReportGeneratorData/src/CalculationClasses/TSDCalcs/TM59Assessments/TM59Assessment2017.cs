@@ -1,5 +1,5 @@
 using CYDAFEN.ReportGenerator.Data.Enums;
-using CYDAFEN.TSD;
+using TSD;
 using CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.ZoneCalcClasses;
 using System;
 

@@ -1,7 +1,7 @@
 using CYDAFEN.ReportGenerator.Data.ArgClasses;
 using CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.TM59;
 using CYDAFEN.ReportGenerator.Data.Enums;
-using CYDAFEN.TSD;
+using TSD;
 using System;
 
 namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.TM59Assessments

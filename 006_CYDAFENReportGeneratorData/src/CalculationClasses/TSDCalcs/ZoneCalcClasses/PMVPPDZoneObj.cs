@@ -1,5 +1,5 @@
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
-using CYDAFEN.TSD;
+using TSD;
 using System;
 using System.Runtime.CompilerServices;
 

@@ -1,6 +1,6 @@
 using CYDAFEN.ReportGenerator.Data.Enums;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
-using CYDAFEN.TSD;
+using TSD;
 using System;
 using System.Linq;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TSDCalc;

@@ -1,7 +1,7 @@
 using CYDAFEN.ReportGenerator.Data.ArgClasses;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
-using CYDAFEN.TSD;
+using TSD;
 using System;
 using System.Linq;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TSDCalc;

@@ -3,9 +3,8 @@ using System.Drawing;
 using CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs;
 using CYDAFEN.ReportGenerator.Data.Reports.Datasets.TPDDatasets;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSide;
-using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSide.Coil;
-using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSide.Ventilation;
-using TPD = CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc;
+using CYDAFEN.ReportGenerator.Data.HelperMethods;
+using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc;
 
 namespace CYDAFEN.ReportGenerator.Data.Reports.ReportGeneration.TPDGens
 {
@@ -104,6 +103,6 @@ namespace CYDAFEN.ReportGenerator.Data.Reports.ReportGeneration.TPDGens
         
         
         
-        public AirSideSummaryReportGen(TPD.TPDDoc doc, string tpdFilepath) : base(doc, tpdFilepath) { }
+        public AirSideSummaryReportGen(TPDDoc doc, string tpdFilepath) : base(doc, tpdFilepath) { }
     }
 }

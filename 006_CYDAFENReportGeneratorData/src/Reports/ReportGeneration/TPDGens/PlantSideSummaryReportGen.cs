@@ -2,14 +2,9 @@ using System.Collections.Generic;
 using System.Drawing;
 using CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs;
 using CYDAFEN.ReportGenerator.Data.Reports.Datasets.TPDDatasets;
-using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Cooling;
-using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Heating;
-using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Microgeneration;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
-using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.Coolers;
-using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.WaterSources;
-using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Storage;
-using TPD = CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc;
+using CYDAFEN.ReportGenerator.Data.HelperMethods;
+using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc;
 
 namespace CYDAFEN.ReportGenerator.Data.Reports.ReportGeneration.TPDGens
 {
@@ -105,6 +100,6 @@ namespace CYDAFEN.ReportGenerator.Data.Reports.ReportGeneration.TPDGens
 
         
 
-        public PlantSideSummaryReportGen(TPD.TPDDoc doc, string filepath) : base(doc, filepath) { }
+        public PlantSideSummaryReportGen(TPDDoc doc, string filepath) : base(doc, filepath) { }
     }
 }

@@ -4,7 +4,6 @@ using CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
 using CYDAFEN.ReportGenerator.Data.Reports.Datasets.TSDDatasets;
 using Microsoft.Reporting.WinForms;
-using TPD = CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc;
 
 namespace CYDAFEN.ReportGenerator.Data.Reports.ReportGeneration.TSDGens
 {

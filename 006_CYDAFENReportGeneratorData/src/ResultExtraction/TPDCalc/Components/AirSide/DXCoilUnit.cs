@@ -1,8 +1,6 @@
-using CYDAFEN.ReportGenerator.Data.DataAccess.Interfaces;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
-using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Models;
 using System;
 using System.Collections.Generic;
 

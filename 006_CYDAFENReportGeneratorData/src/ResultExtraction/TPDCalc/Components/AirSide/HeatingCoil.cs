@@ -2,9 +2,6 @@ using System;
 using System.Collections.Generic;
 using System.Windows.Forms;
 
-using Settings = CYDAFEN.ReportGenerator.Data.Properties.Settings;
-using CYDAFEN.ReportGenerator.Data.Building;
-using CYDAFEN.ReportGenerator.Data.Exceptions;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using TAS3D;
 using TBD;

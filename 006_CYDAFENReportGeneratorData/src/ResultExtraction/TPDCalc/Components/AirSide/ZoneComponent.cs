@@ -1,14 +1,11 @@
 using System;
 using System.Windows.Forms;
 
-using Settings = CYDAFEN.ReportGenerator.Data.Properties.Settings;
 using TAS3D;
 using TBD;
 using TPD;
 using CYDAFEN.ReportGenerator.Data;
-using CYDAFEN.ReportGenerator.Data.Building;
 using CYDAFEN.ReportGenerator.Data.Enums;
-using CYDAFEN.ReportGenerator.Data.Exceptions;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;

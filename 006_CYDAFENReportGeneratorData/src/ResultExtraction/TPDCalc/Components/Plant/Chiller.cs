@@ -1,10 +1,10 @@
+using TPD;
 namespace CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant
 {
     using CYDAFEN.ReportGenerator.Data.Enums;
     using CYDAFEN.ReportGenerator.Data.HelperMethods;
     using System;
     using System.Collections.Generic;
-    using TPD;
  
     /// <summary>
     /// Plant chiller component

@@ -2,7 +2,6 @@ using System;
 using System.Collections.Generic;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
-using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Systems;
 using TPD;
 
 namespace CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant

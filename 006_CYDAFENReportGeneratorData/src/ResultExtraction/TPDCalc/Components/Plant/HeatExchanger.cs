@@ -1,9 +1,9 @@
+using TPD;
 namespace CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant
 {
     using System.Collections.Generic;
     using Data.Enums;
     using Data.HelperMethods;
-    using TPD;
 
     public class HeatExchanger : PlantComponent
     {

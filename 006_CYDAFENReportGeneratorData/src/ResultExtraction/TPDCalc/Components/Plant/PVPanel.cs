@@ -1,7 +1,6 @@
 using System;
 using System.Collections.Generic;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
-using static CYDAFEN.ReportGenerator.Data.SystemsResults.TPD_SystemsResult;
 
 namespace CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant
 {

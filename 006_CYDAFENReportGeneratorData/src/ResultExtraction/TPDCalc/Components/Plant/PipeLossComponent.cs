@@ -2,7 +2,7 @@ using System;
 using System.Collections.Generic;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
-using CYDAFEN.TPD;
+using TPD;
 
 namespace CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant
 {
@@ -170,8 +170,8 @@ namespace CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant
         /// <param name="period">The time period for which to return the results.</param>
         /// <param name="combiner">The combiner for which to return the results.</param>
         public override double[] GetResultsData(SystemsResultType result,
-            CYDAFEN.TPD.tpdResultsPeriod period,
-            CYDAFEN.TPD.tpdCombinerType combiner)
+            TPD.tpdResultsPeriod period,
+            TPD.tpdCombinerType combiner)
         {
             int column;
 

@@ -5,7 +5,6 @@ using CYDAFEN.ReportGenerator.Data.HelperMethods;
 using TPD;
 using static TPD.tpdCombinerType;
 using static TPD.tpdResultsPeriod;
-using static CYDAFEN.ReportGenerator.Data.Generic.Singletons;
 using static CYDAFEN.ReportGenerator.Data.Enums.SystemsComponentType;
 
 namespace CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant

@@ -1,6 +1,5 @@
 using CYDAFEN.ReportGenerator.Data.Enums;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
-using CYDAFEN.ReportGenerator.Data.ResultModel;
 using System;
 using System.Collections.Generic;
 
