@@ -29,7 +29,7 @@ Partial Public Class pnlDomOverheat
     ''' Shared across every instance of the panel. WindOrFanSpeed reads it, so it decides which zone
     ''' value the speed column shows and edits.
     ''' </summary>
-    Private Shared _version As Data.Enums.TM59Version = Data.Enums.TM59Version.TM59_2017
+    Private Shared _version As Data.Enums.TM59Version = Data.Enums.TM59Version.V2017
 
     ''' <summary>
     ''' The node type used by both trees. Every node's Tag is read back as a TreeItem to reach its
@@ -126,14 +126,14 @@ Partial Public Class pnlDomOverheat
         ''' </summary>
         Public Property WindOrFanSpeed As String
             Get
-                If _version = Data.Enums.TM59Version.TM59_2017 Then
+                If _version = Data.Enums.TM59Version.V2017 Then
                     Return Me.WindSpeed
                 Else
                     Return Me.CeilingFanSpeed
                 End If
             End Get
             Set(value As String)
-                If _version = Data.Enums.TM59Version.TM59_2017 Then
+                If _version = Data.Enums.TM59Version.V2017 Then
                     Me.WindSpeed = value
                 Else
                     Me.CeilingFanSpeed = value
@@ -261,7 +261,7 @@ Partial Public Class pnlDomOverheat
         lblRoomUse.Text = reportGlobals.RM.GetString("pnlDomOverheat_lblRoomUse")
         lblSystemType.Text = reportGlobals.RM.GetString("pnlDomOverheat_lblSystemType")
         btnSet.Text = reportGlobals.RM.GetString("pnlDomOverheat_btnSet")
-        RefreshUI(Data.Enums.TM59Version.TM59_2017)
+        RefreshUI(Data.Enums.TM59Version.V2017)
     End Sub
 
     ''' <summary>
@@ -278,7 +278,7 @@ Partial Public Class pnlDomOverheat
         ' Only the switch to 2017 needs remapping. Room-use indices 3 and 4 become 2 ("Other") and
         ' system-type indices from 2 upward become 1 (mechanical ventilation), because the 2017
         ' lists only have three room uses and two system types.
-        If version = Data.Enums.TM59Version.TM59_2026 Then Return
+        If version = Data.Enums.TM59Version.V2026 Then Return
         For Each item In Me.tvwReportZones.AllNodes
             Dim treeItem = CType(item.Tag, TreeItem)
             If treeItem.ModelItem.Type = ModelItemType.Zone Then
@@ -307,12 +307,12 @@ Partial Public Class pnlDomOverheat
         cmbRoomUse.Items.Add(reportGlobals.RM.GetString("pnlDomOverheat_Bedroom"))
         cmbRoomUse.Items.Add(reportGlobals.RM.GetString("pnlDomOverheat_LR_Kitchen"))
         cmbRoomUse.Items.Add(reportGlobals.RM.GetString("pnlDomOverheat_Other"))
-        If version = Data.Enums.TM59Version.TM59_2026 Then
+        If version = Data.Enums.TM59Version.V2026 Then
             cmbRoomUse.Items.Add(reportGlobals.RM.GetString("pnlDomOverheat_HomeOffice"))
         End If
         cmbSystemType.Items.Add(reportGlobals.RM.GetString("pnlDomOverheat_NatVent"))
         cmbSystemType.Items.Add(reportGlobals.RM.GetString("pnlDomOverheat_MechVent"))
-        If version = Data.Enums.TM59Version.TM59_2026 Then
+        If version = Data.Enums.TM59Version.V2026 Then
             cmbSystemType.Items.Add(reportGlobals.RM.GetString("pnlDomOverheat_MechCooled"))
             cmbSystemType.Items.Add(reportGlobals.RM.GetString("pnlDomOverheat_Communal"))
         End If
@@ -321,7 +321,7 @@ Partial Public Class pnlDomOverheat
 
         Dim convWindSpeed As New TasConv.TasUnit
         convWindSpeed.Init(1, 32)
-        If version = Data.Enums.TM59Version.TM59_2017 Then
+        If version = Data.Enums.TM59Version.V2017 Then
             tvwReportZones.Columns.Item(WindSpeedColumn).Header = String.Format("Wind Speed ({0})", convWindSpeed.GetUnitString)
         Else
             tvwReportZones.Columns.Item(WindSpeedColumn).Header = String.Format("Ceiling Fan Speed ({0})", convWindSpeed.GetUnitString)
@@ -671,7 +671,7 @@ Partial Public Class pnlDomOverheat
             .showWeatherTable = chkWeather.Checked,
             .dayByDayBreakdown = chkDaybydayResults.Checked,
             .customWindSpeeds = chkCeilingFans.Checked,
-            .Version = IIf(_version = Data.Enums.TM59Version.TM59_2017, "2017", "2026")}
+            .Version = IIf(_version = Data.Enums.TM59Version.V2017, "2017", "2026")}
         Return True
     End Function
 
@@ -1038,9 +1038,9 @@ Partial Public Class pnlDomOverheat
     Private Sub cmbTM59Version_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbTM59Version.SelectedIndexChanged
         Select Case cmbTM59Version.SelectedIndex
             Case 0
-                SetVersion(Data.Enums.TM59Version.TM59_2017)
+                SetVersion(Data.Enums.TM59Version.V2017)
             Case 1
-                SetVersion(Data.Enums.TM59Version.TM59_2026)
+                SetVersion(Data.Enums.TM59Version.V2026)
         End Select
     End Sub
 End Class

@@ -16,9 +16,9 @@ namespace TM59Wizard
 
             switch (version)
             {
-                case TM59Version.TM59_2017:
+                case TM59Version.V2017:
                     return new EmbeddedJsonProfileProvider("TM59Wizard.Defaults.2017.json");
-                case TM59Version.TM59_2026:
+                case TM59Version.V2026:
                     return new EmbeddedJsonProfileProvider("TM59Wizard.Defaults.2026.json");
                 // Any version without embedded default data fails here.
                 default:

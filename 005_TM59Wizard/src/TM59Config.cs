@@ -9,7 +9,7 @@ namespace TM59Wizard
         /// <summary>
         /// Picks which embedded default profile set DefaultProfileFactory loads.
         /// </summary>
-        public static TM59Version Version { get; private set; } = TM59Version.TM59_2026;
+        public static TM59Version Version { get; private set; } = TM59Version.V2026;
 
         public static void SetVersion(TM59Version version)
         {

@@ -123,7 +123,7 @@ namespace TM59Wizard.Panels
                 tmpZItem.name = kvp.Value.ZoneName;
 
                 //Code for the wind speed override
-                if (TM59Config.Version == CYDAFEN.ReportGenerator.Data.Enums.TM59Version.TM59_2017_draft)
+                if (TM59Config.Version == CYDAFEN.ReportGenerator.Data.Enums.TM59Version.V2017)
                 {
                     tmpZItem.windspeed = kvp.Value.WindSpeed;
                     tmpZItem.CeilingFanSpeed = 0;
@@ -248,10 +248,10 @@ namespace TM59Wizard.Panels
                 Thread.CurrentThread.CurrentUICulture = CultureInfo.GetCultureInfo(RM.OurLanguage());
                 switch (TM59Config.Version)
                 {
-                    case CYDAFEN.ReportGenerator.Data.Enums.TM59Version.TM59_2017_draft:
+                    case CYDAFEN.ReportGenerator.Data.Enums.TM59Version.V2017:
                         createReport_2017((string)e.Argument, ref reportWorker);
                         break;
-                    case CYDAFEN.ReportGenerator.Data.Enums.TM59Version.TM59_2026:
+                    case CYDAFEN.ReportGenerator.Data.Enums.TM59Version.V2026:
                         createReport_2026((string)e.Argument, ref reportWorker);
                         break;
                     default:
@@ -271,7 +271,7 @@ namespace TM59Wizard.Panels
             if (e.Error == null)
             {
                 // Only the 2017 draft path fills pnlMain1, so only that path is shown here.
-                if (TM59Config.Version == CYDAFEN.ReportGenerator.Data.Enums.TM59Version.TM59_2017_draft)
+                if (TM59Config.Version == CYDAFEN.ReportGenerator.Data.Enums.TM59Version.V2017)
                 {
                     pnlMain1.ShowReport();
                     pnlMain1.refreshReportView();

@@ -6,7 +6,7 @@ namespace CYDAFEN.ReportGenerator.Data.HelperMethods
         /// Converts the VT_BOOL flag returned from a COM component to a bool.
         /// </summary>
         /// <param name="vt_bool">The VT_BOOL value to convert.</param>
-        public static bool ConvertVT_BOOLToBool(int vt_bool)
+        public static bool ConvertVT_BOOLToBool(this int vt_bool)
         {
             // http://msdn.microsoft.com/en-us/library/cc237864.aspx
             if (vt_bool == 0)
@@ -22,7 +22,7 @@ namespace CYDAFEN.ReportGenerator.Data.HelperMethods
         /// Converts the bool to VT_BOOL (used to pass in a value to a COM component).
         /// </summary>
         /// <param name="theBool">if set to <c>true</c> [the bool].</param>
-        public static int ConvertBoolToVT_BOOL(bool theBool)
+        public static int ConvertBoolToVT_BOOL(this bool theBool)
         {
             // http://msdn.microsoft.com/en-us/library/cc237864.aspx
             if (theBool)

@@ -169,7 +169,7 @@ namespace CYDAFEN.ReportGenerator.Data.HelperMethods
         /// </summary>
         /// <param name="period"></param>
         /// <returns></returns>
-        public static ReportingPeriod GetReportingPeriodFromTimePeriod(TimePeriod period)
+        public static ReportingPeriod GetReportingPeriodFromTimePeriod(this TimePeriod period)
         {
             // The enum ranges are 0 for annual, 1 to 12 for months, 13 to 65 for weeks and 66 to
             // 430 for days. This and the list methods depend on that numbering.

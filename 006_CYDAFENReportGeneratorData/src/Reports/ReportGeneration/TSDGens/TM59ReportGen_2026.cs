@@ -102,7 +102,7 @@ namespace CYDAFEN.ReportGenerator.Data.Reports.ReportGeneration.TSDGens
             var calc = new TM59Calc_Modern(tsdDocAdapter, zoneContexts);
 
             // run the calc to get the Criterion A results
-            calc.RunAssessment(calculateMeasuredTemps: false);
+            calc.RunAssessment(multiThread: false);
 
             // get temperatures used for report
             var weatherObjList = new List<ObjTM52AdaptiveTemp>();

@@ -61,7 +61,7 @@ namespace CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSi
         /// <summary>
         /// Gets the design flow rate of air through the fan.
         /// </summary>
-        public SizedFlowVariable DesignFlowRate => new SizedFlowVariable(this.COMComponent.DesignFlowRate, this.COMComponent);
+        public SizedFlowVariable DesignFlowRate => new SizedFlowVariable(this.COMComponent.DesignFlowRate);
 
         /// <summary>
         /// Gets or sets the source of the design flow rate of air through the fan.
@@ -76,7 +76,7 @@ namespace CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSi
         /// <summary>
         /// Gets the minimum flow rate of air through the fan.
         /// </summary>
-        public SizedFlowVariable MinimumFlowRate => new SizedFlowVariable(this.COMComponent.MinimumFlowRate, this.COMComponent);
+        public SizedFlowVariable MinimumFlowRate => new SizedFlowVariable(this.COMComponent.MinimumFlowRate);
 
         /// <summary>
         /// Gets or sets the minimum flow type for the fan.
