@@ -40,7 +40,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs
         /// </summary>
         public override TM59ResultBase ToResultObject()
         {
-            if (SystemType == TM59SystemType.NaturalVent)
+            if (SystemType == TM59SystemType.NatVent)
             {
                 return new TM59Result2026_NatVent
                 {

@@ -37,7 +37,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
             summary[RM.GetString("Component_HeatTransferSurfaceArea")] = TPDSummary.SummariseSizedVariable(this.HeatTransSurfArea, TasConv.UnitType.typeArea, true);
             // The maximum air flow row always exists, but only the air flow rate sizing type shows
             // a value; the other types show the name of the sizing method instead.
-            if (FanSizingType == CoolingTowerFanSizingType.AirFlowRate)
+            if (FanSizingType == CoolingTowerFanSizingType.Value)
             {
                 summary[RM.GetString("Component_MaxAirFlowRate")] = TPDSummary.SummariseProfileData(this.MaxAirFlowRate, TasConv.UnitType.typeVolumeFlowRate);
             }
@@ -52,7 +52,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
             summary[RM.GetString("Component_MinAirFlowRate")] = TPDSummary.ConvertDoubleForReport(this.MinAirFlowRate, TasConv.UnitType.typeVolumeFlowRate);
             // The minimum air flow size ratio applies to both ratio based sizing types, never to
             // the air flow rate type.
-            if (FanSizingType != CoolingTowerFanSizingType.AirFlowRate)
+            if (FanSizingType != CoolingTowerFanSizingType.Value)
             {
                 summary[RM.GetString("Component_MinAirFlowSizeRatio")] = TPDSummary.ConvertDoubleForReport(this.FanMode2Ratio, TasConv.UnitType.typeDimensionless);
             }
@@ -84,7 +84,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
 
                 // The wet bulb value is formatted once and reused by all three source branches.
                 var dwbsum = TPDSummary.ConvertDoubleForReport(this.DesignExternalWetbulb, TasConv.UnitType.typeTemperature);
-                if (DesignExternalWetbulbSource == DesignExternalDBSource.MaxDBHR)
+                if (DesignExternalWetbulbSource == DesignExternalDBSource.Value)
                 {
                     summary[RM.GetString("Component_DesignWetbulbTemperature")] = dwbsum;
                 }

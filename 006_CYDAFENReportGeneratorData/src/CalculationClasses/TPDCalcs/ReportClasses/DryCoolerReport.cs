@@ -82,7 +82,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
 
                 // The enum is fully qualified because the property shares its type's name and
                 // would otherwise bind to the property.
-                if (DesignExternalDBSource == CYDAFEN.ReportGenerator.Data.Enums.DesignExternalDBSource.FixedValue)
+                if (DesignExternalDBSource == CYDAFEN.ReportGenerator.Data.Enums.DesignExternalDBSource.Value)
                 {
                     summary[GetString("Component_DesignDrybulbTemperature")] = designExternalDbText;
                 }

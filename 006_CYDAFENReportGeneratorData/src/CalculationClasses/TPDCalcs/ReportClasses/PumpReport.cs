@@ -50,7 +50,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
             {
                 summary[RM.GetString("Component_ControlMethod")] = RM.GetString("Component_ControllerControlled");
             }
-            else if (ControlType == Enums.ControlType.FixedSpeed)
+            else if (ControlType == TPD.tpdFanControlType.tpdFanControlFixedSpeed)
             {
                 summary[RM.GetString("Component_ControlMethod")] = RM.GetString("Component_FixedSpeed");
             }

@@ -56,7 +56,6 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.ZoneCalcClass
             {
                 switch (_m_Type)
                 {
-                    case AdaptOverheatType.CIBSEGuideA:
                     case AdaptOverheatType.TM52:
                         // 3% of summer occupied hours, floored. For example, 1530 hours gives 45.
                         return (int)Math.Floor(((SummerOccupiedHours) * 0.03));
@@ -80,11 +79,11 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.ZoneCalcClass
                 bool hasPassed = false;
 
                 int passTestCount = 0;
-                // Passing needs at least two of the three tests. Types other than CIBSEGuideA and
+                // Passing needs at least two of the three tests. Types other than TM52 and
                 // PSBP never pass here.
                 switch (_m_Type)
                 {
-                    case AdaptOverheatType.CIBSEGuideA:
+                    case AdaptOverheatType.TM52:
                     case AdaptOverheatType.PSBP:
                         if (this.TM52C1Result <= this.TM52C1MaxExceedableHours)
                             passTestCount++;
@@ -139,7 +138,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.ZoneCalcClass
         {
             switch (_m_Type)
             {
-                case AdaptOverheatType.CIBSEGuideA:
+                case AdaptOverheatType.TM52:
                 case AdaptOverheatType.PSBP:
                     this.CalculateDeltaTArray(maxAcceptTempArray);
                     this.CalculateTM52C1();

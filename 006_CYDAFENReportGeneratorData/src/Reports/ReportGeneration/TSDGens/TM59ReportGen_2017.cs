@@ -101,7 +101,7 @@ namespace CYDAFEN.ReportGenerator.Data.Reports.ReportGeneration.TSDGens
                 var zoneObj = (TM59ZoneObj_2017)obj.Value;
 
                 // NatVent objects
-                if (zoneObj.SystemType == TM59VentSystemType.NaturallyVentilated)
+                if (zoneObj.SystemType == TM59SystemType.NatVent)
                 {
                     var natVentObj = new ObjTM59NatVent_2017(){
                         ZoneName = zoneObj.Name,
@@ -152,7 +152,7 @@ namespace CYDAFEN.ReportGenerator.Data.Reports.ReportGeneration.TSDGens
                 var lastDayOfInscope = 366;
 
                 // reduce the number of days checked for day by day by computing reduced range for determining actual summer period
-                if (theZone.SystemType == TM59VentSystemType.NaturallyVentilated && theZone.RoomUse != TM59RoomUse.Bedroom)
+                if (theZone.SystemType == TM59SystemType.NatVent && theZone.RoomUse != TM59RoomUse.Bedroom)
                 {
                     // Non-bedroom naturally ventilated rooms are only assessed over the summer
                     // period, so the range shrinks to days 121 to 273.
@@ -166,7 +166,7 @@ namespace CYDAFEN.ReportGenerator.Data.Reports.ReportGeneration.TSDGens
                 {
 
                     // NatVent zones
-                    if (theZone.SystemType == TM59VentSystemType.NaturallyVentilated)
+                    if (theZone.SystemType == TM59SystemType.NatVent)
                     {
                         // Object parameters here are modified from what is printed on the StandardFormat Report					
                         var natVentObj = new ObjTM59NatVent_2017(){
