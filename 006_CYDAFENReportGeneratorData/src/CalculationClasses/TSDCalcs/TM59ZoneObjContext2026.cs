@@ -1,5 +1,5 @@
 using CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.TM59;
-using CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.TM59Strategies;
+using CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.TM59Assessments;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using System;
 using System.Linq;
@@ -40,7 +40,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs
         /// </summary>
         public override TM59ResultBase ToResultObject()
         {
-            if (SystemType == TM59SystemType.NaturalVent)
+            if (SystemType == TM59SystemType.NatVent)
             {
                 return new TM59Result2026_NatVent
                 {

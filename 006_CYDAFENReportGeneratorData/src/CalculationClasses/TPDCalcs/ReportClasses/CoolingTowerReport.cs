@@ -1,11 +1,8 @@
 using System;
 using System.Collections.Generic;
 using System.Windows.Forms;
-using TPDCalc;
-using CYDAFEN.ReportGenerator.Data.ConstsEtc;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
-using TPD = TPDCalc;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
 
 namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
@@ -16,6 +13,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
     /// </summary>
     public class CoolingTowerReport : CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.CoolingTower, ITPDComponentForReports
     {
+        public CoolingTowerReport(CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.CoolingTower component) : base((TPD.CoolingTower)component.COMComponent) { }
+
         #region IComponentProperties
         public Dictionary<string, string> GetPropertySummary()
         {
@@ -38,7 +37,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
             summary[RM.GetString("Component_HeatTransferSurfaceArea")] = TPDSummary.SummariseSizedVariable(this.HeatTransSurfArea, TasConv.UnitType.typeArea, true);
             // The maximum air flow row always exists, but only the air flow rate sizing type shows
             // a value; the other types show the name of the sizing method instead.
-            if (FanSizingType == CoolingTowerFanSizingType.AirFlowRate)
+            if (FanSizingType == CoolingTowerFanSizingType.Value)
             {
                 summary[RM.GetString("Component_MaxAirFlowRate")] = TPDSummary.SummariseProfileData(this.MaxAirFlowRate, TasConv.UnitType.typeVolumeFlowRate);
             }
@@ -53,7 +52,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
             summary[RM.GetString("Component_MinAirFlowRate")] = TPDSummary.ConvertDoubleForReport(this.MinAirFlowRate, TasConv.UnitType.typeVolumeFlowRate);
             // The minimum air flow size ratio applies to both ratio based sizing types, never to
             // the air flow rate type.
-            if (FanSizingType != CoolingTowerFanSizingType.AirFlowRate)
+            if (FanSizingType != CoolingTowerFanSizingType.Value)
             {
                 summary[RM.GetString("Component_MinAirFlowSizeRatio")] = TPDSummary.ConvertDoubleForReport(this.FanMode2Ratio, TasConv.UnitType.typeDimensionless);
             }
@@ -85,7 +84,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
 
                 // The wet bulb value is formatted once and reused by all three source branches.
                 var dwbsum = TPDSummary.ConvertDoubleForReport(this.DesignExternalWetbulb, TasConv.UnitType.typeTemperature);
-                if (DesignExternalWetbulbSource == DesignExternalDBSource.MaxDBHR)
+                if (DesignExternalWetbulbSource == DesignExternalDBSource.Value)
                 {
                     summary[RM.GetString("Component_DesignWetbulbTemperature")] = dwbsum;
                 }
