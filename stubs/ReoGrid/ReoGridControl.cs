@@ -229,11 +229,22 @@ namespace unvell.ReoGrid
             if (CellAt(e.RowIndex, e.ColumnIndex)?.IsReadOnly == true) e.Cancel = true;
         }
 
-        // A drop-down pick counts at once, not when the cell is left.
-        protected override void OnCurrentCellDirtyStateChanged(EventArgs e)
+        // A user's drop-down pick counts at once, not when the cell is left.
+        protected override void OnEditingControlShowing(DataGridViewEditingControlShowingEventArgs e)
         {
-            base.OnCurrentCellDirtyStateChanged(e);
-            if (IsCurrentCellDirty && CurrentCell is DataGridViewComboBoxCell) CommitEdit(DataGridViewDataErrorContexts.Commit);
+            base.OnEditingControlShowing(e);
+            if (!(e.Control is ComboBox combo)) return;
+            combo.SelectionChangeCommitted -= Picked;
+            combo.SelectionChangeCommitted += Picked;
+        }
+
+        private void Picked(object sender, EventArgs e) => EndEdit();
+
+        // Under Mono a drop-down's first edit makes the binding context, whose change ends the
+        // edit at once and pushes an empty value; the grid is never bound, so that change is skipped.
+        protected override void OnBindingContextChanged(EventArgs e)
+        {
+            if (!IsCurrentCellInEditMode) base.OnBindingContextChanged(e);
         }
 
         // A value that is not among a drop-down's items is still shown as it is.
