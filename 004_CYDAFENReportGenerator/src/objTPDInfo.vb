@@ -205,8 +205,7 @@ End Class
 ''' Has no parameterless constructor, so COM clients can only receive instances built in .NET and
 ''' cannot create one themselves. All members are read-only after construction.
 ''' </summary>
-<ComClass(), _
-ClassInterface(ClassInterfaceType.None)> _
+<ComClass()> _
 Public Class objTPDSizing
 
     Private CategoryField As String
@@ -284,8 +283,7 @@ End Class
 ''' One row of an energy comparison: a named case at a given time with heating, cooling, auxiliary,
 ''' equipment and lighting values. Units are whatever the caller stores.
 ''' </summary>
-<ComClass(), _
-     ClassInterface(ClassInterfaceType.None)> _
+<ComClass()> _
 Public Class objTPDCompare
 
     Private NameField As String
@@ -363,8 +361,7 @@ End Class
 ''' <summary>
 ''' Pairs a result name with the path of an image that displays it.
 ''' </summary>
-<ComClass(), _
-ClassInterface(ClassInterfaceType.None)> _
+<ComClass()> _
 Public Class objTPDResults
 
     Private NameField As String
@@ -393,8 +390,7 @@ End Class
 ''' One row of a system report. It describes either a whole system or plant room, or one property of
 ''' one component of that system.
 ''' </summary>
-<ComClass(), _
-ClassInterface(ClassInterfaceType.None)> _
+<ComClass()> _
 Public Class objTPDSystem
 
     'Variables for the objTPDSystem class
@@ -554,8 +550,7 @@ End Class
 ''' <summary>
 ''' Fuel use, cost and CO2 for one named fuel source in one week, keyed by GUID.
 ''' </summary>
-<ComClass(), _
-ClassInterface(ClassInterfaceType.None)> _
+<ComClass()> _
 Public Class objTPDWeeklyFuel
 
     'Variables for the objTPDWeeklyFuel class
@@ -624,8 +619,7 @@ End Class
 ''' <summary>
 ''' Consumption, demand, cost and generated energy for one named item and type in one week.
 ''' </summary>
-<ComClass(), _
-ClassInterface(ClassInterfaceType.None)> _
+<ComClass()> _
 Public Class objTPDWeekly
 
     'Variables for the objTPDWeekly class
@@ -708,8 +702,7 @@ End Class
 ''' Monthly counterpart of objTPDWeekly. Month is text, not a number, so sorting by it orders
 ''' alphabetically.
 ''' </summary>
-<ComClass(), _
-ClassInterface(ClassInterfaceType.None)> _
+<ComClass()> _
 Public Class objTPDMonthly
 
     'Variables for the objTPDMonthly class

@@ -72,7 +72,7 @@ Partial Public Module reportGlobals ' Purposefully not an object
                     CreateAnnualLoadsComparisonReport(FilePath)
                 Case ReportType.PeakZoneLoads
 
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
                         FilePath = FilesList.First
 
                         ' The file is checked before the COM document is created, so a locked or
@@ -92,11 +92,11 @@ Partial Public Module reportGlobals ' Purposefully not an object
                         tbdDoc.openReadOnly(FilePath)
                     End If
 
-                    ' For clients other than TapMain, tbdDoc is not opened here, so it must
+                    ' For clients other than TasManager, tbdDoc is not opened here, so it must
                     ' already hold an open document when this case runs.
                     CreatePeakZoneLoadsReport(tbdDoc.Building, FilePath)
 
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
 
                         ' Released only when this method opened the document. For other clients
                         ' the document is left for whoever set it.
@@ -107,7 +107,7 @@ Partial Public Module reportGlobals ' Purposefully not an object
 
                 Case ReportType.DirectShading
                     ' set by UI
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
                         FilePath = FilesList.First
 
                         If CYDAFEN.Controls.FileAccess.TryOpenFileReadOnly(FilePath) = False Then
@@ -129,7 +129,7 @@ Partial Public Module reportGlobals ' Purposefully not an object
 
                     CreateDirectShadingHoursReport(tbdDoc.Building, FilePath)
 
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
 
                         CYDAFEN.Controls.FileAccess.ClearCOMObject(tbdDoc)
                         tbdDoc = Nothing
@@ -137,7 +137,7 @@ Partial Public Module reportGlobals ' Purposefully not an object
                     End If
 
                 Case ReportType.DaylightFactorRanges
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
                         FilePath = FilesList.First
 
                         ' Unlike the other model files, the T3D file is checked with TryOpenFile
@@ -157,14 +157,14 @@ Partial Public Module reportGlobals ' Purposefully not an object
 
                     DaylightingMod.CreateDaylightRangeReport(FilePath, genThread)
 
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
 
                         CYDAFEN.Controls.FileAccess.ClearCOMObject(t3dDoc)
                         t3dDoc = Nothing
                     End If
 
                 Case ReportType.TPDResults
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
                         FilePath = FilesList.First
 
                         If CYDAFEN.Controls.FileAccess.TryOpenFileReadOnly(FilePath) = False Then
@@ -188,12 +188,12 @@ Partial Public Module reportGlobals ' Purposefully not an object
 
                     CreateResultReport(tpdDoc.EnergyCentre, Nothing, FilePath)
 
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
                         CYDAFEN.Controls.FileAccess.ClearCOMObject(tpdDoc)
                         tpdDoc = Nothing
                     End If
                 Case ReportType.TPDSizing
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
                         FilePath = FilesList.First
                         'check file access
                         If CYDAFEN.Controls.FileAccess.TryOpenFileReadOnly(FilePath) = False Then
@@ -206,12 +206,12 @@ Partial Public Module reportGlobals ' Purposefully not an object
                         tpdDoc.OpenReadOnly(FilePath)
                     End If
                     CreateSizingReport(tpdDoc.EnergyCentre, FilePath)
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
                         CYDAFEN.Controls.FileAccess.ClearCOMObject(tpdDoc)
                         tpdDoc = Nothing
                     End If
                 Case ReportType.TPDAirSide
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
                         FilePath = FilesList.First
 
                         If CYDAFEN.Controls.FileAccess.TryOpenFileReadOnly(FilePath) = False Then
@@ -228,12 +228,12 @@ Partial Public Module reportGlobals ' Purposefully not an object
 
                     CreateSummaryReport(FilePath, True)
 
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
                         CYDAFEN.Controls.FileAccess.ClearCOMObject(tpdDoc)
                         tpdDoc = Nothing
                     End If
                 Case ReportType.TPDWaterSide
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
                         FilePath = FilesList.First
 
                         If CYDAFEN.Controls.FileAccess.TryOpenFileReadOnly(FilePath) = False Then
@@ -249,14 +249,14 @@ Partial Public Module reportGlobals ' Purposefully not an object
                     End If
                     CreateSummaryReport(FilePath, False)
 
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
                         CYDAFEN.Controls.FileAccess.ClearCOMObject(tpdDoc)
                         tpdDoc = Nothing
                     End If
                 ' These three comparisons share one path; TypeField tells the report which one to
                 ' build.
                 Case ReportType.TPDComparisonConsumption, ReportType.TPDComparisonDemand, ReportType.TPDComparisonCarbon
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
                         FilePath = FilesList.First
 
                         If CYDAFEN.Controls.FileAccess.TryOpenFileReadOnly(FilePath) = False Then
@@ -272,12 +272,12 @@ Partial Public Module reportGlobals ' Purposefully not an object
                     End If
                     CreateComparisonReport(FilePath, TypeField)
 
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
                         CYDAFEN.Controls.FileAccess.ClearCOMObject(tpdDoc)
                         tpdDoc = Nothing
                     End If
                 Case ReportType.NPOComparisonConsumption, ReportType.NPOComparisonDemand, ReportType.NPOComparisonCarbon, ReportType.NPOComparisonConsumptionPerArea, ReportType.NPOComparisonCarbonPerArea
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
                         FilePath = FilesList.First
 
                         If CYDAFEN.Controls.FileAccess.TryOpenFileReadOnly(FilePath) = False Then
@@ -299,12 +299,12 @@ Partial Public Module reportGlobals ' Purposefully not an object
 
                     CreateNPOComparisonReport(FilePath, TypeField, PerArea)
 
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
                         CYDAFEN.Controls.FileAccess.ClearCOMObject(tpdDoc)
                         tpdDoc = Nothing
                     End If
                 Case ReportType.NPOComparisonCost, ReportType.NPOComparisonCostPerArea
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
                         FilePath = FilesList.First
 
                         If CYDAFEN.Controls.FileAccess.TryOpenFileReadOnly(FilePath) = False Then
@@ -325,13 +325,13 @@ Partial Public Module reportGlobals ' Purposefully not an object
                     ' frm must be set before this runs, because bRegField is read from it.
                     CreateNPOCostComparisonReport(FilePath, frm.bRegField, PerArea)
 
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
                         CYDAFEN.Controls.FileAccess.ClearCOMObject(tpdDoc)
                         tpdDoc = Nothing
                     End If
                 Case ReportType.UKBRSolarCheck
                     ' set by UI
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
                         FilePath = FilesList.First
                     End If
                     ' As with the frequency report, a False result cancels and returns before
@@ -342,7 +342,7 @@ Partial Public Module reportGlobals ' Purposefully not an object
                     End If
 
                 Case ReportType.NPOUnmetHours
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
                         FilePath = FilesList.First
 
                         If CYDAFEN.Controls.FileAccess.TryOpenFileReadOnly(FilePath) = False Then
@@ -357,14 +357,14 @@ Partial Public Module reportGlobals ' Purposefully not an object
                         tpdDoc.OpenReadOnly(FilePath)
                     End If
                     CreateNPOUnmetHoursReport(FilePath)
-                    If ClientField = LaunchClient.TapMain Then
+                    If ClientField = LaunchClient.TasManager Then
                         CYDAFEN.Controls.FileAccess.ClearCOMObject(tpdDoc)
                         tpdDoc = Nothing
                     End If
 
                 Case ReportType.ClimateBasedDaylightModelling
-                    If ClientField = LaunchClient.TapMain Then
-                        ' The standalone flag is set only when launched from TapMain.
+                    If ClientField = LaunchClient.TasManager Then
+                        ' The standalone flag is set only when launched from TasManager.
                         objCBDMSettings.GetSettings().IsRunningStandalone = True
                     End If
 

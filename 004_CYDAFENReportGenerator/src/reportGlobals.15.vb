@@ -471,7 +471,7 @@ Partial Public Module reportGlobals
         Try
             If Not e.Cancelled Then
                 Select Case OutputField
-                    Case OutputType.Excel, OutputType.PDF
+                    Case OutputType.XLS, OutputType.PDF
 
                         ' A file that cannot be opened is reported with its path through the outer
                         ' MsgBox, and Process.Start is not reached.
