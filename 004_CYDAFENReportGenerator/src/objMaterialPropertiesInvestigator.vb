@@ -12,7 +12,7 @@ Public Class objMaterialPropertiesInvestigator
     Private tdoc As T3DDocument = Nothing
     Private beTypePropertiesField As Dictionary(Of BETypes, objRefTransProperties)
     Private tbdDocument As TBDDocument
-    Private tbdZoneByGuid As Dictionary(Of Guid, zone)
+    Private tbdZoneByGuid As Dictionary(Of Guid, TBD.zone)
 
     ''' <summary>
     ''' Built on first use by getZoneSurfMaterialProperties. It merges the element, window and shade
@@ -36,7 +36,7 @@ Public Class objMaterialPropertiesInvestigator
         tbdDocument = tbddoc
         tdoc.DaylightInitCalculation(0, 0, 0, 0)
 
-        tbdZoneByGuid = New Dictionary(Of Guid, zone)
+        tbdZoneByGuid = New Dictionary(Of Guid, TBD.zone)
         Dim i = 0
         ' Zones are indexed from zero, and the loop stops at the first missing index. A duplicate
         ' zone GUID makes Dictionary.Add throw ArgumentException.
