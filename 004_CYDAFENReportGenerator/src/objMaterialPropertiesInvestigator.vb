@@ -84,7 +84,7 @@ Public Class objMaterialPropertiesInvestigator
         If elementOverride Is Nothing Then elementOverride = getDaylightPropertyOverrides()
 
         Dim results As New Dictionary(Of String, objZoneSurfaceProperties)
-        Dim zone As zone = Nothing
+        Dim zone As TBD.zone = Nothing
         ' A zone GUID missing from the map raises GeometryChangedException instead of returning an
         ' empty list.
         If tbdZoneByGuid.ContainsKey(zoneGuid) Then
