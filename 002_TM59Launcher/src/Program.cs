@@ -60,10 +60,7 @@ namespace TM59Launcher
             // With no arguments the WPF chooser window opens. The window starts each action as a
             // new process with arguments.
             if (args.Length == 0)
-            {
-                var application = new System.Windows.Application();
-                return application.Run(new MainWindow());
-            }
+                return RunChooser();
 
             // These must be set before any Windows Forms window is created by the wizard or
             // report.
@@ -78,6 +75,16 @@ namespace TM59Launcher
                 throw new ArgumentException("Usage: TM59Launcher.exe [--wizard \"model.tbd\" | --report]");
 
             return 0;
+        }
+
+        /// <summary>
+        /// NoInlining keeps the WPF assemblies unloaded until this path is actually taken.
+        /// </summary>
+        [MethodImpl(MethodImplOptions.NoInlining)]
+        private static int RunChooser()
+        {
+            var application = new System.Windows.Application();
+            return application.Run(new MainWindow());
         }
 
         /// <summary>
@@ -127,8 +134,8 @@ namespace TM59Launcher
         {
             using (var host = new frmHost())
                 host.LaunchReport(
-                    reportEnums.LaunchClient.LaunchFromTasManager,
-                    reportEnums.ReportType.reportScref);
+                    reportEnums.LaunchClient.TasManager,
+                    reportEnums.ReportType.DomesticOverheating_2017);
         }
     }
 
