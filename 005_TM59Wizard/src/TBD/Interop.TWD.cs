@@ -10,7 +10,6 @@ namespace TBD
 	/// <summary>
 	///Dokumentation für ProfileTypes
 	/// </summary>
-	[System.Runtime.InteropServices.TypeIdentifierAttribute("7032581b-cc62-41ef-8d6a-a013f577b10e", "TBD.ProfileTypes")]
 	public enum ProfileTypes
 	{
 		
@@ -52,7 +51,6 @@ namespace TBD
 	[System.Runtime.InteropServices.ComImportAttribute()]
 	[System.Runtime.InteropServices.GuidAttribute("91276E92-C14F-4647-B7DD-4B4F5746BF2F")]
 	[System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsDual)]
-	[System.Runtime.InteropServices.TypeIdentifierAttribute()]
 	public interface IProfile
 	{
 		
@@ -116,7 +114,6 @@ namespace TBD
 	/// <summary>
 	///Dokumentation für ConstructionTypes
 	/// </summary>
-	[System.Runtime.InteropServices.TypeIdentifierAttribute("7032581b-cc62-41ef-8d6a-a013f577b10e", "TBD.ConstructionTypes")]
 	public enum ConstructionTypes
 	{
 		
@@ -134,7 +131,6 @@ namespace TBD
 	[System.Runtime.InteropServices.ComImportAttribute()]
 	[System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsDual)]
 	[System.Runtime.InteropServices.GuidAttribute("79ECC724-EB49-4812-8D52-7FF8AA99B54E")]
-	[System.Runtime.InteropServices.TypeIdentifierAttribute()]
 	public interface IWeatherYear
 	{
 		

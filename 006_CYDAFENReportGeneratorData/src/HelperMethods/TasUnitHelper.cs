@@ -13,7 +13,7 @@ namespace CYDAFEN.ReportGenerator.Data.HelperMethods
         #region Private Member Variables
 
         // Instantiate a new tas unit object.
-        private TasConv.TasUnit _tasUnit = (TasConv.TasUnit)Activator.CreateInstance(Marshal.GetTypeFromCLSID(new Guid("89FC77C5-7CBC-4DFA-B17F-B1C7994F65AE")));
+        private TasConv.TasUnit _tasUnit = new TasConv.TasUnit();
 
         #endregion
 

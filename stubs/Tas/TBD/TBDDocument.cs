@@ -1,0 +1,162 @@
+// Stand-in for the simulation host's building-model library (TBD): the document, and its
+// simulate standing in for the host's simulation engine by one plain rule:
+//
+//   For each zone (not external, output on), each hour of each day from firstDay to lastDay:
+//     Tout   = outside dry bulb of that hour (the model's weather year)
+//     gains  = (InternalGain_Sensible + OtherEquipmentGain_Sensible)(hour) x floor area   [W]
+//              from the first internal condition whose day types hold that day's calendar day type
+//     T      = Tout + gains / (G x floor area),   G = 2 W/m2K fixed conductance per floor area
+//     T is held at or above the LowerLimit profile (heating load = shortfall x G x area) and
+//     at or below the UpperLimit profile (cooling load likewise) where the condition has them.
+//   Zone air, mean radiant and resultant temperature are all T; the zone's relative humidity is
+//   the outside one. Building arrays: 1 outside relative humidity, 2 outside dry bulb,
+//   bldHeatLoss = sum over zones of G x area x (T - Tout).
+//
+// Progress goes to the window hwnd as message 1025 (TBD simulation) with WParam 0 at the start,
+// 2 for each preconditioning day, 3 for each simulated day and 5 when done (LParam the day).
+using System;
+using System.Collections.Generic;
+using System.Linq;
+using System.Reflection;
+using System.Runtime.InteropServices;
+using System.Windows.Forms;
+using System.Xml.Linq;
+using Tas;
+
+namespace TBD
+{
+    public class TBDDocument
+    {
+        const float G = 2f;
+        const int TBDSimulationMessage = 1025;
+        const int MsgStart = 0, MsgPrecondition = 2, MsgDay = 3, MsgDone = 5;
+
+        XDocument doc;
+        string path;
+        bool readOnly;
+
+        public Building Building => doc?.Root.Element("building").Wrap(x => new Building(x));
+
+        /// <summary>-1 (true) when opened, 0 when the file is missing or not a model.</summary>
+        public int open(string path) => Load(path, false);
+        public int openReadOnly(string path) => Load(path, true);
+
+        int Load(string file, bool asReadOnly)
+        {
+            doc = XmlStore.Load(file, "tbd");
+            if (doc == null || doc.Root.Element("building") == null) { doc = null; return 0; }
+            path = file; readOnly = asReadOnly;
+            return -1;
+        }
+
+        public bool save()
+        {
+            if (doc == null || readOnly) return false;
+            doc.Save(path);
+            return true;
+        }
+
+        public void close() { doc = null; path = null; }
+
+        /// <summary>Writes the results of days firstDay to lastDay to tsdPath (see the rule above).</summary>
+        public int simulate(int firstDay, int lastDay, int unused3, int unused4, int unused5, int unused6, string tsdPath, int unused8, int hwnd)
+        {
+            var building = Building;
+            var weather = building.GetWeatherYear();
+            var calendar = building.GetCalendar();
+            Post(hwnd, MsgStart, firstDay);
+            for (int d = 0; d < building.GetGeneralDetails().numPreconDays; d++) Post(hwnd, MsgPrecondition, firstDay);
+
+            int hours = (lastDay - firstDay + 1) * 24;
+            var outside = new float[hours]; var humidity = new float[hours]; var heatLoss = new float[hours];
+            for (int d = firstDay; d <= lastDay; d++)
+                for (int h = 0; h < 24; h++)
+                {
+                    outside[(d - firstDay) * 24 + h] = weather.weatherDays(d).dryBulb(h + 1);
+                    humidity[(d - firstDay) * 24 + h] = weather.weatherDays(d).humidity(h + 1);
+                }
+
+            var tsd = new XElement("tsd", new XAttribute("buildingPath", path), new XAttribute("firstDay", firstDay), new XAttribute("lastDay", lastDay));
+            var zones = new List<(zone zone, Dictionary<string, float[]> arrays)>();
+            for (int i = 0; building.GetZone(i) != null; i++)
+            {
+                var z = building.GetZone(i);
+                if (z.external != 0 || z.output == 0) continue;
+                zones.Add((z, new[] { "dryBulbTemp", "MRTTemp", "resultantTemp", "heatingLoad", "coolingLoad", "occupantSensibleGain", "equipmentSensibleGain", "relativeHumidity" }
+                    .ToDictionary(a => a, a => new float[hours])));
+            }
+
+            for (int d = firstDay; d <= lastDay; d++)
+            {
+                var dayType = calendar?.days(d)?.dayType;
+                foreach (var (z, arrays) in zones)
+                {
+                    var ic = InternalConditionOf(z, dayType);
+                    var gain = ic?.GetInternalGain();
+                    float area = z.floorArea;
+                    for (int h = 0; h < 24; h++)
+                    {
+                        int k = (d - firstDay) * 24 + h;
+                        float occupants = (gain?.GetProfile((int)Profiles.InternalGain_Sensible)?.At(h) ?? 0) * area;
+                        float equipment = (gain?.GetProfile((int)Profiles.OtherEquipmentGain_Sensible)?.At(h) ?? 0) * area;
+                        float t = outside[k] + (occupants + equipment) / (G * area);
+                        var lower = gain?.GetProfile((int)Profiles.LowerLimit);
+                        var upper = gain?.GetProfile((int)Profiles.UpperLimit);
+                        if (lower != null && t < lower.At(h)) { arrays["heatingLoad"][k] = (lower.At(h) - t) * G * area; t = lower.At(h); }
+                        if (upper != null && t > upper.At(h)) { arrays["coolingLoad"][k] = (t - upper.At(h)) * G * area; t = upper.At(h); }
+                        arrays["dryBulbTemp"][k] = arrays["MRTTemp"][k] = arrays["resultantTemp"][k] = t;
+                        arrays["occupantSensibleGain"][k] = occupants;
+                        arrays["equipmentSensibleGain"][k] = equipment;
+                        arrays["relativeHumidity"][k] = humidity[k];
+                        heatLoss[k] += G * area * (t - outside[k]);
+                    }
+                }
+                Post(hwnd, MsgDay, d);
+            }
+
+            var buildingResults = new XElement("building",
+                Result("1", humidity), Result("2", outside), Result("bldHeatLoss", heatLoss));
+            tsd.Add(buildingResults);
+            foreach (var (z, arrays) in zones)
+                tsd.Add(new XElement("zone", new XAttribute("name", z.name), new XAttribute("GUID", z.GUID), new XAttribute("number", z.number),
+                    new XAttribute("floorArea", z.floorArea), new XAttribute("volume", z.volume),
+                    arrays.Select(a => Result(a.Key, a.Value))));
+            new XDocument(tsd).Save(tsdPath);
+            Post(hwnd, MsgDone, lastDay);
+            return -1;
+        }
+
+        static XElement Result(string array, float[] values) =>
+            new XElement("result", new XAttribute("array", array), new XAttribute("values", XmlStore.Format(XmlStore.Shortest(values))));
+
+        static InternalCondition InternalConditionOf(zone z, dayType dayType)
+        {
+            for (int i = 0; z.GetIC(i) != null; i++)
+            {
+                var ic = z.GetIC(i);
+                if (dayType == null) return ic;
+                for (int j = 0; ic.GetDayType(j) != null; j++)
+                    if (ic.GetDayType(j) == dayType) return ic;
+            }
+            return null;
+        }
+
+        /// <summary>Posts a message to the window through WinForms' own message queue (Mono's, or Windows').</summary>
+        static void Post(int hwnd, int wParam, int lParam)
+        {
+            if (hwnd == 0) return;
+            var forms = typeof(Control).Assembly;
+            var xplat = forms.GetType("System.Windows.Forms.XplatUI");
+            if (xplat == null) { PostMessage((IntPtr)hwnd, TBDSimulationMessage, (IntPtr)wParam, (IntPtr)lParam); return; }
+            var msg = forms.GetType("System.Windows.Forms.Msg");
+            xplat.GetMethod("PostMessage", BindingFlags.Static | BindingFlags.NonPublic | BindingFlags.Public, null,
+                    new[] { typeof(IntPtr), msg, typeof(IntPtr), typeof(IntPtr) }, null)
+                .Invoke(null, new object[] { (IntPtr)hwnd, Enum.ToObject(msg, TBDSimulationMessage), (IntPtr)wParam, (IntPtr)lParam });
+        }
+
+        [DllImport("user32.dll")]
+        static extern bool PostMessage(IntPtr hWnd, int msg, IntPtr wParam, IntPtr lParam);
+    }
+
+    public class TBDDocumentClass : TBDDocument { }
+}
