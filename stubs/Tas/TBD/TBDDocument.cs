@@ -118,7 +118,7 @@ namespace TBD
                 Result("1", humidity), Result("2", outside), Result("bldHeatLoss", heatLoss));
             tsd.Add(buildingResults);
             foreach (var (z, arrays) in zones)
-                tsd.Add(new XElement("zone", new XAttribute("name", z.name), new XAttribute("GUID", z.GUID), new XAttribute("number", z.number),
+                tsd.Add(new XElement("zone", new XAttribute("name", z.name), new XAttribute("GUID", z.GUID),
                     new XAttribute("floorArea", z.floorArea), new XAttribute("volume", z.volume),
                     arrays.Select(a => Result(a.Key, a.Value))));
             new XDocument(tsd).Save(tsdPath);
