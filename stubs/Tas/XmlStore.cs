@@ -48,8 +48,20 @@ namespace Tas
             index < first ? null : e?.Elements(name).ElementAtOrDefault(index - first);
 
         /// <summary>An hourly array: whitespace-separated numbers, 24 a day.</summary>
-        internal static float[] Hours(this XElement e, string name) =>
-            e.S(name).Split((char[])null, StringSplitOptions.RemoveEmptyEntries).Select(v => float.Parse(v, Inv)).ToArray();
+        internal static float[] Hours(this XElement e, string name) => Numbers(e.S(name));
+
+        internal static float[] Numbers(string text) =>
+            text.Split((char[])null, StringSplitOptions.RemoveEmptyEntries).Select(v => float.Parse(v, Inv)).ToArray();
+
+        /// <summary>A grid of numbers, rows separated by ';', as many columns as the first row (or as given).</summary>
+        internal static double[,] Grid(string text, int columns = -1)
+        {
+            var rows = text.Split(new[] { ';' }, StringSplitOptions.RemoveEmptyEntries).Select(Numbers).ToList();
+            var grid = new double[rows.Count, columns >= 0 ? columns : rows.Count == 0 ? 0 : rows[0].Length];
+            for (int i = 0; i < rows.Count; i++)
+                for (int j = 0; j < rows[i].Length && j < grid.GetLength(1); j++) grid[i, j] = rows[i][j];
+            return grid;
+        }
 
         internal static string Format(IEnumerable<float> values) =>
             string.Join(" ", values.Select(v => Math.Round(v, 2).ToString(Inv)));

@@ -17,9 +17,6 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
-using System.Reflection;
-using System.Runtime.InteropServices;
-using System.Windows.Forms;
 using System.Xml.Linq;
 using Tas;
 
@@ -64,8 +61,8 @@ namespace TBD
             var building = Building;
             var weather = building.GetWeatherYear();
             var calendar = building.GetCalendar();
-            Post(hwnd, MsgStart, firstDay);
-            for (int d = 0; d < building.GetGeneralDetails().numPreconDays; d++) Post(hwnd, MsgPrecondition, firstDay);
+            HostMessages.Post(hwnd, TBDSimulationMessage, MsgStart, firstDay);
+            for (int d = 0; d < building.GetGeneralDetails().numPreconDays; d++) HostMessages.Post(hwnd, TBDSimulationMessage, MsgPrecondition, firstDay);
 
             int hours = (lastDay - firstDay + 1) * 24;
             var outside = new float[hours]; var humidity = new float[hours]; var heatLoss = new float[hours];
@@ -111,7 +108,7 @@ namespace TBD
                         heatLoss[k] += G * area * (t - outside[k]);
                     }
                 }
-                Post(hwnd, MsgDay, d);
+                HostMessages.Post(hwnd, TBDSimulationMessage, MsgDay, d);
             }
 
             var buildingResults = new XElement("building",
@@ -122,7 +119,7 @@ namespace TBD
                     new XAttribute("floorArea", z.floorArea), new XAttribute("volume", z.volume),
                     arrays.Select(a => Result(a.Key, a.Value))));
             new XDocument(tsd).Save(tsdPath);
-            Post(hwnd, MsgDone, lastDay);
+            HostMessages.Post(hwnd, TBDSimulationMessage, MsgDone, lastDay);
             return -1;
         }
 
@@ -140,22 +137,6 @@ namespace TBD
             }
             return null;
         }
-
-        /// <summary>Posts a message to the window through WinForms' own message queue (Mono's, or Windows').</summary>
-        static void Post(int hwnd, int wParam, int lParam)
-        {
-            if (hwnd == 0) return;
-            var forms = typeof(Control).Assembly;
-            var xplat = forms.GetType("System.Windows.Forms.XplatUI");
-            if (xplat == null) { PostMessage((IntPtr)hwnd, TBDSimulationMessage, (IntPtr)wParam, (IntPtr)lParam); return; }
-            var msg = forms.GetType("System.Windows.Forms.Msg");
-            xplat.GetMethod("PostMessage", BindingFlags.Static | BindingFlags.NonPublic | BindingFlags.Public, null,
-                    new[] { typeof(IntPtr), msg, typeof(IntPtr), typeof(IntPtr) }, null)
-                .Invoke(null, new object[] { (IntPtr)hwnd, Enum.ToObject(msg, TBDSimulationMessage), (IntPtr)wParam, (IntPtr)lParam });
-        }
-
-        [DllImport("user32.dll")]
-        static extern bool PostMessage(IntPtr hWnd, int msg, IntPtr wParam, IntPtr lParam);
     }
 
     public class TBDDocumentClass : TBDDocument { }
