@@ -291,7 +291,7 @@ Friend Module WindowGroupReportMod
         Else
             Dim [CType] As objConstructionForWindow.ConstructionType
 
-            If theConstruction.type = TBD.ConstructionTypes.T_B_C_TRANSPARENT Then
+            If theConstruction.type = TBD.ConstructionTypes.tcdTransparentConstruction Then
                 [CType] = objConstructionForWindow.ConstructionType.Transparent
             Else
                 [CType] = objConstructionForWindow.ConstructionType.Opaque

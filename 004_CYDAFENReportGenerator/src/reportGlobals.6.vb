@@ -46,7 +46,7 @@ Partial Public Module reportGlobals
                     If Not Construction Is Nothing Then
                         ' Only surfaces with exterior constructions are reported, and elements
                         ' without a construction are skipped.
-                        If Construction.type = TBD.ConstructionTypes.constrtExterior Then
+                        If Construction.type = TBD.ConstructionTypes.tcdOpaqueConstruction Then
 
                             Dim objDirectShading As New objDirectShading
                             Dim Hours As Array = build.GetShadeProportion(zone.number, zoneSurface.number, hour)

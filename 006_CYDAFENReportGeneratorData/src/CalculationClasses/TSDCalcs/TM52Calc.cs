@@ -169,7 +169,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs
 
                 for(int jj = 1; jj < 25; jj++)
                 {
-                    avgDayDryBulb += weatherDay.get_dryBulb(jj); //1 indexed
+                    avgDayDryBulb += weatherDay.dryBulb(jj); //1 indexed
                 }
 
                 _m_AvgDryBulb[ii] = avgDayDryBulb / 24;
