@@ -20,13 +20,21 @@ namespace Tas
         {
             try
             {
-                var doc = XDocument.Load(path);
+                var doc = XDocument.Load(path, LoadOptions.SetBaseUri);
                 return doc.Root.Name.LocalName == root ? doc : null;
             }
             catch (Exception e) when (e is IOException || e is XmlException || e is UnauthorizedAccessException || e is ArgumentException || e is NotSupportedException)
             {
                 return null;
             }
+        }
+
+        /// <summary>A file path attribute; a relative one is taken from the document's folder.</summary>
+        internal static string PathOf(this XElement e, string name)
+        {
+            var path = e.S(name);
+            if (path == "" || Path.IsPathRooted(path) || string.IsNullOrEmpty(e.Document?.BaseUri)) return path;
+            return Path.Combine(Path.GetDirectoryName(new Uri(e.Document.BaseUri).LocalPath), path);
         }
 
         internal static string S(this XElement e, string name) => (string)e.Attribute(name) ?? "";

@@ -29,7 +29,7 @@ namespace TBD
         internal Building(XElement e) { E = e; }
 
         public string name => E.S("name");
-        public string path3DFile => E.S("path3DFile");
+        public string path3DFile => E.PathOf("path3DFile");
 
         public zone GetZone(int index) => E.Nth("zone", index).Wrap(x => new zone(x, this));
         public zone FindZone(string nameOrGuid) =>

@@ -65,7 +65,7 @@ namespace TSD
     {
         readonly XElement E;
         internal SimulationData(XElement e) { E = e; }
-        public string buildingPath { get => E.S("buildingPath"); set => E.Set("buildingPath", value); }
+        public string buildingPath { get => E.PathOf("buildingPath"); set => E.Set("buildingPath", value); }
         public int firstDay => E.I("firstDay");
         public int lastDay => E.I("lastDay");
         public BuildingData GetBuildingData() => E.Element("building")?.Wrap(x => new BuildingData(x, this)) ?? new BuildingData(new XElement("building"), this);
