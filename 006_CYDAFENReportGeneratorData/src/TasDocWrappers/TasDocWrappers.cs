@@ -45,7 +45,8 @@ namespace CYDAFEN.ReportGenerator.Data.TasDocWrappers
                 // Close the document before releasing the COM reference. Clearing Instance makes a
                 // second Dispose do nothing.
                 Instance.close();
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(Instance);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(Instance))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(Instance);
                 Instance = null;
             }
         }
@@ -83,7 +84,8 @@ namespace CYDAFEN.ReportGenerator.Data.TasDocWrappers
             if (Instance != null)
             {
                 Instance.close();
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(Instance);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(Instance))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(Instance);
                 Instance = null;
             }
         }
