@@ -346,7 +346,7 @@ Public Module TSDDetailedZoneLoadBreakdown
 
 							' Hours are 1-based and the building result array is 0-based, so hour
 							' 13 reads index 12.
-							data.BEData.AddRange(objZoneLoadBreakdown.Create(zCalc, zoneResult, zone.SelectedDay, zone.SelectedHour, bData.GetResultsForDay(zone.SelectedDay, TSDBuildingArray.Current)(zone.SelectedHour - 1)))
+							data.BEData.AddRange(objZoneLoadBreakdown.Create(zCalc, zoneResult, zone.SelectedDay, zone.SelectedHour, bData.GetResultsForDay(zone.SelectedDay, TSDBuildingArray.bldHeatLoss)(zone.SelectedHour - 1)))
 
 						Next
 

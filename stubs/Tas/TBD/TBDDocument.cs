@@ -9,7 +9,7 @@
 //     T is held at or above the LowerLimit profile (heating load = shortfall x G x area) and
 //     at or below the UpperLimit profile (cooling load likewise) where the condition has them.
 //   Zone air, mean radiant and resultant temperature are all T; the zone's relative humidity is
-//   the outside one. Building arrays: 1 outside relative humidity, 2 outside dry bulb,
+//   the outside one; people present = occupant sensible gain / 75 W a person. Building arrays: 1 outside relative humidity, 2 outside dry bulb,
 //   bldHeatLoss = sum over zones of G x area x (T - Tout).
 //
 // Progress goes to the window hwnd as message 1025 (TBD simulation) with WParam 0 at the start,
@@ -24,7 +24,7 @@ namespace TBD
 {
     public class TBDDocument
     {
-        const float G = 2f;
+        const float G = 2f, WattsPerPerson = 75f;
         const int TBDSimulationMessage = 1025;
         const int MsgStart = 0, MsgPrecondition = 2, MsgDay = 3, MsgDone = 5;
 
@@ -79,7 +79,7 @@ namespace TBD
             {
                 var z = building.GetZone(i);
                 if (z.external != 0 || z.output == 0) continue;
-                zones.Add((z, new[] { "dryBulbTemp", "MRTTemp", "resultantTemp", "heatingLoad", "coolingLoad", "occupantSensibleGain", "equipmentSensibleGain", "relativeHumidity" }
+                zones.Add((z, new[] { "dryBulbTemp", "MRTTemp", "resultantTemp", "heatingLoad", "coolingLoad", "occupantSensibleGain", "equipmentSensibleGain", "relativeHumidity", "zonOccPeople" }
                     .ToDictionary(a => a, a => new float[hours])));
             }
 
@@ -103,6 +103,7 @@ namespace TBD
                         if (upper != null && t > upper.At(h)) { arrays["coolingLoad"][k] = (t - upper.At(h)) * G * area; t = upper.At(h); }
                         arrays["dryBulbTemp"][k] = arrays["MRTTemp"][k] = arrays["resultantTemp"][k] = t;
                         arrays["occupantSensibleGain"][k] = occupants;
+                        arrays["zonOccPeople"][k] = occupants / WattsPerPerson;
                         arrays["equipmentSensibleGain"][k] = equipment;
                         arrays["relativeHumidity"][k] = humidity[k];
                         heatLoss[k] += G * area * (t - outside[k]);
