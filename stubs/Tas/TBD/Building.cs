@@ -16,7 +16,8 @@ namespace TBD
         Ventilation, Infiltration, Pollution, UpperLimit, LowerLimit, HumidityUpperLimit, HumidityLowerLimit
     }
 
-    public enum SurfaceType { tbdExposed = 1, tbdLink, surfExternal, surfLinkExternal }
+    /// <summary>The callers test exposed surfaces as 1 and link surfaces as 3; both spellings of each share it.</summary>
+    public enum SurfaceType { tbdExposed = 1, surfExternal = 1, tbdLink = 3, surfLinkExternal = 3 }
 
     public interface IBuilding
     {
@@ -106,9 +107,26 @@ namespace TBD
         public float maxHeatingLoad => E.F("maxHeatingLoad");
         public float maxCoolingLoad => E.F("maxCoolingLoad");
         public InternalCondition GetIC(int index) => E.Nth("internalCondition", index).Wrap(x => new InternalCondition(x, building));
+        public zoneSurface GetSurface(int index) => E.Nth("surface", index).Wrap(x => new zoneSurface(x, building));
     }
 
-    public class zoneSurface { }
+    /// <summary>A surface of a zone; a link surface names the zone (GUID) and surface number it links to.</summary>
+    public class zoneSurface
+    {
+        readonly XElement E; readonly Building building;
+        internal zoneSurface(XElement e, Building b) { E = e; building = b; }
+        public int number => E.I("number");
+        public SurfaceType type => (SurfaceType)Enum.Parse(typeof(SurfaceType), E.S("type"));
+        public float area => E.F("area");
+        public float altitude => E.F("altitude");
+        public float altitudeRange => E.F("altitudeRange");
+        public float inclination => E.F("inclination");
+        public float orientation => E.F("orientation");
+        public zone zone => E.Parent.Wrap(x => new zone(x, building));
+        public buildingElement buildingElement => building.FindBuildingElement(E.S("buildingElement"));
+        public zoneSurface linkSurface =>
+            building.FindZone(E.S("linkZone"))?.E.Elements("surface").FirstOrDefault(x => x.I("number") == E.I("linkSurface")).Wrap(x => new zoneSurface(x, building));
+    }
 
     public class ZoneGroup
     {
@@ -158,6 +176,7 @@ namespace TBD
         internal Construction(XElement e) { E = e; }
         public string name => E.S("name");
         public string GUID => E.S("GUID");
+        public float lightTransmittance => E.F("lightTransmittance");
         public ConstructionTypes type => E.S("type") == "transparent" ? ConstructionTypes.tcdTransparentConstruction : ConstructionTypes.tcdOpaqueConstruction;
         /// <summary>The U-values (W/m2K) of attribute uValue, 1-based.</summary>
         public Array GetUValue() => XmlStore.OneBased(E.Hours("uValue"));
