@@ -58,8 +58,14 @@ namespace TBD
 
         public GeneralDetails GetGeneralDetails() => E.Wrap(x => new GeneralDetails(x));
 
-        /// <summary>The days of the year the shading was calculated for (attribute shadeDays).</summary>
-        public object GetShadeDays() => E.Hours("shadeDays").Select(d => (int)d).ToArray();
+        /// <summary>The days the shading was calculated for (attribute shadeDays): 365 entries from 1, -1 after the last.</summary>
+        public object GetShadeDays()
+        {
+            var days = E.Hours("shadeDays");
+            var a = Array.CreateInstance(typeof(int), new[] { 365 }, new[] { 1 });
+            for (int i = 0; i < 365; i++) a.SetValue(i < days.Length ? (int)days[i] : -1, i + 1);
+            return a;
+        }
 
         /// <summary>The sunlit proportions of a zone surface at an hour (a shade element), or null.</summary>
         public Array GetShadeProportion(int zoneNumber, int surfaceNumber, int hour)
