@@ -1,0 +1,78 @@
+// Stand-in for the simulation host's results library (TSD): the result arrays asked for.
+// Names the callers use for the same quantity share one number; the numbers the callers pass
+// as literals (1 air temperature, 2 mean radiant, 3 resultant, 4 sensible load, 5 heating,
+// 6 cooling, 7 solar, 8 lighting, 14 occupancy, 15 equipment, 21/22 latent removal/addition,
+// 24 pollutant, 27 ventilation) keep those numbers.
+namespace TSD
+{
+    public enum tsdZoneArray
+    {
+        dryBulbTemp = 1, zonAirTemp = 1, tsdZONE_AIR_TEMP = 1, tsdZaConditioningDryBulb = 1, tsdDryBulbTemperature = 1,
+        MRTTemp = 2, MRTemp = 2, zonRadTemp = 2, tsdZaMRT = 2,
+        resultantTemp = 3, DryResultantTemp = 3, OperativeZoneTemp = 3, tsdZONE_OP_TEMP = 3, tsdZaResultantTemp = 3,
+        SensibleLoad = 4, tsdZaSensibleLoad = 4,
+        heatingLoad = 5, ZoneHeatingLoad = 5, tsdHeating = 5, tsdZaHeatingLoad = 5, tsdHEAT_DEM = 5,
+        coolingLoad = 6, tsdCooling = 6, tsdCoolings = 6, tsdZaCoolingLoad = 6, tsdCOOL_DEM = 6,
+        solarGain = 7, tsdSolar = 7, tsdZaSolarGain = 7,
+        lightingGain = 8, tsdLighting = 8, tsdZaLightingLoad = 8, tsdZONELIGHTSSIMGAININWATTS = 8,
+        tsdZaInfVentGain = 9, SensibleLoadOfAirExchange = 9,
+        tsdZaAirMovementGain = 10,
+        tsdZaBuildingHeatTransfer = 11,
+        tsdZaExternalConductionOpaque = 12,
+        tsdZaExternalConductionGlazing = 13,
+        occupantSensibleGain = 14, occupantSensibleAdded = 14, tsdOccupancy = 14, tsdZaOccupancySensibleGain = 14,
+        tsdZoneArrayOccupSensGain = 14, tsdZONEPEOPLESIMGAININWATTS = 14, OccApparantSensibleRate = 14,
+        equipmentSensibleGain = 15, tsdEquipment = 15, tsdZaEquipmentSensibleGain = 15, tsdZoneArrayEquipSensGain = 15,
+        EquipApparantSensibleRate = 15,
+        tsdZaOccupancyLatentGain = 16, tsdZoneArrayOccupLatGain = 16,
+        tsdZaEquipmentLatentGain = 17, tsdZoneArrayEquipLatGain = 17,
+        tsdZaLatentLoad = 18,
+        tsdZaConditioningHumRat = 19,
+        relativeHumidity = 20, zonRH = 20, tsdZaConditioningRh = 20, tsdRHUM = 20,
+        latentRemovalLoad = 21, tsdDehumidifying = 21, tsdZaLatentRemovalLoad = 21,
+        latentAdditionLoad = 22, tsdHumidifying = 22, tsdZaLatentAddLoad = 22,
+        tsdZaConditioningPv = 23,
+        pollutant = 24, tsdZaPollutantTotal = 24,
+        tsdZaRelativePressure = 25, tsdPRESS = 25,
+        InfiltrationRate = 26, tsdZaPressureInf = 26, tsdAIR_FLOW_INFILT = 26,
+        VentilationRate = 27, tsdZaPressureVent = 27, tsdAIR_FLOW_VENT_SYS = 27,
+        tsdZaFlowIn = 28,
+        tsdZaFlowOut = 29,
+        tsdZaFlowInExt = 30, IZAMRate = 30,
+        tsdZaFlowOutExt = 31,
+        zonOccPeople = 32,
+        AOZ_NaturallyVentilatedBedroomTempOver26 = 33,
+        ConvectiveHeatFlux = 34,
+        DiffusiveHeatFlux = 35,
+        IntFlux = 36,
+        IZAMFlux = 37,
+        TransmittedLightFlux = 38,
+        TransmittedSolarFlux = 39,
+        tsdAIR_FLOW = 42,
+        tsdAIR_FLOW_RECIRC_SYS = 43,
+        tsdAIR_TEMP_TO_VENT_SUPPLY_DIFF = 44,
+        tsdAIRFLOWTOSAMEAIRPATH = 45,
+        tsdAUX_COOL_DEM = 46,
+        tsdAUX_HEAT_DEM = 47,
+        tsdAUX_LOAD_GAIN_RESPONSE = 48,
+        tsdCONV_GAIN_RESPONSE = 49,
+        tsdFRESH_AIR_REQ_VENT_SYS = 50,
+        tsdGAIN_RESPONSE = 51,
+        tsdHIR = 52,
+        tsdLOAD_GAIN_RESPONSE = 53,
+        tsdPRESSGRADIENT = 54,
+        tsdSURVIVING_MOTES = 55,
+        tsdZONE_ACOUST_LVL_RECEIVER = 56,
+        tsdZONE_ACOUST_LVL_SOURCE = 57,
+        tsdZONE_ACOUST_LVL_TOTAL = 58,
+        tsdZONE_AUX_SENS = 59,
+        tsdZONE_CONV = 60,
+        tsdZONE_CONV_LOAD = 61,
+        tsdZONE_EXT_GAINS = 62,
+    }
+
+    public enum tsdSurfaceArray { ConvectiveHeatFlux = 1, IntFlux = 2 }
+
+    /// <summary>Building arrays; 1 (outside relative humidity) and 2 (outside dry bulb) are passed as numbers.</summary>
+    public enum tsdBuildingArray { bldHeatLoss = 3 }
+}
