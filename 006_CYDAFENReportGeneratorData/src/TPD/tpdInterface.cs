@@ -3,7 +3,6 @@ namespace TPD
     /// <summary>
     /// What type of external conditions are used in a simulation.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdExternalConditionsSource")]
     public enum tpdExternalConditionsSource {
         /// <summary>
         /// TSD weather data is used (default).
@@ -19,7 +18,6 @@ namespace TPD
     /// <summary>
     /// Fan control types
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdFanControlType")]
     public enum tpdFanControlType {
         /// <summary>
         /// &lt;i&gt;Constant flow and fixed fan speed&lt;/i&gt;.
@@ -36,7 +34,6 @@ namespace TPD
     /// <summary>
     /// Fan Coil Control Method.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdFancoilControlMethod")]
     public enum tpdFancoilControlMethod {
         /// <summary>
         /// &lt;i&gt;Constant fan speed constant air flow&lt;/i&gt;.
@@ -60,7 +57,6 @@ namespace TPD
     /// <summary>
     /// Flow Rate sources.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdFlowRateType")]
     public enum tpdFlowRateType {
         /// <summary>Not a valid flow rate.</summary>
         tpdFlowRateNone,
@@ -87,7 +83,6 @@ namespace TPD
     /// <summary>
     /// Free cooling enhancements to built-up fans.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdFreeCoolingType")]
     public enum tpdFreeCoolingType {
         /// <summary>
         /// Not active.
@@ -110,7 +105,6 @@ namespace TPD
     /// <summary>
     /// Type of data item to graph.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdGraphType")]
     public enum tpdGraphType {
         /// <summary>Graph demand and consumption.</summary>
         tpdGraphTypeDemandConsumption = 1,
@@ -138,7 +132,6 @@ namespace TPD
     /// <summary>
     /// Type of heat pump heating system.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdHeatPumpType")]
     public enum tpdHeatPumpType {
         /// <summary>
         /// A single-split heat pump.
@@ -165,7 +158,6 @@ namespace TPD
     /// <summary>
     /// Load distribution methods.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdLoadDistribution")]
     public enum tpdLoadDistribution {
         /// <summary>
         /// None-Simple.
@@ -196,7 +188,6 @@ namespace TPD
     /// <summary>
     /// Manufacturer indicator for icon display.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdManufacturerIcon")]
     public enum tpdManufacturerIcon {
         /// <summary>
         /// tpdManuNone is set to -1 so that it sits below every real manufacturer value; zero is
@@ -216,7 +207,6 @@ namespace TPD
     /// <summary>
     /// Optimiser Schedule Mode.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdOptimiserScheduleMode")]
     public enum tpdOptimiserScheduleMode {
         /// <summary>
         /// Economiser available.
@@ -242,7 +232,6 @@ namespace TPD
     /// <summary>
     /// Type of curve used for modifier.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdProfileDataCurveType")]
     public enum tpdProfileDataCurveType {
         /// <summary>No-curve used</summary>
         tpdProfileDataCurveLinear,
@@ -264,7 +253,6 @@ namespace TPD
     /// <summary>
     /// How the profile data is modified against other system values.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdProfileDataModifierMultiplier")]
     public enum tpdProfileDataModifierMultiplier {
         /// <summary>Data is multiplied by the modified.</summary>
         tpdProfileDataModifierMultiply,
@@ -278,7 +266,6 @@ namespace TPD
     /// <summary>
     /// Type of profile data driving modifier.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdProfileDataModifierType")]
     public enum tpdProfileDataModifierType {
         /// <summary>Data is driven to a user specified once only value.</summary>
         tpdProfileDataModifierYearly,
@@ -296,7 +283,6 @@ namespace TPD
     /// <summary>
     /// Type of internal and external data to be modifier by table (controlled) profile.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdProfileDataVariableType")]
     public enum tpdProfileDataVariableType {
         /// <summary>External dry bulb temperature, in °C.</summary>
         tpdProfileDataVariableODB,
@@ -400,7 +386,6 @@ namespace TPD
     /// <summary>
     /// Periods of Time for Results.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdResultsPeriod")]
     public enum tpdResultsPeriod {
         /// <summary>
         /// The period members are numbered implicitly from 0 in order of increasing length: hourly
@@ -423,7 +408,6 @@ namespace TPD
     /// another zone, or,  on many other things. Functions are built-in, or can
     /// be Lua scripts.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdScheduleFunctionType")]
     public enum tpdScheduleFunctionType {
         /// <summary>A non-functional schedule that is still a schedule.</summary>
         tpdScheduleFunctionNone,
@@ -436,7 +420,6 @@ namespace TPD
     /// Type of schedule (the duration is from the parent).
     /// We do not have a daily schedule... as this would be part of a bigger one.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdScheduleType")]
     public enum tpdScheduleType {
         /// <summary>Schedule is Off.</summary>
         tpdScheduleNone,
@@ -452,7 +435,6 @@ namespace TPD
     /// create a composite sensor which is capable of triggering calculation
     /// when different conditions are satisfied.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdSensorPresetType")]
     public enum tpdSensorPresetType {
         /// <summary>Lower limit of a variable.</summary>
         tpdLowerLimit = 1,
@@ -464,7 +446,6 @@ namespace TPD
     /// <summary>
     /// Type of sensor present.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdSensorType")]
     public enum tpdSensorType {
         /// <summary>Sensor reads temperature.</summary>
         tpdTempSensor = 1,
@@ -501,7 +482,6 @@ namespace TPD
     /// another condition. Typically this is used to allow an internal condition
     /// to track the temperature of the external air to extend free-cooling periods.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdSetpointMethod")]
     public enum tpdSetpointMethod {
         /// <summary>No setpoint changes.</summary>
         tpdSetpointNone,
@@ -516,7 +496,6 @@ namespace TPD
     /// Data intervals calculated in the simulation.
     /// Fields are set in tpsSIMData_t struct is the file to OR to indicate what is output
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdSimulationData")]
     public enum tpdSimulationData {
         /// <summary>No Simulartion.</summary>
         tpdSimulationDataNone = 0,
@@ -540,7 +519,6 @@ namespace TPD
     /// <summary>
     /// Determines how a secondary air flow rate will be used in the sizing process.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdSizeFlowMethod")]
     public enum tpdSizeFlowMethod {
         /// <summary>A flow rate defined by value and units of m3/s per square metre.</summary>
         tpdSizeFlowPerMeterSquared,
@@ -570,7 +548,6 @@ namespace TPD
     /// <summary>
     /// Sizing methods.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdSizeMethod")]
     public enum tpdSizeMethod {
         /// <summary>No sizing calculation is performed.</summary>
         tpdSizeMethodNormal,
@@ -592,7 +569,6 @@ namespace TPD
     /// <summary>
     /// Determines which beginning quantity is used to size a ZType.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdSizedVariable")]
     public enum tpdSizedVariable {
         /// <summary>No variable is sized.</summary>
         tpdSizedVariableNone,
@@ -606,7 +582,6 @@ namespace TPD
     /// <summary>
     /// Surface classification types.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdSurfaceMarkSpec")]
     public enum tpdSurfaceMarkSpec {
         /// <summary>
         /// These members are spaced as single bit values, 0, 2 and 4, so they can be tested with a
@@ -624,7 +599,6 @@ namespace TPD
     /// <summary>
     /// Flags defining how many elements of the u_special array are used.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdSystemZoneFlags")]
     public enum tpdSystemZoneFlags {
         /// <summary>Displacement ventilation flag.</summary>
         tpdSystemZoneFlagDisplacementVent = 1 << 0,
@@ -636,7 +610,6 @@ namespace TPD
     /// <summary>
     /// Simulation data intervals calculated in the simulation
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdTimeOfUseType")]
     public enum tpdTimeOfUseType {
         /// <summary>Direct value.</summary>
         tpdTimeOfUseValue = 1,
@@ -650,7 +623,6 @@ namespace TPD
     /// <summary>
     /// Allocation of the component to the zone, or system.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdZoneComponentPosition")]
     public enum tpdZoneComponentPosition {
         /// <summary>Not part of the zone, or a system.</summary>
         tpdZoneComponentInZone,
