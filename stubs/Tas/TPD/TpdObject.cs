@@ -201,6 +201,7 @@ namespace TPD
         {
             result = null;
             var n = binder.Name;
+            if (n == "GetFuelSourceCount" && args.Length == 0) { result = Raw("FuelSource") == null ? 0 : 1; return true; }
             if (n.StartsWith("Get", StringComparison.OrdinalIgnoreCase) && n.EndsWith("Count", StringComparison.Ordinal) && args.Length == 0)
             {
                 var t = TypeOf(n.Substring(3, n.Length - 8));
@@ -210,12 +211,14 @@ namespace TPD
             if (n.StartsWith("Get", StringComparison.OrdinalIgnoreCase))
             {
                 var x = n.Substring(3);
+                // a component's fuel is a reference to one of the energy centre's fuel sources
+                if (x == "FuelSource" && args.Length == 1) { result = Member("FuelSource"); return true; }
                 if (args.Length == 0 && (x == "FullName" || x == "DynamicName")) { result = FullName(); return true; }
                 if (args.Length == 0)
                 {
                     result = Member(x) ?? (TypeOf(x) is Type u ? W(El.Ancestors().FirstOrDefault(e => TypeOf(e.Name.LocalName) is Type k && u.IsAssignableFrom(k))) : null);
                     if (result == null && Raw(x) is string s) result = new Value(s);
-                    return result != null || TypeOf(x) != null;
+                    return true;
                 }
                 if (args.Length == 2 && (x == "InputPipe" || x == "OutputPipe")) { result = Joined<Pipe>(x == "InputPipe", args[0]).Skip(Convert.ToInt32(args[1]) - 1).FirstOrDefault(); return true; }
                 if (args.Length == 2 && (x == "InputDuct" || x == "OutputDuct")) { result = Joined<Duct>(x == "InputDuct", args[0]).Skip(Convert.ToInt32(args[1]) - 1).FirstOrDefault(); return true; }
@@ -224,6 +227,7 @@ namespace TPD
                 if (args.Length == 1 && TypeOf(x) is Type t) { result = Nth(t, args[0]); return true; }
                 if (args.Length == 1) { result = At(x, args[0]); return true; }
             }
+            if (n == "SetFuelSource" && args.Length == 2) { Put("FuelSource", args[1]); return true; }
             if (n.StartsWith("Set", StringComparison.Ordinal) && args.Length == 1) { Put(n.Substring(3), args[0]); return true; }
             if (n.StartsWith("Set", StringComparison.Ordinal) && args.Length == 2) { SetAt(n.Substring(3), args[0], args[1]); return true; }
             if (n.StartsWith("Remove", StringComparison.Ordinal) && args.Length == 0) { Put(n.Substring(6), null); return true; }

@@ -28,7 +28,7 @@ namespace TPD
         public object IsWaterSource { get => Any("IsWaterSource"); set => Put("IsWaterSource", value); }
         public object LossesInSizing { get => Any("LossesInSizing"); set => Put("LossesInSizing", value); }
         public ProfileData MinOutTempSource { get => Obj<ProfileData>("MinOutTempSource"); }
-        public object Name { get => Any("Name"); }
+        public string Name { get => Get<string>("Name"); }
     }
 
     public class AdditionalDataStore : TpdObject
@@ -48,7 +48,7 @@ namespace TPD
         public string GetFullName() => FullName();
         public string GUID { get => GUIDValue; set => Put("GUID", value); }
         public object HeatingCapacity { get => Any("HeatingCapacity"); }
-        public object Name { get => Any("Name"); }
+        public string Name { get => Get<string>("Name"); }
         public double StandbyPower { get => Get<double>("StandbyPower"); }
     }
 
@@ -62,7 +62,7 @@ namespace TPD
         public ProfileData Efficiency { get => Obj<ProfileData>("Efficiency"); }
         public string GetFullName() => FullName();
         public string GUID { get => GUIDValue; set => Put("GUID", value); }
-        public object Name { get => Any("Name"); }
+        public string Name { get => Get<string>("Name"); }
     }
 
     public class SystemComponent : TpdObject
@@ -103,7 +103,7 @@ namespace TPD
         public string GUID { get => GUIDValue; set => Put("GUID", value); }
         public int IsDirectAbsChiller { get => Get<int>("IsDirectAbsChiller"); set => Put("IsDirectAbsChiller", value); }
         public int LossesInSizing { get => Get<int>("LossesInSizing"); set => Put("LossesInSizing", value); }
-        public object Name { get => Any("Name"); }
+        public string Name { get => Get<string>("Name"); }
     }
 
     public class CHP : PlantComponent
@@ -116,7 +116,7 @@ namespace TPD
         public string GetFullName() => FullName();
         public string GUID { get => GUIDValue; set => Put("GUID", value); }
         public ProfileData HeatPowerRatio { get => Obj<ProfileData>("HeatPowerRatio"); }
-        public object Name { get => Any("Name"); }
+        public string Name { get => Get<string>("Name"); }
     }
 
     public class ComponentGroup : SystemComponent
@@ -256,7 +256,7 @@ namespace TPD
         public ProfileData MaxAirFlowRate { get => Obj<ProfileData>("MaxAirFlowRate"); }
         public double MinAirFlowRate { get => Get<double>("MinAirFlowRate"); }
         public double MinApproach { get => Get<double>("MinApproach"); }
-        public object Name { get => Any("Name"); }
+        public string Name { get => Get<string>("Name"); }
         public object VariableFans { get => Any("VariableFans"); }
         public double WaterDriftLoss { get => Get<double>("WaterDriftLoss"); }
         public object WaterFlowSizingType { get => Any("WaterFlowSizingType"); }
@@ -349,7 +349,7 @@ namespace TPD
         public double MinAirFlowRate { get => Get<double>("MinAirFlowRate"); }
         public double MinSetPDeltaTCooling { get => Get<double>("MinSetPDeltaTCooling"); }
         public double MinSetPDeltaTHeating { get => Get<double>("MinSetPDeltaTHeating"); }
-        public object Name { get => Any("Name"); }
+        public string Name { get => Get<string>("Name"); }
         public ProfileData PreCoolEffectiveness { get => Obj<ProfileData>("PreCoolEffectiveness"); }
         public SizedVariable PreCoolWaterFlowCap { get => Obj<SizedVariable>("PreCoolWaterFlowCap"); }
         public object VariableFans { get => Any("VariableFans"); }
@@ -629,7 +629,7 @@ namespace TPD
         public string GUID { get => GUIDValue; set => Put("GUID", value); }
         public object HeatingCapacity { get => Any("HeatingCapacity"); }
         public ProfileData MotorEfficiency { get => Obj<ProfileData>("MotorEfficiency"); }
-        public object Name { get => Any("Name"); }
+        public string Name { get => Get<string>("Name"); }
         public double StandbyPower { get => Get<double>("StandbyPower"); }
     }
 
@@ -674,7 +674,7 @@ namespace TPD
         public int IsWaterSource { get => Get<int>("IsWaterSource"); set => Put("IsWaterSource", value); }
         public int LossesInSizing { get => Get<int>("LossesInSizing"); set => Put("LossesInSizing", value); }
         public ProfileData MotorEfficiency { get => Obj<ProfileData>("MotorEfficiency"); }
-        public object Name { get => Any("Name"); }
+        public string Name { get => Get<string>("Name"); }
     }
 
     public class ProfileData : TpdObject
@@ -706,7 +706,7 @@ namespace TPD
         public double GetBoilerPercentage(object a0) => At("BoilerPercentage", a0);
         public string GetFullName() => FullName();
         public string GUID { get => GUIDValue; set => Put("GUID", value); }
-        public object Name { get => Any("Name"); }
+        public string Name { get => Get<string>("Name"); }
         public tpdBoilerSequence Sequence { get => Get<tpdBoilerSequence>("Sequence"); }
     }
 
@@ -721,7 +721,7 @@ namespace TPD
         public double GetChillerPercentage(object a0) => At("ChillerPercentage", a0);
         public string GetFullName() => FullName();
         public string GUID { get => GUIDValue; set => Put("GUID", value); }
-        public object Name { get => Any("Name"); }
+        public string Name { get => Get<string>("Name"); }
         public tpdBoilerSequence Sequence { get => Get<tpdBoilerSequence>("Sequence"); }
     }
 
@@ -1050,7 +1050,7 @@ namespace TPD
         public string GetFullName() => FullName();
         public Pipe GetOutputPipe(int a0, int a1) => (Pipe)Joined<Pipe>(false, a0).Skip(a1 - 1).FirstOrDefault();
         public string GUID { get => GUIDValue; set => Put("GUID", value); }
-        public object Name { get => Any("Name"); }
+        public string Name { get => Get<string>("Name"); }
         public ProfileData OverallEfficiency { get => Obj<ProfileData>("OverallEfficiency"); }
         public object Pressure { get => Any("Pressure"); }
     }
@@ -1275,7 +1275,7 @@ namespace TPD
         public ZoneComponent GetZoneComponent(object a0) => (ZoneComponent)Nth(typeof(ZoneComponent), a0);
         public int GetZoneComponentCount() => Count(typeof(ZoneComponent));
         public string GUID { get => GUIDValue; set => Put("GUID", value); }
-        public object Name { get => Any("Name"); }
+        public string Name { get => Get<string>("Name"); }
     }
 
     public class Tank : PlantComponent
@@ -1352,7 +1352,7 @@ namespace TPD
         public int IsDirectAbsChiller { get => Get<int>("IsDirectAbsChiller"); set => Put("IsDirectAbsChiller", value); }
         public int LossesInSizing { get => Get<int>("LossesInSizing"); set => Put("LossesInSizing", value); }
         public ProfileData MotorEfficiency { get => Obj<ProfileData>("MotorEfficiency"); }
-        public object Name { get => Any("Name"); }
+        public string Name { get => Get<string>("Name"); }
     }
 
     public class WaterToWaterHeatPump : PlantComponent

@@ -54,8 +54,7 @@ namespace CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc
         {
             if( _doc == null )
             {
-                // Guid here is the tpdCalc engine COM interface
-                _doc = ( TPD.TPDDoc )Activator.CreateInstance( Type.GetTypeFromCLSID( new Guid( "49C41EA2-E21E-4709-8D5B-502808B2237E" ) ) );
+                _doc = new TPD.TPDDoc( );
             }
             // The engine returns a COM boolean, which is converted here instead of being compared
             // to true directly.
@@ -66,8 +65,7 @@ namespace CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc
         {
             if( _doc == null )
             {
-                // Guid here is the tpdCalc engine COM interface
-                _doc = ( TPD.TPDDoc )Activator.CreateInstance( Type.GetTypeFromCLSID( new Guid( "49C41EA2-E21E-4709-8D5B-502808B2237E" ) ) );
+                _doc = new TPD.TPDDoc( );
             }
             return ( COMHelpers.ConvertVT_BOOLToBool( _doc.OpenReadOnly( path ) ) );
         }
@@ -76,8 +74,7 @@ namespace CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc
         {
             if( _doc == null )
             {
-                // Guid here is the tpdCalc engine COM interface
-                _doc = ( TPD.TPDDoc )Activator.CreateInstance( Type.GetTypeFromCLSID( new Guid( "49C41EA2-E21E-4709-8D5B-502808B2237E" ) ) );
+                _doc = new TPD.TPDDoc( );
             }
             return ( COMHelpers.ConvertVT_BOOLToBool( _doc.Create( path ) ) );
         }
