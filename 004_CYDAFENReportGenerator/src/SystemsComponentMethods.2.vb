@@ -82,12 +82,12 @@ Partial Class SystemsComponentMethods
             ' The calc-method row takes the chosen method as its value. For the efficiency method
             ' that value and the following row, labelled efficiency, are written together, which
             ' is why i moves on by 2.
-            If HeX.ExchCalcType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcMethodEfficiency Then
+            If HeX.ExchCalcType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcEfficiency Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
                 _obj.ComponentPropertySet(i + 1) = RM.GetString("System_Efficiency")
                 modifierCheck(HeX.Efficiency, _obj, i + 1, TasConv.UnitType.tasUnitless)
                 i = i + 2
-            ElseIf HeX.ExchCalcType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcMethodNTUs Then
+            ElseIf HeX.ExchCalcType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcNTU Then
                 ' No increment follows the NTU helper. The bypass row below is therefore written
                 ' at whatever i holds once the call returns.
                 GetExchangerNTUProperties(HeX, _obj, i)
@@ -246,7 +246,7 @@ Partial Class SystemsComponentMethods
 
             ' The control setpoint method writes an On row followed by the setpoint row. Any other
             ' method writes only the Off row.
-            If tank.SetpointMethod = TPD.tpdSetpointMethod.tpdSetpointMethodControl Then
+            If tank.SetpointMethod = TPD.tpdSetpointMethod.tpdSetpointOn Then
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_On")
                 i = i + 1
@@ -575,12 +575,12 @@ Partial Class SystemsComponentMethods
             If WSc.FreeCoolingType <> TPD.tpdFreeCoolingType.tpdFreeCoolingNone Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_CalcMethod")
 
-                If WSc.ExchCalcType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcMethodEfficiency Then
+                If WSc.ExchCalcType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcEfficiency Then
                     _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
                     _obj.ComponentPropertySet(i + 1) = RM.GetString("System_ExchangerEfficiency")
                     modifierCheck(WSc.ExchangerEfficiency, _obj, i + 1, TasConv.UnitType.tasUnitless)
                     i = i + 2
-                ElseIf WSc.ExchCalcType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcMethodNTUs Then
+                ElseIf WSc.ExchCalcType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcNTU Then
                     GetExchangerNTUProperties(WSc, _obj, i)
                 End If
             End If
@@ -1163,7 +1163,7 @@ Partial Class SystemsComponentMethods
 
             ' Absolute fan sizing writes the maximum and minimum air flow rows in turn. The other
             ' sizings keep the maximum row for later and add ratio rows.
-            If ct.FanSizingType = TPD.tpdSizedVariable.tpdSizedVariableAbsoluteValue Then
+            If ct.FanSizingType = TPD.tpdSizedVariable.tpdSizedVariableValue Then
                 modifierCheck(ct.MaxAirFlowRate, _obj, i, TasConv.UnitType.tasFlowRate)
                 i = i + 1
 
@@ -1213,7 +1213,7 @@ Partial Class SystemsComponentMethods
             ' key.Length characters long, or Substring throws ArgumentOutOfRangeException.
             If _obj.ComponentPropertyRead(HeatTransSurfAreaProperty).Substring(0, key.Length) = key Then 'its a sizing
                 _obj.ComponentPropertySet(i) = RM.GetString("System_DesignWaterFlowRate")
-                If ct.WaterFlowSizingType = TPD.tpdSizedVariable.tpdSizedVariableAbsoluteValue Then
+                If ct.WaterFlowSizingType = TPD.tpdSizedVariable.tpdSizedVariableValue Then
                     setDoubleValue(ct.DesignWaterFlowRate, _obj, i, TasConv.UnitType.tasVolumetricFlowRate)
                     i = i + 1
                 ElseIf ct.WaterFlowSizingType = TPD.tpdSizedVariable.tpdSizedVariableextractoractiveheatingload Or ct.WaterFlowSizingType = TPD.tpdSizedVariable.tpdSizedVariableRatio Then
@@ -1225,7 +1225,7 @@ Partial Class SystemsComponentMethods
                 Dim des As String = ""
                 ' An absolute wetbulb source shows the plain value. The other sources show a
                 ' described value, and only the final case adds the limiting wetbulb row.
-                If ct.DesignExternalWetbulbSource = TPD.tpdSizedVariable.tpdSizedVariableAbsoluteValue Then
+                If ct.DesignExternalWetbulbSource = TPD.tpdSizedVariable.tpdSizedVariableValue Then
                     setDoubleValue(ct.DesignExternalWetbulb, _obj, i, TasConv.UnitType.tasTemperature)
                     i = i + 1
                 ElseIf ct.DesignExternalWetbulbSource = TPD.tpdSizedVariable.tpdSizedVariableextractoractiveheatingload Then
@@ -1591,12 +1591,12 @@ Partial Class SystemsComponentMethods
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_CalcMethod")
 
-            If dc.DryCoolerExchType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcMethodEfficiency Then
+            If dc.DryCoolerExchType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcEfficiency Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
                 _obj.ComponentPropertySet(i + 1) = RM.GetString("System_ExchangerEfficiency")
                 modifierCheck(dc.Efficiency, _obj, i + 1, TasConv.UnitType.tasUnitless)
                 i = i + 2
-            ElseIf dc.DryCoolerExchType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcMethodNTUs Then
+            ElseIf dc.DryCoolerExchType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcNTU Then
                 GetExchangerNTUProperties(dc, _obj, i)
             End If
 
@@ -1605,7 +1605,7 @@ Partial Class SystemsComponentMethods
             ' An absolute maximum flow with modifiers shows the using-modifier text. Without
             ' modifiers the value is converted to display units and rounded to 2 decimals: for
             ' example, 1.23456 becomes 1.23 followed by the unit string.
-            If dc.MaxFlowRate.Type = TPD.tpdSizedVariable.tpdSizedVariableAbsoluteValue Then
+            If dc.MaxFlowRate.Type = TPD.tpdSizedVariable.tpdSizedVariableValue Then
                 If dc.MaxFlowRate.GetModifierCount > 0 Then
                     _obj.ComponentPropertySet(i) = RM.GetString("System_UsingModifier")
                 Else
@@ -1634,7 +1634,7 @@ Partial Class SystemsComponentMethods
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_DesignWaterFlowRate")
-                If dc.WaterFlowSizingType = TPD.tpdSizedVariable.tpdSizedVariableAbsoluteValue Then
+                If dc.WaterFlowSizingType = TPD.tpdSizedVariable.tpdSizedVariableValue Then
                     setDoubleValue(dc.DesignWaterFlowRate, _obj, i, TasConv.UnitType.tasVolumetricFlowRate)
                     i = i + 1
                 ElseIf dc.WaterFlowSizingType = TPD.tpdSizedVariable.tpdSizedVariableextractoractiveheatingload Or dc.WaterFlowSizingType = TPD.tpdSizedVariable.tpdSizedVariableRatio Then
@@ -1644,7 +1644,7 @@ Partial Class SystemsComponentMethods
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_DesignDrybulbTemperature")
                 Dim des As String = ""
-                If dc.DesignExternalDBSource = TPD.tpdSizedVariable.tpdSizedVariableAbsoluteValue Then
+                If dc.DesignExternalDBSource = TPD.tpdSizedVariable.tpdSizedVariableValue Then
                     setDoubleValue(dc.DesignExternalDB, _obj, i, TasConv.UnitType.tasTemperature)
                     i = i + 1
                 ElseIf dc.DesignExternalDBSource = TPD.tpdSizedVariable.tpdSizedVariableextractoractiveheatingload Then
@@ -2107,7 +2107,7 @@ Partial Class SystemsComponentMethods
             ' uniform shows the normal text.
             If dhw.LoadDistribution = TPD.tpdLoadDistribution.tpdLoadDistributionDaily Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_Daily")
-            ElseIf dhw.LoadDistribution = TPD.tpdLoadDistribution.tpdLoadDistributionUniform Then
+            ElseIf dhw.LoadDistribution = TPD.tpdLoadDistribution.tpdLoadDistributionEven Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_Even")
             Else
                 _obj.ComponentPropertySet(i) = RM.GetString("System_Normal")

@@ -277,8 +277,8 @@ Partial Friend Class SystemsComponentMethods
         Try
             ' This is late-bound on Object, so the component must expose getResultsData at run
             ' time. The value is read from element 1 of the returned array.
-            Dim dataFromTPD As Array = genericSystemsComponent.getResultsData(TPD.tpdResultsPeriod.rpAnnual,
-                                                                               TPD.tpdCombinerType.ctSum, seriesIndex, 1, 1)
+            Dim dataFromTPD As Array = genericSystemsComponent.getResultsData(TPD.tpdResultsPeriod.tpdResultsPeriodAnnual,
+                                                                               TPD.tpdCombinerType.tpdCombinerTypeSum, seriesIndex, 1, 1)
             If turnIntoKWH Then
                 ' The value is divided by 1000 before conversion, so 3,500,000 becomes 3500 before
                 ' it is rounded to 2 places.

@@ -67,9 +67,9 @@ Partial Class SystemsComponentMethods
         ' A zone position not listed leaves the value unset, and i still advances past this row.
         If genericComponent.ZonePosition = TPD.tpdZoneComponentPosition.tpdZoneComponentInZone Then
             _obj.ComponentPropertySet(i) = RM.GetString("System_InZone")
-        ElseIf genericComponent.ZonePosition = TPD.tpdZoneComponentPosition.tpdZoneComponentParallelFanInduction Then
+        ElseIf genericComponent.ZonePosition = TPD.tpdZoneComponentPosition.tpdZoneComponentParallelTerminalUnit Then
             _obj.ComponentPropertySet(i) = RM.GetString("System_ParFanTerminalUnit")
-        ElseIf genericComponent.ZonePosition = TPD.tpdZoneComponentPosition.tpdZoneComponentSeriesInduction Then
+        ElseIf genericComponent.ZonePosition = TPD.tpdZoneComponentPosition.tpdZoneComponentTerminalUnit Then
             _obj.ComponentPropertySet(i) = RM.GetString("System_TerminalUnit")
         End If
 
@@ -80,9 +80,9 @@ Partial Class SystemsComponentMethods
         ' unset, but the row is still used.
         If genericComponent.ControlMethod = 0 Then
             _obj.ComponentPropertySet(i) = RM.GetString("System_CAV")
-        ElseIf genericComponent.ControlMethod = TPD.tpdFancoilControlMethod.tpdFancoilOnOff Then
+        ElseIf genericComponent.ControlMethod = TPD.tpdFancoilControlMethod.tpdFancoilControlOnOff Then
             _obj.ComponentPropertySet(i) = RM.GetString("System_OnOff")
-        ElseIf genericComponent.ControlMethod = TPD.tpdFancoilControlMethod.tpdFancoilVAV Then
+        ElseIf genericComponent.ControlMethod = TPD.tpdFancoilControlMethod.tpdFancoilControlVAV Then
             _obj.ComponentPropertySet(i) = RM.GetString("System_VAV")
         End If
         i += 1
@@ -105,7 +105,7 @@ Partial Class SystemsComponentMethods
 
         ' Only VAV control has a minimum flow row, so the rows after it sit one lower for VAV
         ' units.
-        If genericComponent.ControlMethod = TPD.tpdFancoilControlMethod.tpdFancoilVAV Then
+        If genericComponent.ControlMethod = TPD.tpdFancoilControlMethod.tpdFancoilControlVAV Then
             _obj(i) = RM.GetString("System_MinimumFlowRate")
             getFlowRate(genericComponent.MinimumFlowRate, _obj, i, TasConv.UnitType.tuLiterSec)
             i += 1
@@ -177,9 +177,9 @@ Partial Class SystemsComponentMethods
             ' leave the value unset.
             Case TPD.tpdExchangerType.tpdFinnedCrossFlow, TPD.tpdExchangerType.tpdOpenCrossFlow
                 _obj.ComponentPropertySet(i) = RM.GetString("System_CrossFlow")
-            Case TPD.tpdExchangerType.tpdCounterFlow
+            Case TPD.tpdExchangerType.tpdExchangerCounterFlow
                 _obj.ComponentPropertySet(i) = RM.GetString("System_CounterFlow")
-            Case TPD.tpdExchangerType.tpdParallelFlow
+            Case TPD.tpdExchangerType.tpdExchangerParallelFlow
                 _obj.ComponentPropertySet(i) = RM.GetString("System_ParallelFlow")
         End Select
         i += 1
@@ -285,15 +285,15 @@ Partial Class SystemsComponentMethods
     Private Shared Sub getRefrigeHeatPumpType(ByVal genericComponent As Object, ByRef _obj As objTPDComponentData, ByRef i As Integer)
         _obj(i) = RM.GetString("System_Type")
         Select Case genericComponent.Type
-            Case TPD.tpdHeatPumpType.tpdSingleSplit
+            Case TPD.tpdHeatPumpType.tpdHeatPumpSingleSplit
                 _obj.ComponentPropertySet(i) = RM.GetString("System_SingleSplit")
                 i += 1
-            Case TPD.tpdHeatPumpType.tpdMultiSplit
+            Case TPD.tpdHeatPumpType.tpdHeatPumpMultiSplit
                 _obj.ComponentPropertySet(i) = RM.GetString("System_MultiSplit")
                 i += 1
             ' Only the multi-inverter type reports the heat and cool mode demand factors in
             ' addition to the per-port consumption.
-            Case TPD.tpdHeatPumpType.tpdMultiInverter
+            Case TPD.tpdHeatPumpType.tpdHeatPumpVRF
                 _obj.ComponentPropertySet(i) = RM.GetString("System_VRF")
                 i += 1
                 _obj(i) = RM.GetString("System_ExchangeDemandFactorHeat")
@@ -304,12 +304,12 @@ Partial Class SystemsComponentMethods
                 i += 1
                 getHPConsumptionPerPort(genericComponent, _obj, i)
                 i += 2
-            Case TPD.tpdHeatPumpType.tpdMultiInverterBCBox
+            Case TPD.tpdHeatPumpType.tpdHeatPumpVRFBC
                 _obj.ComponentPropertySet(i) = RM.GetString("System_VRFWithBCBox")
                 i += 1
                 getHPConsumptionPerPort(genericComponent, _obj, i)
                 i += 2
-            Case TPD.tpdHeatPumpType.tpdHybridMultiInverterBCBox
+            Case TPD.tpdHeatPumpType.tpdHeatPumpHVRFBC
                 _obj.ComponentPropertySet(i) = RM.GetString("System_HVRFWithBCBox")
                 i += 1
                 getHPConsumptionPerPort(genericComponent, _obj, i)

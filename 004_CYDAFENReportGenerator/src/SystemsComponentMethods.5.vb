@@ -95,10 +95,10 @@ Partial Friend Class SystemsComponentMethods
 	''' </summary>
 	Private Shared Sub reportSizedVariablesWithModifiersHeatPump(sizedVariable As TPD.SizedVariable, ByRef _obj As objTPDComponentData, i As Integer, ByRef tuType As UnitType, ByRef isSized As Boolean)
 		Select Case DirectCast(sizedVariable, TPD.ISizedVariable).Type
-			Case TPD.tpdSizedVariable.tpdSVSimpleValue
+			Case TPD.tpdSizedVariable.tpdSizedVariableValue
 				modifierCheckHP(sizedVariable, _obj, i, tuType)
 				isSized = False
-			Case TPD.tpdSizedVariable.tpdSVAbsoluteSize, TPD.tpdSizedVariable.tpdSVUnSpecified
+			Case TPD.tpdSizedVariable.tpdSizedVariableSize, TPD.tpdSizedVariable.tpdSizedVariableSizeDone
 				modifierCheckHP(sizedVariable, _obj, i, tuType)
 				isSized = True
 		End Select
@@ -193,11 +193,11 @@ Partial Friend Class SystemsComponentMethods
 
 		_obj(i) = RM.GetString("System_Sequence")
 		Select Case seq
-			Case TPD.tpdBoilerSequence.tpdSeqParallel
+			Case TPD.tpdBoilerSequence.tpdBoilerSequenceParallel
 				_obj.ComponentPropertySet(i) = RM.GetString("System_Parallel")
-			Case TPD.tpdBoilerSequence.tpdSeqSerial
+			Case TPD.tpdBoilerSequence.tpdBoilerSequenceSerial
 				_obj.ComponentPropertySet(i) = RM.GetString("System_Serial")
-			Case TPD.tpdBoilerSequence.tpdSeqStaged
+			Case TPD.tpdBoilerSequence.tpdBoilerSequenceStaging
 				_obj.ComponentPropertySet(i) = RM.GetString("System_Staged")
 		End Select
 

@@ -165,9 +165,9 @@ Partial Class SystemsComponentMethods
       If lngArcCount > 0 Or lngArcCount2 > 0 Then
 
         _obj(lngcol) = reportGlobals.RM.GetString("System_ControlMethod")
-        If component.ControlMethod = TPD.tpdCoolingControlMethod.tpd_CoolingControlPartLoad Then
+        If component.ControlMethod = TPD.tpdCoolingControlMethod.tpdCoolingControlNormal Then
           _obj.ComponentPropertySet(lngcol) = reportGlobals.RM.GetString("System_PartloadOnly")
-        ElseIf component.ControlMethod = TPD.tpdCoolingControlMethod.tpd_CoolingControlOnOff Then
+        ElseIf component.ControlMethod = TPD.tpdCoolingControlMethod.tpdCoolingControlOnOff Then
           _obj.ComponentPropertySet(lngcol) = reportGlobals.RM.GetString("System_OnOff")
         End If
 
@@ -323,11 +323,11 @@ Partial Class SystemsComponentMethods
         _obj(lngcol) = reportGlobals.RM.GetString("System_ModeWhenOff")
         ' If ScheduleMode matches none of the three modes, the label is written with no value, but
         ' the row is still counted.
-        If component.ScheduleMode = TPD.tpdOptimiserScheduleMode.OFF_Full_Recirculation Then
+        If component.ScheduleMode = TPD.tpdOptimiserScheduleMode.tpdOptimiserScheduleRecirc Then
           _obj.ComponentPropertySet(lngcol) = reportGlobals.RM.GetString("System_NoMinimumFreshAir")
-        ElseIf component.ScheduleMode = TPD.tpdOptimiserScheduleMode.OFF_Full_FreshAir Then
+        ElseIf component.ScheduleMode = TPD.tpdOptimiserScheduleMode.tpdOptimiserScheduleThrough Then
           _obj.ComponentPropertySet(lngcol) = reportGlobals.RM.GetString("System_RecircOnly")
-        ElseIf component.ScheduleMode = TPD.tpdOptimiserScheduleMode.OFF_No_FreshAir Then
+        ElseIf component.ScheduleMode = TPD.tpdOptimiserScheduleMode.tpdOptimiserScheduleNoMinimum Then
           _obj.ComponentPropertySet(lngcol) = reportGlobals.RM.GetString("System_FreshAirOnly")
         End If
         lngcol += 1
@@ -524,7 +524,7 @@ Partial Class SystemsComponentMethods
       lngcol += 1
 
       _obj(lngcol) = reportGlobals.RM.GetString("System_SensibleEffMethod")
-      If com.ExchCalcType = TPD.tpdExchangerCalcMethod.ExchCalcEfficiency Then
+      If com.ExchCalcType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcEfficiency Then
 
         _obj.ComponentPropertySet(lngcol) = reportGlobals.RM.GetString("System_Efficiency")
 
@@ -534,7 +534,7 @@ Partial Class SystemsComponentMethods
         modifierCheck(com.SensibleEfficiency, _obj, lngcol + 1)
         lngcol += 2
 
-      ElseIf com.ExchCalcType = TPD.tpdExchangerCalcMethod.ExchCalcNTU_Effectiveness Then
+      ElseIf com.ExchCalcType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcNTU Then
         getExchangerNTUProperties(com, _obj, lngcol)
 
       ElseIf com.ExchCalcType = TPD.tpdExchangerCalcMethod.ExchCalcNTU_Rating Then
@@ -576,7 +576,7 @@ Partial Class SystemsComponentMethods
       ' VB's Or evaluates both operands, so GetControlArcCount is always called. The setpoint goes
       ' through the controller check when the method is duty or a minimum-rate arc exists;
       ' otherwise it shows the off text.
-      If com.SetpointMethod = TPD.tpdSetpointMethod.SETPOINT_Duty Or com.GetControlArcCount(TPD.tpdFlowCtrlMode.FlowCtrlDesign_Minimum_Rate) > 0 Then
+      If com.SetpointMethod = TPD.tpdSetpointMethod.tpdSetpointOn Or com.GetControlArcCount(TPD.tpdFlowCtrlMode.FlowCtrlDesign_Minimum_Rate) > 0 Then
         checkForSetpointAndController(com, _obj, lngcol, TPD.tpdSystemController.tpd_fixed + 1, TasConv.UnitType.tcdtemperature)
       Else
         _obj.ComponentPropertySet(lngcol) = reportGlobals.RM.GetString("System_Off")
@@ -653,7 +653,7 @@ Partial Class SystemsComponentMethods
       _obj(lngcol) = reportGlobals.RM.GetString("System_HESetpoint")
       ' The heat exchanger setpoint is reported only for the fixed method; every other method
       ' shows the off text.
-      If com.HESetpointMethod = TPD.tpdSetpointMethod.SETPOINT_Fixed Then
+      If com.HESetpointMethod = TPD.tpdSetpointMethod.tpdSetpointOn Then
         modifierCheck(com.HESetpoint, _obj, lngcol, TasConv.UnitType.tcdtemperature)
       Else
         _obj.ComponentPropertySet(lngcol) = reportGlobals.RM.GetString("System_Off")
@@ -778,7 +778,7 @@ Partial Class SystemsComponentMethods
 
       _obj(lngcol) = reportGlobals.RM.GetString("System_ZonePosition")
       ' Only the neutral position is reported as passive; every other position shows as active.
-      If component.ZonePosition = TPD.tpdZoneComponentPosition.tpd_ZoneComponentNeutral Then
+      If component.ZonePosition = TPD.tpdZoneComponentPosition.tpdZoneComponentInZone Then
         _obj.ComponentPropertySet(lngcol) = reportGlobals.RM.GetString("System_Passive")
       Else
         _obj.ComponentPropertySet(lngcol) = reportGlobals.RM.GetString("System_Active")

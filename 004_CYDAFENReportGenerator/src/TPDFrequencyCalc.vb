@@ -139,7 +139,7 @@ Public Class TPDFrequencyCalc
     End Sub
     Private Sub CountResult(hour As Integer, component As Data.ResultExtraction.TPDCalc.Components.IComponent)
         ' The hour is 1-based and the annual result array is 0-based.
-        Dim val = component.GetResultsData(Me.options.ResultType, tpdResultsPeriod.tpdAnnual, tpdCombinerType.tpdSum)(hour - 1)
+        Dim val = component.GetResultsData(Me.options.ResultType, tpdResultsPeriod.tpdResultsPeriodHourly, tpdCombinerType.tpdCombinerTypeSum)(hour - 1)
         ' With no grouping each component has its own one-item list. Otherwise all components
         ' share one list, so the first containing list is the match.
         Dim k = (From v In resultsField Where v.Key.Contains(component)).First

@@ -189,7 +189,7 @@ Public Module TPDPeakLoads
 
         'peak cooling sensible
         If component.AvailableResults.Contains(Data.Enums.SystemsResultType.Cooling_Sensible) Then
-            Dim coolingSensible As Double() = component.GetResultsData(Data.Enums.SystemsResultType.Cooling_Sensible, CType(0, TPD.tpdResultsPeriod), TPD.tpdCombinerType.tpdMaximum)
+            Dim coolingSensible As Double() = component.GetResultsData(Data.Enums.SystemsResultType.Cooling_Sensible, CType(0, TPD.tpdResultsPeriod), TPD.tpdCombinerType.tpdCombinerTypeMax)
             If coolingSensible IsNot Nothing Then
                 resultLoad.Add(New PeakLoad(HeatingOrCooling.Cooling, PeakLoadType.Sensible, coolingSensible))
             Else
@@ -198,7 +198,7 @@ Public Module TPDPeakLoads
         End If
 
         If component.AvailableResults.Contains(Data.Enums.SystemsResultType.Cooling_Latent) Then
-            Dim coolingLatent As Double() = component.GetResultsData(Data.Enums.SystemsResultType.Cooling_Latent, CType(0, TPD.tpdResultsPeriod), TPD.tpdCombinerType.tpdMaximum)
+            Dim coolingLatent As Double() = component.GetResultsData(Data.Enums.SystemsResultType.Cooling_Latent, CType(0, TPD.tpdResultsPeriod), TPD.tpdCombinerType.tpdCombinerTypeMax)
             If coolingLatent IsNot Nothing Then
                 resultLoad.Add(New PeakLoad(HeatingOrCooling.Cooling, PeakLoadType.Latent, coolingLatent))
             Else
@@ -207,7 +207,7 @@ Public Module TPDPeakLoads
         End If
 
         If component.AvailableResults.Contains(Data.Enums.SystemsResultType.Heating) Then
-            Dim heatingResults As Double() = component.GetResultsData(Data.Enums.SystemsResultType.Heating, CType(0, TPD.tpdResultsPeriod), TPD.tpdCombinerType.tpdMaximum)
+            Dim heatingResults As Double() = component.GetResultsData(Data.Enums.SystemsResultType.Heating, CType(0, TPD.tpdResultsPeriod), TPD.tpdCombinerType.tpdCombinerTypeMax)
             If heatingResults IsNot Nothing Then
                 ' Heating is always tagged Sensible, so no latent heating load is produced here.
                 resultLoad.Add(New PeakLoad(HeatingOrCooling.Heating, PeakLoadType.Sensible, heatingResults))

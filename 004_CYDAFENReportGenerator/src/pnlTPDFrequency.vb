@@ -192,7 +192,7 @@ Public Class pnlTPDFrequency
 
             Dim values() As Double
             If TypeOf node.Component Is SystemComponent Then
-                values = DirectCast(node.Component, SystemComponent).GetResultsData(result, TPD.tpdResultsPeriod.tpd8760, TPD.tpdCombinerType.tpdCombinerSum)
+                values = DirectCast(node.Component, SystemComponent).GetResultsData(result, TPD.tpdResultsPeriod.tpdResultsPeriodHourly, TPD.tpdCombinerType.tpdCombinerTypeSum)
                 If values IsNot Nothing Then
                     For i As Integer = 0 To values.Length - 1
                         If values(i) < min Then min = values(i)
@@ -200,7 +200,7 @@ Public Class pnlTPDFrequency
                     Next
                 End If
             ElseIf TypeOf node.Component Is PlantComponent Then
-                values = DirectCast(node.Component, PlantComponent).GetResultsData(result, TPD.tpdResultsPeriod.tpd8760, TPD.tpdCombinerType.tpdCombinerSum)
+                values = DirectCast(node.Component, PlantComponent).GetResultsData(result, TPD.tpdResultsPeriod.tpdResultsPeriodHourly, TPD.tpdCombinerType.tpdCombinerTypeSum)
                 For i As Integer = 0 To values.Length - 1
                     If values(i) < min Then min = values(i)
                     If values(i) > max Then max = values(i)
@@ -315,7 +315,7 @@ Public Class pnlTPDFrequency
                                                                            Where(Function(x As ComponentNode) x.Selected)
 
             For Each res In node.Component.AvailableResults()
-                Dim _Test = node.Component.GetResultsData(res, TPD.tpdResultsPeriod.tpd8760, TPD.tpdCombinerType.tpdCombinerSum)
+                Dim _Test = node.Component.GetResultsData(res, TPD.tpdResultsPeriod.tpdResultsPeriodHourly, TPD.tpdCombinerType.tpdCombinerTypeSum)
                 If _Test IsNot Nothing Then
 
                     If resultsAvailable.Contains(res) = False Then
@@ -344,12 +344,12 @@ Public Class pnlTPDFrequency
                                     ' is then left empty.
                                     For Each node As ComponentNode In ComponentModel.GetAllNodes().Where(Function(x) TypeOf x Is ComponentNode)
                                         If node.Selected AndAlso TypeOf node.Component IsNot ComponentGroup Then
-                                            If Not node.Component.AvailableResults.Contains(res) OrElse node.Component.GetResultsData(res, TPD.tpdResultsPeriod.tpd8760, TPD.tpdCombinerType.tpdCombinerSum) Is Nothing Then
+                                            If Not node.Component.AvailableResults.Contains(res) OrElse node.Component.GetResultsData(res, TPD.tpdResultsPeriod.tpdResultsPeriodHourly, TPD.tpdCombinerType.tpdCombinerTypeSum) Is Nothing Then
                                                 listOfResultsLoadedThisTime.Remove(res)
                                                 gotData = True
                                                 Exit For
                                             Else
-                                                If CType(node.Component, IComponent).GetResultsData(res, TPD.tpdResultsPeriod.tpd8760, TPD.tpdCombinerType.tpdCombinerSum) Is Nothing Then
+                                                If CType(node.Component, IComponent).GetResultsData(res, TPD.tpdResultsPeriod.tpdResultsPeriodHourly, TPD.tpdCombinerType.tpdCombinerTypeSum) Is Nothing Then
                                                     Dim t As New Exception("oh no")
                                                     Throw t
                                                 End If

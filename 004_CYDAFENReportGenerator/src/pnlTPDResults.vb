@@ -24,15 +24,15 @@ Public Class pnlTPDResults
         Public Property Time As String
             Get
                 Select Case TPDTime
-                    Case TPD.tpdResultsPeriod.tpdPeriodYearly
+                    Case TPD.tpdResultsPeriod.tpdResultsPeriodAnnual
                         Return reportGlobals.RM.GetString("pnlTPDResults_Annual")
-                    Case TPD.tpdResultsPeriod.tpdPeriodMonthly
+                    Case TPD.tpdResultsPeriod.tpdResultsPeriodMonthly
                         Return reportGlobals.RM.GetString("pnlTPDResults_Monthly")
-                    Case TPD.tpdResultsPeriod.tpdPeriodWeekly
+                    Case TPD.tpdResultsPeriod.tpdResultsPeriodWeekly
                         Return reportGlobals.RM.GetString("pnlTPDResults_Weekly")
-                    Case TPD.tpdResultsPeriod.tpdPeriodDaily
+                    Case TPD.tpdResultsPeriod.tpdResultsPeriodDaily
                         Return reportGlobals.RM.GetString("pnlTPDResults_Daily")
-                    Case TPD.tpdResultsPeriod.tpdPeriodHourly
+                    Case TPD.tpdResultsPeriod.tpdResultsPeriodHourly
                         Return reportGlobals.RM.GetString("pnlTPDResults_Hourly")
                     Case Else
                         Return reportGlobals.RM.GetString("pnlTPDResults_Error")
@@ -43,15 +43,15 @@ Public Class pnlTPDResults
                 ' leaves the previous period in place.
                 Select Case value
                     Case reportGlobals.RM.GetString("pnlTPDResults_Annual")
-                        TPDTime = TPD.tpdResultsPeriod.tpdPeriodYearly
+                        TPDTime = TPD.tpdResultsPeriod.tpdResultsPeriodAnnual
                     Case reportGlobals.RM.GetString("pnlTPDResults_Monthly")
-                        TPDTime = TPD.tpdResultsPeriod.tpdPeriodMonthly
+                        TPDTime = TPD.tpdResultsPeriod.tpdResultsPeriodMonthly
                     Case reportGlobals.RM.GetString("pnlTPDResults_Weekly")
-                        TPDTime = TPD.tpdResultsPeriod.tpdPeriodWeekly
+                        TPDTime = TPD.tpdResultsPeriod.tpdResultsPeriodWeekly
                     Case reportGlobals.RM.GetString("pnlTPDResults_Daily")
-                        TPDTime = TPD.tpdResultsPeriod.tpdPeriodDaily
+                        TPDTime = TPD.tpdResultsPeriod.tpdResultsPeriodDaily
                     Case reportGlobals.RM.GetString("pnlTPDResults_Hourly")
-                        TPDTime = TPD.tpdResultsPeriod.tpdPeriodHourly
+                        TPDTime = TPD.tpdResultsPeriod.tpdResultsPeriodHourly
                 End Select
             End Set
         End Property

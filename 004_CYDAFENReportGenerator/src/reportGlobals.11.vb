@@ -101,23 +101,23 @@ Partial Public Module reportGlobals
                             'Design Flow
                             Select Case fanComp.DesignFlowType
                                 ' Flow types not listed in this Select add no design-flow rows.
-                                Case TPD.tpdFlowRateType.TO_CUSTOM
+                                Case TPD.tpdFlowRateType.tpdFlowRateNone
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, fanComp, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_None")))
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, fanComp, RM.GetString("SystemReport_Capacity"), fanComp.Capacity.ToString))
 
                                 ' A user value adds four rows. Three of them share the
                                 ' design-flow-source caption: the value source, all-zones fresh
                                 ' air and all-zones flow rate.
-                                Case TPD.tpdFlowRateType.TO_USER
+                                Case TPD.tpdFlowRateType.tpdFlowRateValue
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, fanComp, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_Value")))
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, fanComp, RM.GetString("SystemReport_DesignFlowRate"), fanComp.DesignFlowRate.ToString))
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, fanComp, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_AllZonesFreshAir")))
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, fanComp, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_AllZonesFlowRate")))
 
-                                Case TPD.tpdFlowRateType.TO_ZONE_NEAR_AREA_FRESH_AIR
+                                Case TPD.tpdFlowRateType.tpdFlowRateNearestZoneFreshAir
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, fanComp, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_NearestZoneFreshAir")))
 
-                                Case TPD.tpdFlowRateType.TO_ZONE_NEAR_AREA_FLOW_RATE
+                                Case TPD.tpdFlowRateType.tpdFlowRateNearestZoneFlowRate
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, fanComp, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_NearestZoneFlowRate")))
                             End Select
 
@@ -126,19 +126,19 @@ Partial Public Module reportGlobals
                                 ' Minimum-flow rows reuse the design-flow captions. They are added
                                 ' after the design-flow rows and can only be told apart by their
                                 ' position.
-                                Case TPD.tpdFlowRateType.TO_CUSTOM
+                                Case TPD.tpdFlowRateType.tpdFlowRateNone
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, fanComp, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_None")))
 
-                                Case TPD.tpdFlowRateType.TO_USER
+                                Case TPD.tpdFlowRateType.tpdFlowRateValue
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, fanComp, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_Value")))
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, fanComp, RM.GetString("SystemReport_DesignFlowRate"), fanComp.MinimumFlowRate.ToString))
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, fanComp, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_AllZonesFreshAir")))
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, fanComp, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_AllZonesFlowRate")))
 
-                                Case TPD.tpdFlowRateType.TO_ZONE_NEAR_AREA_FRESH_AIR
+                                Case TPD.tpdFlowRateType.tpdFlowRateNearestZoneFreshAir
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, fanComp, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_NearestZoneFreshAir")))
 
-                                Case TPD.tpdFlowRateType.TO_ZONE_NEAR_AREA_FLOW_RATE
+                                Case TPD.tpdFlowRateType.tpdFlowRateNearestZoneFlowRate
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, fanComp, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_NearestZoneFlowRate")))
                             End Select
 
@@ -187,17 +187,17 @@ Partial Public Module reportGlobals
                             Select Case heat.DutyType
                                 ' Only these duty types add a duty row. Any other DutyType leaves
                                 ' the duty out.
-                                Case tpdSizedVariable.NOT_USED
+                                Case tpdSizedVariable.tpdSizedVariableNone
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, heat, RM.GetString("SystemReport_Duty"), RM.GetString("SystemReport_NotUsed")))
 
 
-                                Case tpdSizedVariable.ENTERED
+                                Case tpdSizedVariable.tpdSizedVariableValue
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, heat, RM.GetString("SystemReport_Duty"), heat.Duty.ToString))
 
                                 ' Both sized types add the same rows: a "sized" marker, the duty
                                 ' fraction, and one row per design condition.
-                                Case tpdSizedVariable.SIZED_PLANT,
-                                     tpdSizedVariable.SIZED_SYSTEM_OR_REHEAT
+                                Case tpdSizedVariable.tpdSizedVariableSize,
+                                     tpdSizedVariable.tpdSizedVariableSizeDone
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, heat, RM.GetString("SystemReport_Duty"), RM.GetString("SystemReport_Sized")))
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, heat, RM.GetString("SystemReport_SizeFraction"), heat.DutyFraction.ToString))
                                     'Output Design Conditions
@@ -242,15 +242,15 @@ Partial Public Module reportGlobals
                             AddDataSourceItem(1, New objTPDSystem(sys, imgPath, cool, RM.GetString("SystemReport_BypassFactor"), cool.BypassFactor.ToString))
 
                             Select Case cool.DutyType
-                                Case tpdSizedVariable.NOT_USED
+                                Case tpdSizedVariable.tpdSizedVariableNone
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, cool, RM.GetString("SystemReport_Duty"), RM.GetString("SystemReport_NotUsed")))
 
 
-                                Case tpdSizedVariable.ENTERED
+                                Case tpdSizedVariable.tpdSizedVariableValue
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, cool, RM.GetString("SystemReport_Duty"), cool.Duty.ToString))
 
-                                Case tpdSizedVariable.SIZED_PLANT,
-                                     tpdSizedVariable.SIZED_SYSTEM_OR_REHEAT
+                                Case tpdSizedVariable.tpdSizedVariableSize,
+                                     tpdSizedVariable.tpdSizedVariableSizeDone
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, cool, RM.GetString("SystemReport_Duty"), RM.GetString("SystemReport_Sized")))
                                     ' This caption uses the SystemReport_SizedFraction key, while
                                     ' the heating coil uses SystemReport_SizeFraction.
@@ -284,17 +284,17 @@ Partial Public Module reportGlobals
 
 
                             Select Case sprayhum.WaterFlowCapacityType
-                                Case tpdSizedVariable.NOT_USED
+                                Case tpdSizedVariable.tpdSizedVariableNone
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, sprayhum, RM.GetString("SystemReport_WaterFlowCapacity"), RM.GetString("SystemReport_NotUsed")))
 
 
-                                Case tpdSizedVariable.ENTERED
+                                Case tpdSizedVariable.tpdSizedVariableValue
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, sprayhum, RM.GetString("SystemReport_WaterFlowCapacity"), sprayhum.WaterFlowCapacity.ToString))
 
                                 ' Sized water flow adds the marker and the design conditions but
                                 ' no fraction row.
-                                Case tpdSizedVariable.SIZED_PLANT,
-                                     tpdSizedVariable.SIZED_SYSTEM_OR_REHEAT
+                                Case tpdSizedVariable.tpdSizedVariableSize,
+                                     tpdSizedVariable.tpdSizedVariableSizeDone
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, sprayhum, RM.GetString("SystemReport_WaterFlowCapacity"), RM.GetString("SystemReport_Sized")))
 
                                     'Output Design Conditions
@@ -328,14 +328,14 @@ Partial Public Module reportGlobals
                             AddDataSourceItem(1, New objTPDSystem(sys, imgPath, steam, RM.GetString("SystemReport_RHSetpoint"), steam.Setpoint.ToString))
 
                             Select Case steam.WaterFlowCapacityType
-                                Case tpdSizedVariable.NOT_USED
+                                Case tpdSizedVariable.tpdSizedVariableNone
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, steam, RM.GetString("SystemReport_Duty"), RM.GetString("SystemReport_NotUsed")))
 
-                                Case tpdSizedVariable.ENTERED
+                                Case tpdSizedVariable.tpdSizedVariableValue
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, steam, RM.GetString("SystemReport_Duty"), steam.Duty.ToString))
 
-                                Case tpdSizedVariable.SIZED_PLANT,
-                                     tpdSizedVariable.SIZED_SYSTEM_OR_REHEAT
+                                Case tpdSizedVariable.tpdSizedVariableSize,
+                                     tpdSizedVariable.tpdSizedVariableSizeDone
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, steam, RM.GetString("SystemReport_Duty"), RM.GetString("SystemReport_Sized")))
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, steam, RM.GetString("SystemReport_SizedFraction"), CStr(steam.DutyFraction)))
 
@@ -366,20 +366,20 @@ Partial Public Module reportGlobals
 
                             'Fan Design Flow - Damper (combined with fan for isFan)
                             Select Case damperComp.DesignFlowType
-                                Case TPD.tpdFlowRateType.TO_CUSTOM
+                                Case TPD.tpdFlowRateType.tpdFlowRateNone
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, damperComp, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_None")))
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, damperComp, RM.GetString("SystemReport_Capacity"), damperComp.Capacity.ToString))
 
-                                Case TPD.tpdFlowRateType.TO_USER
+                                Case TPD.tpdFlowRateType.tpdFlowRateValue
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, damperComp, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_Value")))
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, damperComp, RM.GetString("SystemReport_DesignFlowRate"), damperComp.DesignFlowRate.ToString))
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, damperComp, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_AllZonesFreshAir")))
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, damperComp, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_AllZonesFlowRate")))
 
-                                Case TPD.tpdFlowRateType.TO_ZONE_NEAR_AREA_FRESH_AIR
+                                Case TPD.tpdFlowRateType.tpdFlowRateNearestZoneFreshAir
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, damperComp, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_NearestZoneFreshAir")))
 
-                                Case TPD.tpdFlowRateType.TO_ZONE_NEAR_AREA_FLOW_RATE
+                                Case TPD.tpdFlowRateType.tpdFlowRateNearestZoneFlowRate
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, damperComp, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_NearestZoneFlowRate")))
                             End Select
                             gotComp = True
@@ -402,39 +402,39 @@ Partial Public Module reportGlobals
                             AddDataSourceItem(1, New objTPDSystem(sys, imgPath, opt, RM.GetString("SystemReport_Schedule"), schedule))
 
                             Select Case opt.DesignFlowType
-                                Case TPD.tpdFlowRateType.TO_CUSTOM
+                                Case TPD.tpdFlowRateType.tpdFlowRateNone
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, opt, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_None")))
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, opt, RM.GetString("SystemReport_Capacity"), opt.Capacity.ToString))
 
-                                Case TPD.tpdFlowRateType.TO_USER
+                                Case TPD.tpdFlowRateType.tpdFlowRateValue
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, opt, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_Value")))
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, opt, RM.GetString("SystemReport_DesignFlowRate"), opt.DesignFlowRate.ToString))
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, opt, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_AllZonesFreshAir")))
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, opt, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_AllZonesFlowRate")))
 
-                                Case TPD.tpdFlowRateType.TO_ZONE_NEAR_AREA_FRESH_AIR
+                                Case TPD.tpdFlowRateType.tpdFlowRateNearestZoneFreshAir
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, opt, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_NearestZoneFreshAir")))
 
-                                Case TPD.tpdFlowRateType.TO_ZONE_NEAR_AREA_FLOW_RATE
+                                Case TPD.tpdFlowRateType.tpdFlowRateNearestZoneFlowRate
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, opt, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_NearestZoneFlowRate")))
                             End Select
 
                             ' Minimum-flow rows again reuse the design-flow captions and follow
                             ' the design-flow rows.
                             Select Case opt.MinimumFlowType
-                                Case TPD.tpdFlowRateType.TO_CUSTOM
+                                Case TPD.tpdFlowRateType.tpdFlowRateNone
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, opt, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_None")))
 
-                                Case TPD.tpdFlowRateType.TO_USER
+                                Case TPD.tpdFlowRateType.tpdFlowRateValue
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, opt, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_Value")))
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, opt, RM.GetString("SystemReport_DesignFlowRate"), opt.MinimumFlowRate.ToString))
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, opt, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_AllZonesFreshAir")))
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, opt, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_AllZonesFlowRate")))
 
-                                Case TPD.tpdFlowRateType.TO_ZONE_NEAR_AREA_FRESH_AIR
+                                Case TPD.tpdFlowRateType.tpdFlowRateNearestZoneFreshAir
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, opt, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_NearestZoneFreshAir")))
 
-                                Case TPD.tpdFlowRateType.TO_ZONE_NEAR_AREA_FLOW_RATE
+                                Case TPD.tpdFlowRateType.tpdFlowRateNearestZoneFlowRate
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, opt, RM.GetString("SystemReport_DesignFlowSource"), RM.GetString("SystemReport_NearestZoneFlowRate")))
 
                             End Select

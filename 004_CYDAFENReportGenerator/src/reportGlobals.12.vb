@@ -67,7 +67,7 @@ Partial Public Module reportGlobals
             ' Calculated values are labelled as duty, and specified or sized values as sized duty.
             ' Unknown values add no row. Every duty and capacity block below follows this mapping.
             Select Case pcBO.Duty.Type
-               Case TPD.tpdSizedVariable.tpdSizedVariableCalculated
+               Case TPD.tpdSizedVariable.tpdSizedVariableValue
                   ' Arguments are, in order: report heading, plant room name, component name,
                   ' value label, display value, unit string and the component GUID. The display
                   ' value and unit string are read when the row is created.
@@ -78,7 +78,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcBO.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableSpecified, TPD.tpdSizedVariable.tpdSizedVariableSized
+               Case TPD.tpdSizedVariable.tpdSizedVariableSize, TPD.tpdSizedVariable.tpdSizedVariableSizeDone
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantHeating"), _
                                                                                   plant.Name, _
                                                                                   pcBO.Name, _
@@ -86,7 +86,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcBO.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableUnknown
+               Case TPD.tpdSizedVariable.tpdSizedVariableNone
                   'Do nothing
             End Select
          Catch ExceptionObject As Exception
@@ -101,7 +101,7 @@ Partial Public Module reportGlobals
             CType(u, TasConv.ITasUnit).SetSIVal(pcBO.Duty.Value / 1000)
 
             Select Case pcBO.Duty.Type
-               Case TPD.tpdSizedVariable.tpdSizedVariableCalculated
+               Case TPD.tpdSizedVariable.tpdSizedVariableValue
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantHeating"), _
                                                                                   plant.Name, _
                                                                                   pcBO.Name, _
@@ -109,7 +109,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcBO.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableSpecified, TPD.tpdSizedVariable.tpdSizedVariableSized
+               Case TPD.tpdSizedVariable.tpdSizedVariableSize, TPD.tpdSizedVariable.tpdSizedVariableSizeDone
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantHeating"), _
                                                                                   plant.Name, _
                                                                                   pcBO.Name, _
@@ -117,7 +117,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcBO.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableUnknown
+               Case TPD.tpdSizedVariable.tpdSizedVariableNone
                   'Do nothing
             End Select
 
@@ -134,7 +134,7 @@ Partial Public Module reportGlobals
             CType(u, TasConv.ITasUnit).SetSIVal(pcCH.Duty.Value / 1000)
 
             Select Case pcCH.Duty.Type
-               Case TPD.tpdSizedVariable.tpdSizedVariableCalculated
+               Case TPD.tpdSizedVariable.tpdSizedVariableValue
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantCooling"), _
                                                                                   plant.Name, _
                                                                                   pcCH.Name, _
@@ -142,7 +142,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcCH.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableSpecified, TPD.tpdSizedVariable.tpdSizedVariableSized
+               Case TPD.tpdSizedVariable.tpdSizedVariableSize, TPD.tpdSizedVariable.tpdSizedVariableSizeDone
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantCooling"), _
                                                                                   plant.Name, _
                                                                                   pcCH.Name, _
@@ -150,7 +150,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcCH.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableUnknown
+               Case TPD.tpdSizedVariable.tpdSizedVariableNone
                   'Do nothing
             End Select
          Catch ExceptionObject As Exception
@@ -164,7 +164,7 @@ Partial Public Module reportGlobals
             CType(u, TasConv.ITasUnit).SetSIVal(pcCH.Duty.Value / 1000)
 
             Select Case pcCH.Duty.Type
-               Case TPD.tpdSizedVariable.tpdSizedVariableCalculated
+               Case TPD.tpdSizedVariable.tpdSizedVariableValue
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantCooling"), _
                                                                                   plant.Name, _
                                                                                   pcCH.Name, _
@@ -172,7 +172,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcCH.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableSpecified, TPD.tpdSizedVariable.tpdSizedVariableSized
+               Case TPD.tpdSizedVariable.tpdSizedVariableSize, TPD.tpdSizedVariable.tpdSizedVariableSizeDone
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantCooling"), _
                                                                                   plant.Name, _
                                                                                   pcCH.Name, _
@@ -180,7 +180,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcCH.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableUnknown
+               Case TPD.tpdSizedVariable.tpdSizedVariableNone
                   'Do nothing
             End Select
          Catch ExceptionObject As Exception
@@ -194,7 +194,7 @@ Partial Public Module reportGlobals
             CType(u, TasConv.ITasUnit).SetSIVal(pcABS.Duty.Value / 1000)
 
             Select Case pcABS.Duty.Type
-               Case TPD.tpdSizedVariable.tpdSizedVariableCalculated
+               Case TPD.tpdSizedVariable.tpdSizedVariableValue
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantCooling"), _
                                                                                   plant.Name, _
                                                                                   pcABS.Name, _
@@ -202,7 +202,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcABS.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableSpecified, TPD.tpdSizedVariable.tpdSizedVariableSized
+               Case TPD.tpdSizedVariable.tpdSizedVariableSize, TPD.tpdSizedVariable.tpdSizedVariableSizeDone
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantCooling"), _
                                                                                   plant.Name, _
                                                                                   pcABS.Name, _
@@ -210,7 +210,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcABS.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableUnknown
+               Case TPD.tpdSizedVariable.tpdSizedVariableNone
                   'Do nothing
             End Select
          Catch ExceptionObject As Exception
@@ -225,7 +225,7 @@ Partial Public Module reportGlobals
             CType(u, TasConv.ITasUnit).SetSIVal(pcCHP.Duty.Value / 1000)
 
             Select Case pcCHP.Duty.Type
-               Case TPD.tpdSizedVariable.tpdSizedVariableCalculated
+               Case TPD.tpdSizedVariable.tpdSizedVariableValue
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantHeating"), _
                                                                                   plant.Name, _
                                                                                   pcCHP.Name, _
@@ -233,7 +233,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcCHP.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableSpecified, TPD.tpdSizedVariable.tpdSizedVariableSized
+               Case TPD.tpdSizedVariable.tpdSizedVariableSize, TPD.tpdSizedVariable.tpdSizedVariableSizeDone
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantHeating"), _
                                                                                   plant.Name, _
                                                                                   pcCHP.Name, _
@@ -241,7 +241,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcCHP.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableUnknown
+               Case TPD.tpdSizedVariable.tpdSizedVariableNone
                   'Do nothing
             End Select
          Catch ExceptionObject As Exception
@@ -254,7 +254,7 @@ Partial Public Module reportGlobals
             CType(u, TasConv.ITasUnit).SetSIVal(pcWSCH.Duty.Value / 1000)
 
             Select Case pcWSCH.Duty.Type
-               Case TPD.tpdSizedVariable.tpdSizedVariableCalculated
+               Case TPD.tpdSizedVariable.tpdSizedVariableValue
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantCooling"), _
                                                                                   plant.Name, _
                                                                                   pcWSCH.Name, _
@@ -262,7 +262,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcWSCH.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableSpecified, TPD.tpdSizedVariable.tpdSizedVariableSized
+               Case TPD.tpdSizedVariable.tpdSizedVariableSize, TPD.tpdSizedVariable.tpdSizedVariableSizeDone
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantCooling"), _
                                                                                   plant.Name, _
                                                                                   pcWSCH.Name, _
@@ -270,7 +270,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcWSCH.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableUnknown
+               Case TPD.tpdSizedVariable.tpdSizedVariableNone
                   'Do nothing
             End Select
          Catch ExceptionObject As Exception
@@ -283,7 +283,7 @@ Partial Public Module reportGlobals
             CType(u, TasConv.ITasUnit).SetSIVal(pcIFCH.Duty.Value / 1000)
 
             Select Case pcIFCH.Duty.Type
-               Case TPD.tpdSizedVariable.tpdSizedVariableCalculated
+               Case TPD.tpdSizedVariable.tpdSizedVariableValue
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantCooling"), _
                                                                                   plant.Name, _
                                                                                   pcIFCH.Name, _
@@ -291,7 +291,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcIFCH.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableSpecified, TPD.tpdSizedVariable.tpdSizedVariableSized
+               Case TPD.tpdSizedVariable.tpdSizedVariableSize, TPD.tpdSizedVariable.tpdSizedVariableSizeDone
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantCooling"), _
                                                                                   plant.Name, _
                                                                                   pcIFCH.Name, _
@@ -299,7 +299,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcIFCH.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableUnknown
+               Case TPD.tpdSizedVariable.tpdSizedVariableNone
                   'Do nothing
             End Select
          Catch ExceptionObject As Exception
@@ -315,9 +315,9 @@ Partial Public Module reportGlobals
             ' The Type of the main air flow rate picks the label: calculated gives flow rate,
             ' specified or sized gives sized flow rate, and unknown adds no row.
             Select Case pcCT.MainAirFlowRate.Type
-               Case TPD.tpdSizedVariable.tpdSizedVariableUnknown
+               Case TPD.tpdSizedVariable.tpdSizedVariableNone
                   'Do nothing
-               Case TPD.tpdSizedVariable.tpdSizedVariableCalculated
+               Case TPD.tpdSizedVariable.tpdSizedVariableValue
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantCooling"), _
                                                                                   plant.Name, _
                                                                                   pcCT.Name, _
@@ -325,7 +325,7 @@ Partial Public Module reportGlobals
                                                                                   CType(umc, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(umc, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcCT.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableSpecified, TPD.tpdSizedVariable.tpdSizedVariableSized
+               Case TPD.tpdSizedVariable.tpdSizedVariableSize, TPD.tpdSizedVariable.tpdSizedVariableSizeDone
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantCooling"), _
                                                                                   plant.Name, _
                                                                                   pcCT.Name, _
@@ -345,7 +345,7 @@ Partial Public Module reportGlobals
             CType(umc, TasConv.ITasUnit).SetSIVal(pcDC.MaxFlowRate.Method)
 
             Select Case pcDC.MaxFlowRate.Type
-               Case TPD.tpdSizedVariable.tpdSizedVariableCalculated
+               Case TPD.tpdSizedVariable.tpdSizedVariableValue
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantCooling"), _
                                                                                   plant.Name, _
                                                                                   pcDC.Name, _
@@ -353,7 +353,7 @@ Partial Public Module reportGlobals
                                                                                   CType(umc, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(umc, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcDC.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableSized, TPD.tpdSizedVariable.tpdSizedVariableSpecified
+               Case TPD.tpdSizedVariable.tpdSizedVariableSizeDone, TPD.tpdSizedVariable.tpdSizedVariableSize
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantCooling"), _
                                                                                   plant.Name, _
                                                                                   pcDC.Name, _
@@ -361,7 +361,7 @@ Partial Public Module reportGlobals
                                                                                   CType(umc, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(umc, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcDC.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableUnknown
+               Case TPD.tpdSizedVariable.tpdSizedVariableNone
                   'Do nothing
             End Select
          Catch ExceptionObject As Exception
@@ -377,7 +377,7 @@ Partial Public Module reportGlobals
             CType(u, TasConv.ITasUnit).SetSIVal(pcHP.CoolingCapacity.Value / 1000)
 
             Select Case pcHP.CoolingCapacity.Type
-               Case TPD.tpdSizedVariable.tpdSizedVariableCalculated
+               Case TPD.tpdSizedVariable.tpdSizedVariableValue
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantCooling"), _
                                                                                   plant.Name, _
                                                                                   pcHP.Name, _
@@ -385,7 +385,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcHP.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableSpecified, TPD.tpdSizedVariable.tpdSizedVariableSized
+               Case TPD.tpdSizedVariable.tpdSizedVariableSize, TPD.tpdSizedVariable.tpdSizedVariableSizeDone
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantCooling"), _
                                                                                   plant.Name, _
                                                                                   pcHP.Name, _
@@ -393,13 +393,13 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcHP.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableUnknown
+               Case TPD.tpdSizedVariable.tpdSizedVariableNone
                   'Do nothing
             End Select
 
             CType(u, TasConv.ITasUnit).SetSIVal(pcHP.HeatingCapacity.Value / 1000.0)
             Select Case pcHP.CoolingCapacity.Type
-               Case TPD.tpdSizedVariable.tpdSizedVariableCalculated
+               Case TPD.tpdSizedVariable.tpdSizedVariableValue
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantHeating"), _
                                                                                   plant.Name, _
                                                                                   pcHP.Name, _
@@ -407,7 +407,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcHP.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableSpecified, TPD.tpdSizedVariable.tpdSizedVariableSized
+               Case TPD.tpdSizedVariable.tpdSizedVariableSize, TPD.tpdSizedVariable.tpdSizedVariableSizeDone
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantHeating"), _
                                                                                   plant.Name, _
                                                                                   pcHP.Name, _
@@ -415,7 +415,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcHP.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableUnknown
+               Case TPD.tpdSizedVariable.tpdSizedVariableNone
                   'Do nothing
             End Select
          Catch ExceptionObject As Exception
@@ -430,7 +430,7 @@ Partial Public Module reportGlobals
             CType(u, TasConv.ITasUnit).SetSIVal(pcASHP.CoolingCapacity.Value / 1000)
 
             Select Case pcASHP.CoolingCapacity.Type
-               Case TPD.tpdSizedVariable.tpdSizedVariableCalculated
+               Case TPD.tpdSizedVariable.tpdSizedVariableValue
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantCooling"), _
                                                                                   plant.Name, _
                                                                                   pcASHP.Name, _
@@ -438,7 +438,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcASHP.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableSpecified, TPD.tpdSizedVariable.tpdSizedVariableSized
+               Case TPD.tpdSizedVariable.tpdSizedVariableSize, TPD.tpdSizedVariable.tpdSizedVariableSizeDone
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantCooling"), _
                                                                                   plant.Name, _
                                                                                   pcASHP.Name, _
@@ -446,13 +446,13 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcASHP.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableUnknown
+               Case TPD.tpdSizedVariable.tpdSizedVariableNone
                   'Do nothing
             End Select
 
             CType(u, TasConv.ITasUnit).SetSIVal(pcASHP.HeatingCapacity.Value / 1000.0)
             Select Case pcASHP.CoolingCapacity.Type
-               Case TPD.tpdSizedVariable.tpdSizedVariableCalculated
+               Case TPD.tpdSizedVariable.tpdSizedVariableValue
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantHeating"), _
                                                                                   plant.Name, _
                                                                                   pcASHP.Name, _
@@ -460,7 +460,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcASHP.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableSpecified, TPD.tpdSizedVariable.tpdSizedVariableSized
+               Case TPD.tpdSizedVariable.tpdSizedVariableSize, TPD.tpdSizedVariable.tpdSizedVariableSizeDone
                   AddDataSourceItem(DataItemTypes.ditSizingItem, New objTPDSizing(RM.GetString("SystemReport_PlantHeating"), _
                                                                                   plant.Name, _
                                                                                   pcASHP.Name, _
@@ -468,7 +468,7 @@ Partial Public Module reportGlobals
                                                                                   CType(u, TasConv.ITasUnit).GetDisplayVal, _
                                                                                   CType(u, TasConv.ITasUnit).GetUnitString, _
                                                                                   pcASHP.GUID))
-               Case TPD.tpdSizedVariable.tpdSizedVariableUnknown
+               Case TPD.tpdSizedVariable.tpdSizedVariableNone
                   'Do nothing
             End Select
          Catch ExceptionObject As Exception

@@ -70,7 +70,7 @@ Partial Public Module reportGlobals
                                                                              cFRUnit.GetDisplayVal,
                                                                              cFRUnit.GetUnitString,
                                                                              fan.GUID))
-                    Case tpdFlowRateType.tpdFlowRate_UserInput
+                    Case tpdFlowRateType.tpdFlowRateValue
                         AddDataSourceItem(1,
                                                      New objTPDSizing(RM.GetString("SystemReport_AirFlowRates"),
                                                                              system.Name,
@@ -79,7 +79,7 @@ Partial Public Module reportGlobals
                                                                              cFRUnit.GetDisplayVal,
                                                                              cFRUnit.GetUnitString,
                                                                              fan.GUID))
-                    Case tpdFlowRateType.tpdFlowRate_NotSet
+                    Case tpdFlowRateType.tpdFlowRateNone
                         'Do Nothing
                 End Select
                 cFRUnit.SetSIVal(fan.MinimumFlowRate.Value)
@@ -88,7 +88,7 @@ Partial Public Module reportGlobals
                 ' minimum row without a design row, or the reverse, depending on the two flow
                 ' types.
                 Select Case fan.MinimumFlowType
-                    Case tpdFlowRateType.tpdFlowRate_UserInput
+                    Case tpdFlowRateType.tpdFlowRateValue
                         AddDataSourceItem(1,
                                                      New objTPDSizing(RM.GetString("SystemReport_AirFlowRates"),
                                                                              system.Name,
@@ -109,7 +109,7 @@ Partial Public Module reportGlobals
                                                                              cFRUnit.GetDisplayVal,
                                                                              cFRUnit.GetUnitString,
                                                                              fan.GUID))
-                    Case tpdFlowRateType.tpdFlowRate_NotSet
+                    Case tpdFlowRateType.tpdFlowRateNone
                         'Do Nothing
                 End Select
             Catch ex As Exception
@@ -133,7 +133,7 @@ Partial Public Module reportGlobals
                                                                              cFRUnit.GetDisplayVal,
                                                                              cFRUnit.GetUnitString,
                                                                              optimiser.GUID))
-                    Case tpdFlowRateType.tpdFlowRate_UserInput
+                    Case tpdFlowRateType.tpdFlowRateValue
                         AddDataSourceItem(1,
                                                      New objTPDSizing(RM.GetString("SystemReport_AirFlowRates"),
                                                                              system.Name,
@@ -142,7 +142,7 @@ Partial Public Module reportGlobals
                                                                              cFRUnit.GetDisplayVal,
                                                                              cFRUnit.GetUnitString,
                                                                              optimiser.GUID))
-                    Case tpdFlowRateType.tpdFlowRate_NotSet
+                    Case tpdFlowRateType.tpdFlowRateNone
                         'Do Nothing
                 End Select
 
@@ -152,7 +152,7 @@ Partial Public Module reportGlobals
                 cFRUnit.SetSIVal(optimiser.MinFreshAirRate.Value)
 
                 Select Case optimiser.MinFreshAirType
-                    Case tpdFlowRateType.tpdFlowRate_UserInput
+                    Case tpdFlowRateType.tpdFlowRateValue
                         AddDataSourceItem(1,
                                                      New objTPDSizing(RM.GetString("SystemReport_AirFlowRates"),
                                                                              system.Name,
@@ -173,7 +173,7 @@ Partial Public Module reportGlobals
                                                                              cFRUnit.GetDisplayVal,
                                                                              cFRUnit.GetUnitString,
                                                                              optimiser.GUID))
-                    Case tpdFlowRateType.tpdFlowRate_NotSet
+                    Case tpdFlowRateType.tpdFlowRateNone
                         'Do Nothing
                 End Select
             Catch ex As Exception
@@ -194,7 +194,7 @@ Partial Public Module reportGlobals
                                                                              cFRUnit.GetDisplayVal,
                                                                              cFRUnit.GetUnitString,
                                                                              damper.GUID))
-                    Case tpdFlowRateType.tpdFlowRate_UserInput
+                    Case tpdFlowRateType.tpdFlowRateValue
                         AddDataSourceItem(1,
                                                      New objTPDSizing(RM.GetString("SystemReport_AirFlowRates"),
                                                                              system.Name,
@@ -203,7 +203,7 @@ Partial Public Module reportGlobals
                                                                              cFRUnit.GetDisplayVal,
                                                                              cFRUnit.GetUnitString,
                                                                              damper.GUID))
-                    Case tpdFlowRateType.tpdFlowRate_NotSet
+                    Case tpdFlowRateType.tpdFlowRateNone
                         'Do Nothing
                 End Select
 
@@ -213,9 +213,9 @@ Partial Public Module reportGlobals
                 cFRUnit.SetSIVal(damper.MinFreshAirRate.Value)
 
                 Select Case damper.MinFreshAirType
-                    Case tpdFlowRateType.tpdFlowRate_NotSet
+                    Case tpdFlowRateType.tpdFlowRateNone
                         'Do Nothing
-                    Case tpdFlowRateType.tpdFlowRate_UserInput
+                    Case tpdFlowRateType.tpdFlowRateValue
                         AddDataSourceItem(1,
                                                      New objTPDSizing(RM.GetString("SystemReport_AirFlowRates"),
                                                                              system.Name,
@@ -261,7 +261,7 @@ Partial Public Module reportGlobals
                         ' duty in this method is scaled this way; flow rates are passed unscaled.
                         cTBUnit.SetSIVal(radiator.Duty.Value / 1000)
                         Select Case radiator.Duty.Type
-                            Case tpdSizedVariable.tpdVariable
+                            Case tpdSizedVariable.tpdSizedVariableValue
                                 AddDataSourceItem(1,
                                                              New objTPDSizing(RM.GetString("SystemReport_SystemHeating"),
                                                                                      system.Name,
@@ -270,8 +270,8 @@ Partial Public Module reportGlobals
                                                                                      cTBUnit.GetDisplayVal,
                                                                                      cTBUnit.GetUnitString,
                                                                                      radiator.GUID))
-                            Case tpdSizedVariable.tpdUserInput,
-                                tpdSizedVariable.tpdPreSized
+                            Case tpdSizedVariable.tpdSizedVariableSize,
+                                tpdSizedVariable.tpdSizedVariableSizeDone
                                 AddDataSourceItem(1,
                                                              New objTPDSizing(RM.GetString("SystemReport_SystemHeating"),
                                                                                      system.Name,
@@ -280,7 +280,7 @@ Partial Public Module reportGlobals
                                                                                      cTBUnit.GetDisplayVal,
                                                                                      cTBUnit.GetUnitString,
                                                                                      radiator.GUID))
-                            Case tpdSizedVariable.tpdNotSet
+                            Case tpdSizedVariable.tpdSizedVariableNone
                                 'Do Nothing
                         End Select
                     Catch ex As Exception
@@ -294,7 +294,7 @@ Partial Public Module reportGlobals
                         cTBUnit.SetSIVal(fanCoilUnit.HeatingDuty.Value / 1000)
 
                         Select Case fanCoilUnit.HeatingDuty.Type
-                            Case tpdSizedVariable.tpdVariable
+                            Case tpdSizedVariable.tpdSizedVariableValue
                                 AddDataSourceItem(1,
                                                              New objTPDSizing(RM.GetString("SystemReport_SystemHeating"),
                                                                                      system.Name,
@@ -303,8 +303,8 @@ Partial Public Module reportGlobals
                                                                                      cTBUnit.GetDisplayVal,
                                                                                      cTBUnit.GetUnitString,
                                                                                      fanCoilUnit.GUID))
-                            Case tpdSizedVariable.tpdUserInput,
-                                tpdSizedVariable.tpdPreSized
+                            Case tpdSizedVariable.tpdSizedVariableSize,
+                                tpdSizedVariable.tpdSizedVariableSizeDone
                                 AddDataSourceItem(1,
                                                              New objTPDSizing(RM.GetString("SystemReport_SystemHeating"),
                                                                                      system.Name,
@@ -313,7 +313,7 @@ Partial Public Module reportGlobals
                                                                                      cTBUnit.GetDisplayVal,
                                                                                      cTBUnit.GetUnitString,
                                                                                      fanCoilUnit.GUID))
-                            Case tpdSizedVariable.tpdNotSet
+                            Case tpdSizedVariable.tpdSizedVariableNone
                                 'Do Nothing
                         End Select
 
@@ -322,7 +322,7 @@ Partial Public Module reportGlobals
                         cTBUnit.SetSIVal(fanCoilUnit.CoolingDuty.Value / 1000)
 
                         Select Case fanCoilUnit.CoolingDuty.Type
-                            Case tpdSizedVariable.tpdVariable
+                            Case tpdSizedVariable.tpdSizedVariableValue
                                 AddDataSourceItem(1,
                                                              New objTPDSizing(RM.GetString("SystemReport_SystemCooling"),
                                                                                      system.Name,
@@ -331,8 +331,8 @@ Partial Public Module reportGlobals
                                                                                      cTBUnit.GetDisplayVal,
                                                                                      cTBUnit.GetUnitString,
                                                                                      fanCoilUnit.GUID))
-                            Case tpdSizedVariable.tpdUserInput,
-                                tpdSizedVariable.tpdPreSized
+                            Case tpdSizedVariable.tpdSizedVariableSize,
+                                tpdSizedVariable.tpdSizedVariableSizeDone
                                 AddDataSourceItem(1,
                                                              New objTPDSizing(RM.GetString("SystemReport_SystemCooling"),
                                                                                      system.Name,
@@ -341,7 +341,7 @@ Partial Public Module reportGlobals
                                                                                      cTBUnit.GetDisplayVal,
                                                                                      cTBUnit.GetUnitString,
                                                                                      fanCoilUnit.GUID))
-                            Case tpdSizedVariable.tpdNotSet
+                            Case tpdSizedVariable.tpdSizedVariableNone
                                 'Do Nothing
                         End Select
 
@@ -364,7 +364,7 @@ Partial Public Module reportGlobals
                                                                                      cFRUnit.GetDisplayVal,
                                                                                      cFRUnit.GetUnitString,
                                                                                      fanCoilUnit.GUID))
-                            Case tpdFlowRateType.tpdFlowRate_UserInput
+                            Case tpdFlowRateType.tpdFlowRateValue
                                 AddDataSourceItem(1,
                                                              New objTPDSizing(RM.GetString("SystemReport_AirFlowRates"),
                                                                                      system.Name,
@@ -373,7 +373,7 @@ Partial Public Module reportGlobals
                                                                                      cFRUnit.GetDisplayVal,
                                                                                      cFRUnit.GetUnitString,
                                                                                      fanCoilUnit.GUID))
-                            Case tpdFlowRateType.tpdFlowRate_NotSet
+                            Case tpdFlowRateType.tpdFlowRateNone
                                 'Do Nothing
                         End Select
                     Catch ex As Exception
@@ -386,7 +386,7 @@ Partial Public Module reportGlobals
                         cTBUnit.SetSIVal(DXFanCoilUnit.HeatingDuty.Value / 1000)
 
                         Select Case DXFanCoilUnit.HeatingDuty.Type
-                            Case tpdSizedVariable.tpdVariable
+                            Case tpdSizedVariable.tpdSizedVariableValue
                                 AddDataSourceItem(1,
                                                              New objTPDSizing(RM.GetString("SystemReport_SystemHeating"),
                                                                                      system.Name,
@@ -395,7 +395,7 @@ Partial Public Module reportGlobals
                                                                                      cTBUnit.GetDisplayVal,
                                                                                      cTBUnit.GetUnitString,
                                                                                      DXFanCoilUnit.GUID))
-                            Case tpdSizedVariable.tpdUserInput, tpdSizedVariable.tpdPreSized
+                            Case tpdSizedVariable.tpdSizedVariableSize, tpdSizedVariable.tpdSizedVariableSizeDone
                                 AddDataSourceItem(1,
                                                              New objTPDSizing(RM.GetString("SystemReport_SystemHeating"),
                                                                                      system.Name,
@@ -404,14 +404,14 @@ Partial Public Module reportGlobals
                                                                                      cTBUnit.GetDisplayVal,
                                                                                      cTBUnit.GetUnitString,
                                                                                      DXFanCoilUnit.GUID))
-                            Case tpdSizedVariable.tpdNotSet
+                            Case tpdSizedVariable.tpdSizedVariableNone
                                 'Do Nothing
                         End Select
 
                         cTBUnit.SetSIVal(DXFanCoilUnit.CoolingDuty.Value / 1000)
 
                         Select Case DXFanCoilUnit.CoolingDuty.Type
-                            Case tpdSizedVariable.tpdVariable
+                            Case tpdSizedVariable.tpdSizedVariableValue
                                 AddDataSourceItem(1,
                                                          New objTPDSizing(RM.GetString("SystemReport_SystemCooling"),
                                                                                  system.Name,
@@ -420,8 +420,8 @@ Partial Public Module reportGlobals
                                                                                  cTBUnit.GetDisplayVal,
                                                                                  cTBUnit.GetUnitString,
                                                                                  DXFanCoilUnit.GUID))
-                            Case tpdSizedVariable.tpdUserInput,
-                                 tpdSizedVariable.tpdPreSized
+                            Case tpdSizedVariable.tpdSizedVariableSize,
+                                 tpdSizedVariable.tpdSizedVariableSizeDone
                                 AddDataSourceItem(1,
                                                              New objTPDSizing(RM.GetString("SystemReport_SystemCooling"),
                                                                                      system.Name,
@@ -430,7 +430,7 @@ Partial Public Module reportGlobals
                                                                                      cTBUnit.GetDisplayVal,
                                                                                      cTBUnit.GetUnitString,
                                                                                      DXFanCoilUnit.GUID))
-                            Case tpdSizedVariable.tpdNotSet
+                            Case tpdSizedVariable.tpdSizedVariableNone
                                 'Do Nothing
                         End Select
 
@@ -446,7 +446,7 @@ Partial Public Module reportGlobals
                                                                                      cFRUnit.GetDisplayVal,
                                                                                      cFRUnit.GetUnitString,
                                                                                      DXFanCoilUnit.GUID))
-                            Case tpdFlowRateType.tpdFlowRate_UserInput
+                            Case tpdFlowRateType.tpdFlowRateValue
                                 AddDataSourceItem(1,
                                                              New objTPDSizing(RM.GetString("SystemReport_AirFlowRates"),
                                                                                      system.Name,
@@ -455,7 +455,7 @@ Partial Public Module reportGlobals
                                                                                      cFRUnit.GetDisplayVal,
                                                                                      cFRUnit.GetUnitString,
                                                                                      DXFanCoilUnit.GUID))
-                            Case tpdFlowRateType.tpdFlowRate_NotSet
+                            Case tpdFlowRateType.tpdFlowRateNone
                                 'Do Nothing
                         End Select
                     Catch ex As Exception
@@ -468,9 +468,9 @@ Partial Public Module reportGlobals
                         cTBUnit.SetSIVal(chilledBeam.Duty.Value / 1000)
 
                         Select Case chilledBeam.Duty.Type
-                            Case tpdSizedVariable.tpdNotSet
+                            Case tpdSizedVariable.tpdSizedVariableNone
                                 'Do Nothing
-                            Case tpdSizedVariable.tpdVariable
+                            Case tpdSizedVariable.tpdSizedVariableValue
                                 AddDataSourceItem(1,
                                                              New objTPDSizing(RM.GetString("SystemReport_SystemCooling"),
                                                                                      system.Name,
@@ -479,7 +479,7 @@ Partial Public Module reportGlobals
                                                                                      cTBUnit.GetDisplayVal,
                                                                                      cTBUnit.GetUnitString,
                                                                                      chilledBeam.GUID))
-                            Case tpdSizedVariable.tpdUserInput, tpdSizedVariable.tpdPreSized
+                            Case tpdSizedVariable.tpdSizedVariableSize, tpdSizedVariable.tpdSizedVariableSizeDone
                                 AddDataSourceItem(1,
                                                              New objTPDSizing(RM.GetString("SystemReport_SystemCooling"),
                                                                                      system.Name,
@@ -504,7 +504,7 @@ Partial Public Module reportGlobals
                                                                                      cFRUnit.GetDisplayVal,
                                                                                      cFRUnit.GetUnitString,
                                                                                      chilledBeam.GUID))
-                            Case tpdFlowRateType.tpdFlowRate_UserInput
+                            Case tpdFlowRateType.tpdFlowRateValue
                                 AddDataSourceItem(1,
                                                              New objTPDSizing(RM.GetString("SystemReport_AirFlowRates"),
                                                                                      system.Name,
@@ -513,7 +513,7 @@ Partial Public Module reportGlobals
                                                                                      cFRUnit.GetDisplayVal,
                                                                                      cFRUnit.GetUnitString,
                                                                                      chilledBeam.GUID))
-                            Case tpdFlowRateType.tpdFlowRate_NotSet
+                            Case tpdFlowRateType.tpdFlowRateNone
                                 'Do Nothing
                         End Select
 
@@ -530,7 +530,7 @@ Partial Public Module reportGlobals
                 cTBUnit.SetSIVal(heatingCoil.Duty.Value / 1000)
 
                 Select Case heatingCoil.Duty.Type
-                    Case tpdSizedVariable.tpdVariable
+                    Case tpdSizedVariable.tpdSizedVariableValue
                         AddDataSourceItem(1,
                                                      New objTPDSizing(RM.GetString("SystemReport_SystemHeating"),
                                                                              system.Name,
@@ -539,7 +539,7 @@ Partial Public Module reportGlobals
                                                                              cTBUnit.GetDisplayVal,
                                                                              cTBUnit.GetUnitString,
                                                                              heatingCoil.GUID))
-                    Case tpdSizedVariable.tpdUserInput, tpdSizedVariable.tpdPreSized
+                    Case tpdSizedVariable.tpdSizedVariableSize, tpdSizedVariable.tpdSizedVariableSizeDone
                         AddDataSourceItem(1,
                                                      New objTPDSizing(RM.GetString("SystemReport_SystemHeating"),
                                                                              system.Name,
@@ -548,7 +548,7 @@ Partial Public Module reportGlobals
                                                                              cTBUnit.GetDisplayVal,
                                                                              cTBUnit.GetUnitString,
                                                                              heatingCoil.GUID))
-                    Case tpdSizedVariable.tpdNotSet
+                    Case tpdSizedVariable.tpdSizedVariableNone
                         'Do Nothing
                 End Select
             Catch ex As Exception
@@ -559,7 +559,7 @@ Partial Public Module reportGlobals
                 cTBUnit.SetSIVal(coolingCoil.Duty.Value / 1000)
 
                 Select Case coolingCoil.Duty.Type
-                    Case tpdSizedVariable.tpdVariable
+                    Case tpdSizedVariable.tpdSizedVariableValue
                         AddDataSourceItem(1,
                                                      New objTPDSizing(RM.GetString("SystemReport_SystemCooling"),
                                                                              system.Name,
@@ -568,7 +568,7 @@ Partial Public Module reportGlobals
                                                                              cTBUnit.GetDisplayVal,
                                                                              cTBUnit.GetUnitString,
                                                                              coolingCoil.GUID))
-                    Case tpdSizedVariable.tpdUserInput, tpdSizedVariable.tpdPreSized
+                    Case tpdSizedVariable.tpdSizedVariableSize, tpdSizedVariable.tpdSizedVariableSizeDone
                         AddDataSourceItem(1,
                                                      New objTPDSizing(RM.GetString("SystemReport_SystemCooling"),
                                                                              system.Name,
@@ -577,7 +577,7 @@ Partial Public Module reportGlobals
                                                                              cTBUnit.GetDisplayVal,
                                                                              cTBUnit.GetUnitString,
                                                                              coolingCoil.GUID))
-                    Case tpdSizedVariable.tpdNotSet
+                    Case tpdSizedVariable.tpdSizedVariableNone
                         'Do Nothing
                 End Select
             Catch ex As Exception
@@ -591,7 +591,7 @@ Partial Public Module reportGlobals
                 cTBUnit.SetSIVal(DXCoil.HeatingDuty.Value / 1000)
 
                 Select Case DXCoil.HeatingDuty.Type
-                    Case tpdSizedVariable.tpdVariable
+                    Case tpdSizedVariable.tpdSizedVariableValue
                         AddDataSourceItem(1,
                                                      New objTPDSizing(RM.GetString("SystemReport_SystemHeating"),
                                                                              system.Name,
@@ -600,7 +600,7 @@ Partial Public Module reportGlobals
                                                                              cTBUnit.GetDisplayVal,
                                                                              cTBUnit.GetUnitString,
                                                                              DXCoil.GUID))
-                    Case tpdSizedVariable.tpdUserInput, tpdSizedVariable.tpdPreSized
+                    Case tpdSizedVariable.tpdSizedVariableSize, tpdSizedVariable.tpdSizedVariableSizeDone
                         AddDataSourceItem(1,
                                                      New objTPDSizing(RM.GetString("SystemReport_SystemHeating"),
                                                                              system.Name,
@@ -609,7 +609,7 @@ Partial Public Module reportGlobals
                                                                              cTBUnit.GetDisplayVal,
                                                                              cTBUnit.GetUnitString,
                                                                              DXCoil.GUID))
-                    Case tpdSizedVariable.tpdNotSet
+                    Case tpdSizedVariable.tpdSizedVariableNone
                         'Do Nothing
                 End Select
 
@@ -618,7 +618,7 @@ Partial Public Module reportGlobals
                 cTBUnit.SetSIVal(DXCoil.CoolingDuty.Value / 1000)
 
                 Select Case DXCoil.CoolingDuty.Type
-                    Case tpdSizedVariable.tpdVariable
+                    Case tpdSizedVariable.tpdSizedVariableValue
                         AddDataSourceItem(1,
                                                      New objTPDSizing(RM.GetString("SystemReport_SystemCooling"),
                                                                              system.Name,
@@ -627,7 +627,7 @@ Partial Public Module reportGlobals
                                                                              cTBUnit.GetDisplayVal,
                                                                              cTBUnit.GetUnitString,
                                                                              DXCoil.GUID))
-                    Case tpdSizedVariable.tpdUserInput, tpdSizedVariable.tpdPreSized
+                    Case tpdSizedVariable.tpdSizedVariableSize, tpdSizedVariable.tpdSizedVariableSizeDone
                         AddDataSourceItem(1,
                                                      New objTPDSizing(RM.GetString("SystemReport_SystemCooling"),
                                                                              system.Name,
@@ -636,7 +636,7 @@ Partial Public Module reportGlobals
                                                                              cTBUnit.GetDisplayVal,
                                                                              cTBUnit.GetUnitString,
                                                                              DXCoil.GUID))
-                    Case tpdSizedVariable.tpdNotSet
+                    Case tpdSizedVariable.tpdSizedVariableNone
                         'Do Nothing
                 End Select
 

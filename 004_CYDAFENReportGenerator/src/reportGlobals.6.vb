@@ -368,7 +368,7 @@ Partial Public Module reportGlobals
         Dim MoutFile As String = Path.GetTempPath() + "report_main.csv"
         tempFileList.Add(MoutFile, )
         ' This file is added first so that it is item 1 in tempFileList.
-        tpdDoc.EnergyCentre.GetResultCSV(MoutFile, TPD.tpdGraphType.tpdGraphTypeUnmetHours, TPD.tpdResultsPeriod.tpdYearOnly, 0, 0)
+        tpdDoc.EnergyCentre.GetResultCSV(MoutFile, TPD.tpdGraphType.tpdGraphTypeUnmetHours, TPD.tpdResultsPeriod.tpdResultsPeriodAnnual, 0, 0)
 
         Dim tableNo = 1
         Dim comparisonNo = 1

@@ -30,6 +30,7 @@ namespace TPD
         /// loads.
         /// </summary>
         tpdFanControlVariableSpeed,
+        tpdFanControlTemperature,
     }
     /// <summary>
     /// Fan Coil Control Method.
@@ -79,6 +80,11 @@ namespace TPD
         /// Use the sized flow as a proportion of all attached zones.
         /// </summary>
         tpdFlowRateAllAttachedZonesSized,
+        tpdFlowRate_FlowPerArea,
+        tpdFlowRate_FlowPerAreaofZone,
+        tpdFlowRate_FlowPerOccupant,
+        tpdFlowRate_FlowPerTotalFloorArea,
+        tpdFlowRate_Total,
     }
     /// <summary>
     /// Free cooling enhancements to built-up fans.
@@ -397,6 +403,7 @@ namespace TPD
         tpdResultsPeriodWeekly,
         tpdResultsPeriodMonthly,
         tpdResultsPeriodAnnual,
+        tpdPeakDayEachMonth,
     }
     /// <summary>
     /// Describes the type of a schedule function - the method by which it is
@@ -578,6 +585,8 @@ namespace TPD
         tpdSizedVariableSize,
         /// <summary>Size is set and sizing not needed.</summary>
         tpdSizedVariableSizeDone,
+        tpdSizedVariableextractoractiveheatingload,
+        tpdSizedVariableRatio,
     }
     /// <summary>
     /// Surface classification types.

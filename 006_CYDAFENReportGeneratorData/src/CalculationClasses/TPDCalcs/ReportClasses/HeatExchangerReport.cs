@@ -40,7 +40,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
 			}
 			propertySummary[RM.GetString("Component_Bypass")] = BypassPosition.ToDisplayedSoftwareString();
 			// Setpoint rows are listed only when a bypass is present.
-			if (BypassPosition != tpdBypassPosition.tpdBypassNone)
+			if (BypassPosition != tpdExchangerPosition.tpdExchangerBypassNone)
 			{
 				propertySummary[RM.GetString("Component_Setpoint")] = TPDSummary.SummariseProfileDataWithController(this, Setpoint, 1, UnitType.typeTemperature);
 				propertySummary[RM.GetString("Component_SetpointPosition")] = SetpointPosition.ToDisplayedSoftwareString();

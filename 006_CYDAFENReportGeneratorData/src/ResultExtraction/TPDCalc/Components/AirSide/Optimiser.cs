@@ -168,7 +168,7 @@ namespace CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSi
             return null;
         }
 
-        public override double[] GetResultsData(SystemsResultType result, TPDCOM.tpdResultsPeriod period = TPDCOM.tpdResultsPeriod.RPeriodAnnual, TPDCOM.tpdCombinerType combiner = TPDCOM.tpdCombinerType.RCombinerMean)
+        public override double[] GetResultsData(SystemsResultType result, TPDCOM.tpdResultsPeriod period = TPDCOM.tpdResultsPeriod.tpdResultsPeriodAnnual, TPDCOM.tpdCombinerType combiner = TPDCOM.tpdCombinerType.tpdCombinerTypeMean)
         {
             int colIndex;
             switch (result)

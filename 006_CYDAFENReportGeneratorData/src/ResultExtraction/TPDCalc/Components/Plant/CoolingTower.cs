@@ -41,8 +41,8 @@ namespace CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant
         /// Ouput results in the available results format
         /// </summary>
         public override double[] GetResultsData(SystemsResultType result, 
-            TPD.tpdResultsPeriod period = TPD_ANNUAL, 
-            TPD.tpdCombinerType combiner = TPD_SUM)
+            TPD.tpdResultsPeriod period = tpdResultsPeriodAnnual, 
+            TPD.tpdCombinerType combiner = tpdCombinerTypeSum)
         {
             // Indices 4 to 10 are fixed column positions in the systems results, so the order of
             // these cases must match the component's result columns. The first three share the
