@@ -89,6 +89,15 @@ namespace TPD
 
         internal T Get<T>(string name) => (T)ConvertTo(Raw(name), typeof(T));
 
+        // an object part held as <Type of="name"/>, made empty when the file has none
+        internal T Own<T>(string name) where T : TpdObject
+        {
+            if (Member(name) is T o) return o;
+            var e = new XElement(typeof(T).Name, new XAttribute("of", name));
+            El.Add(e);
+            return (T)W(e);
+        }
+
         internal T Obj<T>(string name) where T : TpdObject => (T)(Member(name) ?? (TpdObject)Up<T>());
 
         internal object Any(string name) => (object)Member(name) ?? Parse(Raw(name));

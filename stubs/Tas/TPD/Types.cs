@@ -424,14 +424,14 @@ namespace TPD
         public PlantRoom AddPlantRoom() => (PlantRoom)Add(typeof(PlantRoom));
         public PlantSchedule AddSchedule(tpdScheduleType a0) { var s = Add(typeof(PlantSchedule)); s.Put("Type", a0); return (PlantSchedule)s; }
         public void AddTSDData(object a0, object a1) { Add(typeof(TSDData)).Put("TSDPath", a0); }
-        public object DataStore { get => Any("DataStore"); }
+        public AdditionalDataStore DataStore => Own<AdditionalDataStore>("DataStore");
         public string Description { get => Get<string>("Description"); set => Put("Description", value); }
         public tpdExternalConditionsSource ExternalConditionsSource { get => Get<tpdExternalConditionsSource>("ExternalConditionsSource"); set => Put("ExternalConditionsSource", value); }
         public object ExternalHumRat { get => Any("ExternalHumRat"); }
         public object ExternalPollutant { get => Any("ExternalPollutant"); }
         public object ExternalTemp { get => Any("ExternalTemp"); }
         public object ExternalWaterTemp { get => Any("ExternalWaterTemp"); }
-        public tpdEnergyCentreFlags Flags { get => Get<tpdEnergyCentreFlags>("Flags"); set => Put("Flags", value); }
+        public int Flags { get => Get<int>("Flags"); set => Put("Flags", value); }
         public PlantCalendar GetCalendar() => (PlantCalendar)W1(typeof(PlantCalendar));
         public DesignConditionLoad GetDesignCondition(object a0) => (DesignConditionLoad)Nth(typeof(DesignConditionLoad), a0);
         public int GetDesignConditionCount() => Count(typeof(DesignConditionLoad));
@@ -680,12 +680,12 @@ namespace TPD
     public class ProfileData : TpdObject
     {
         public int GetModifierCount() => Count(typeof(ProfileDataModifierHourly));
-        public string Value { get => Get<string>("Value"); }
+        public double Value { get => Get<double>("Value"); set => Put("Value", value); }
     }
 
     public class ISizedVariable : ProfileData
     {
-        public object Type { get => Any("Type"); }
+        public tpdSizedVariable Type { get => Get<tpdSizedVariable>("Type"); set => Put("Type", value); }
     }
 
     public class LoadComponent : SystemComponent
@@ -794,7 +794,7 @@ namespace TPD
     public class PlantCalendar : TpdObject
     {
         public string Description { get => Get<string>("Description"); set => Put("Description", value); }
-        public double GetDay(object a0) => At("Day", a0);
+        public PlantDayType GetDay(object a0) => (PlantDayType)Nth(typeof(PlantDayType), (int)At("Day", a0));
         public PlantDayType GetDayType(object a0) => (PlantDayType)Nth(typeof(PlantDayType), a0);
         public int GetDayTypeCount() => Count(typeof(PlantDayType));
         public EnergyCentre GetEnergyCentre() => Obj<EnergyCentre>("EnergyCentre");
@@ -832,7 +832,7 @@ namespace TPD
         public string Code { get => Get<string>("Code"); set => Put("Code", value); }
         public tpdControlType ControlType { get => Get<tpdControlType>("ControlType"); set => Put("ControlType", value); }
         public string Description { get => Get<string>("Description"); set => Put("Description", value); }
-        public tpdControllerFlags Flags { get => Get<tpdControllerFlags>("Flags"); set => Put("Flags", value); }
+        public int Flags { get => Get<int>("Flags"); set => Put("Flags", value); }
         public PlantControlArc GetChainArc(object a0) => (PlantControlArc)Nth(typeof(PlantControlArc), a0);
         public int GetChainArcCount() => Count(typeof(PlantControlArc));
         public PlantControlArc GetControlArc(object a0) => (PlantControlArc)Nth(typeof(PlantControlArc), a0);
@@ -1191,7 +1191,7 @@ namespace TPD
         public ZoneLoad GetZoneLoad() => Obj<ZoneLoad>("ZoneLoad");
         public string GUID { get => GUIDValue; set => Put("GUID", value); }
         public float InternalArea { get => Get<float>("InternalArea"); set => Put("InternalArea", value); }
-        public tpdSurfaceMarkSpec Marked { get => Get<tpdSurfaceMarkSpec>("Marked"); set => Put("Marked", value); }
+        public int Marked { get => Get<int>("Marked"); set => Put("Marked", value); }
         public string Orientation { get => Get<string>("Orientation"); set => Put("Orientation", value); }
         public int OutputSpec { get => Get<int>("OutputSpec"); set => Put("OutputSpec", value); }
         public int SurfaceNumber { get => Get<int>("SurfaceNumber"); set => Put("SurfaceNumber", value); }
@@ -1307,7 +1307,7 @@ namespace TPD
 
     public class TSDData : TpdObject
     {
-        public void AddZoneLoadGroup(object a0) => AddRef((TpdObject)a0);
+        public ZoneLoadGroup AddZoneLoadGroup(object a0) { var g = Add(typeof(ZoneLoadGroup)); g.Put("Name", a0); return (ZoneLoadGroup)g; }
         public string BuildingName { get => Get<string>("BuildingName"); set => Put("BuildingName", value); }
         public int EndDay { get => Get<int>("EndDay"); set => Put("EndDay", value); }
         public string FileName { get => Get<string>("FileName"); set => Put("FileName", value); }
