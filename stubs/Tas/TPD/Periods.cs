@@ -7,7 +7,7 @@ namespace TPD
 {
     internal static class Periods
     {
-        static readonly int[] MonthDays = { 31, 28, 31, 30, 31, 30, 31, 31, 30, 31, 30, 31 };
+        internal static readonly int[] MonthDays = { 31, 28, 31, 30, 31, 30, 31, 31, 30, 31, 30, 31 };
 
         // hour ranges [first, last) of each period of the year
         static (int, int)[] Ranges(tpdResultsPeriod period)

@@ -60,9 +60,9 @@ namespace TPD
         internal XElement ByGuid(string guid) => xml.Root.Descendants().FirstOrDefault(e => (string)e.Attribute("GUID") == guid);
 
         // hourly values of a result column: 24 values stand for every day of the year, or 8760 values
-        internal double[] Hourly(XElement owner, int column)
+        internal double[] Hourly(XElement owner, int? column)
         {
-            var r = owner.Elements("Results").FirstOrDefault(e => (int)e.Attribute("Column") == column);
+            var r = column == null ? owner : owner.Elements("Results").FirstOrDefault(e => (int)e.Attribute("Column") == column);
             if (r == null) return null;
             var v = r.Value.Split(new[] { ' ', '\n', '\r', '\t' }, global::System.StringSplitOptions.RemoveEmptyEntries)
                 .Select(s => double.Parse(s, global::System.Globalization.CultureInfo.InvariantCulture)).ToArray();

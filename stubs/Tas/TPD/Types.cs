@@ -444,9 +444,9 @@ namespace TPD
         public PlantRoom GetPlantRoom(object a0) => (PlantRoom)Nth(typeof(PlantRoom), a0);
         public int GetPlantRoomCount() => Count(typeof(PlantRoom));
         public int GetPrecondHours() => Get<int>("PrecondHours");
-        public int GetResultBitmap(object a0, object a1, object a2, tpdGraphType a3, tpdResultsPeriod a4, object a5) => 0;
-        public int GetResultCSV(object a0, tpdGraphType a1, tpdResultsPeriod a2, object a3, object a4) => 0;
-        public WrResultSet GetResultSet(tpdResultsPeriod a0, object a1, object a2, object a3, object a4) => (WrResultSet)W1(typeof(WrResultSet));
+        public int GetResultBitmap(string a0, int a1, int a2, tpdGraphType a3, tpdResultsPeriod a4, object a5) => Outputs.ResultBitmap(this, a0, a1, a2, (int)a3, a4);
+        public int GetResultCSV(string a0, tpdGraphType a1, tpdResultsPeriod a2, object a3, object a4) => Outputs.ResultCSV(this, a0, (int)a1, a2, a3, a4);
+        public WrResultSet GetResultSet(tpdResultsPeriod a0, object a1, object a2, object a3, object a4) { var s = (WrResultSet)W1(typeof(WrResultSet)); if (s != null) s.Period = a0; return s; }
         public PlantSchedule GetSchedule(object a0) => (PlantSchedule)Nth(typeof(PlantSchedule), a0);
         public int GetScheduleCount() => Count(typeof(PlantSchedule));
         public int GetSimEndHour() => Get<int>("SimEndHour");
@@ -939,7 +939,7 @@ namespace TPD
         public WindTurbine AddWindTurbine() => (WindTurbine)Add(typeof(WindTurbine));
         public string Description { get => Get<string>("Description"); set => Put("Description", value); }
         public void GenerateSystemSchedules() => throw NoEngineError();
-        public int GetBitmap(object a0) => 0;
+        public int GetBitmap(string a0) => Outputs.Diagram(this, a0);
         public PlantComponent GetComponent(object a0) => (PlantComponent)Nth(typeof(PlantComponent), a0);
         public int GetComponentCount() => Count(typeof(PlantComponent));
         public PlantController GetController(object a0) => (PlantController)Nth(typeof(PlantController), a0);
@@ -1231,7 +1231,7 @@ namespace TPD
         public SystemZone AddSystemZone() => (SystemZone)Add(typeof(SystemZone));
         public string Description { get => Get<string>("Description"); set => Put("Description", value); }
         public void GenerateSchedule(object a0) => throw NoEngineError();
-        public int GetBitmap(object a0) => 0;
+        public int GetBitmap(string a0) => Outputs.Diagram(this, a0);
         public SystemComponent GetComponent(object a0) => (SystemComponent)Nth(typeof(SystemComponent), a0);
         public SystemComponent GetComponentByGUID(object a0) => (SystemComponent)ByGuid(a0);
         public int GetComponentCount() => Count(typeof(SystemComponent));
@@ -1392,7 +1392,7 @@ namespace TPD
     {
         public object CategoryType { get => Any("CategoryType"); }
         public string GetUnitString() => Get<string>("UnitString");
-        public double[] GetValues() => Series("Values");
+        public double[] GetValues() => Periods.Combine(Doc.Hourly(El, null), ((WrResultSet)Wrap(Doc, El.Parent)).Period, tpdCombinerType.tpdCombinerTypeSum);
     }
 
     public class WrResultSet : TpdObject
@@ -1400,6 +1400,7 @@ namespace TPD
         public void Dispose() { }
         public WrResultItem GetResultItem(tpdResultVectorType a0, int a1) => Items(a0).Skip(a1 - 1).FirstOrDefault();
         public int GetVectorSize(tpdResultVectorType a0) => Items(a0).Count();
+        internal tpdResultsPeriod Period;
         IEnumerable<WrResultItem> Items(tpdResultVectorType t) => Kids(typeof(WrResultItem)).Select(e => (WrResultItem)Wrap(Doc, e)).Where(i => i.Get<tpdResultVectorType>("VectorType") == t);
     }
 
