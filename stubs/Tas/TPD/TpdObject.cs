@@ -199,9 +199,9 @@ namespace TPD
         // ---- late-bound members not declared: the same rules as the declared ones ----
         public override bool TryGetMember(GetMemberBinder binder, out object result)
         {
-            var m = Member(binder.Name);
-            result = m != null ? m : Raw(binder.Name) is string s ? new Value(s) : null;
-            return m != null || El.Attribute(binder.Name) != null || Raw(binder.Name) != null;
+            // a value the file does not hold reads as nothing: null, or the default of the type it is taken as
+            result = (object)Member(binder.Name) ?? new Value(Raw(binder.Name));
+            return true;
         }
 
         public override bool TrySetMember(SetMemberBinder binder, object value) { Put(binder.Name, value); return true; }
@@ -222,6 +222,7 @@ namespace TPD
                 var x = n.Substring(3);
                 // a component's fuel is a reference to one of the energy centre's fuel sources
                 if (x == "FuelSource" && args.Length == 1) { result = Member("FuelSource"); return true; }
+                if (args.Length == 0 && x == "Position") { result = Position(); return true; }
                 if (args.Length == 0 && (x == "FullName" || x == "DynamicName")) { result = FullName(); return true; }
                 if (args.Length == 0)
                 {
@@ -236,6 +237,8 @@ namespace TPD
                 if (args.Length == 1 && TypeOf(x) is Type t) { result = Nth(t, args[0]); return true; }
                 if (args.Length == 1) { result = At(x, args[0]); return true; }
             }
+            if (n == "SetPosition" && args.Length == 2) { Put("PosX", args[0]); Put("PosY", args[1]); return true; }
+            if (n == "SetSize" && args.Length == 2) { Put("Width", args[0]); Put("Height", args[1]); return true; }
             if (n == "SetFuelSource" && args.Length == 2) { Put("FuelSource", args[1]); return true; }
             if (n.StartsWith("Set", StringComparison.Ordinal) && args.Length == 1) { Put(n.Substring(3), args[0]); return true; }
             if (n.StartsWith("Set", StringComparison.Ordinal) && args.Length == 2) { SetAt(n.Substring(3), args[0], args[1]); return true; }
@@ -247,13 +250,15 @@ namespace TPD
     }
 
     // A late-bound value read from the file: converts to whatever type the caller takes it as.
-    public sealed class Value : DynamicObject, IConvertible
+    internal sealed class Value : DynamicObject, IConvertible
     {
         readonly string s;
         internal Value(string s) { this.s = s; }
         public override bool TryConvert(ConvertBinder binder, out object result) { result = TpdObject.ConvertTo(s, binder.Type); return true; }
         public override bool TryBinaryOperation(BinaryOperationBinder binder, object arg, out object result)
         {
+            if (arg == null && binder.Operation == global::System.Linq.Expressions.ExpressionType.Equal) { result = s == null; return true; }
+            if (arg == null && binder.Operation == global::System.Linq.Expressions.ExpressionType.NotEqual) { result = s != null; return true; }
             var a = (double)TpdObject.ConvertTo(s, typeof(double)); var b = Convert.ToDouble(arg is Value v ? v.s : arg, CultureInfo.InvariantCulture);
             switch (binder.Operation)
             {
