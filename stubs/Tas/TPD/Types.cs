@@ -25,8 +25,8 @@ namespace TPD
         public ProfileData Efficiency { get => Obj<ProfileData>("Efficiency"); }
         public string GetFullName() => FullName();
         public string GUID { get => GUIDValue; set => Put("GUID", value); }
-        public object IsWaterSource { get => Any("IsWaterSource"); set => Put("IsWaterSource", value); }
-        public object LossesInSizing { get => Any("LossesInSizing"); set => Put("LossesInSizing", value); }
+        public int IsWaterSource { get => Get<int>("IsWaterSource"); set => Put("IsWaterSource", value); }
+        public int LossesInSizing { get => Get<int>("LossesInSizing"); set => Put("LossesInSizing", value); }
         public ProfileData MinOutTempSource { get => Obj<ProfileData>("MinOutTempSource"); }
         public string Name { get => Get<string>("Name"); }
     }
@@ -527,7 +527,7 @@ namespace TPD
         public float CustomerMonthlyCharge { get => Get<float>("CustomerMonthlyCharge"); set => Put("CustomerMonthlyCharge", value); }
         public string Description { get => Get<string>("Description"); set => Put("Description", value); }
         public float Discount { get => Get<float>("Discount"); set => Put("Discount", value); }
-        public object Electrical { get => Any("Electrical"); set => Put("Electrical", value); }
+        public int Electrical { get => Get<int>("Electrical"); set => Put("Electrical", value); }
         public float FuelCostAdjustment { get => Get<float>("FuelCostAdjustment"); set => Put("FuelCostAdjustment", value); }
         public PlantComponent GetComponent(object a0) => (PlantComponent)Nth(typeof(PlantComponent), a0);
         public int GetComponentCount() => Count(typeof(PlantComponent));
@@ -1230,7 +1230,7 @@ namespace TPD
         public SteamHumidifier AddSteamHumidifier() => (SteamHumidifier)Add(typeof(SteamHumidifier));
         public SystemZone AddSystemZone() => (SystemZone)Add(typeof(SystemZone));
         public string Description { get => Get<string>("Description"); set => Put("Description", value); }
-        public void GenerateSchedule(object a0) => throw NoEngineError();
+        public PlantSchedule GenerateSchedule(object a0) => null;
         public int GetBitmap(string a0) => Outputs.Diagram(this, a0);
         public SystemComponent GetComponent(object a0) => (SystemComponent)Nth(typeof(SystemComponent), a0);
         public SystemComponent GetComponentByGUID(object a0) => (SystemComponent)ByGuid(a0);

@@ -544,10 +544,10 @@ namespace CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant
                 return new PipeLossComponent(plComponent);
             else if (comComponent is TPD.PlantComponentGroup pcgComponent)
                 return new PlantComponentGroup(pcgComponent);
-            else if (comComponent is TPD.PlantJunction pjComponent)
-                return new PlantJunction(pjComponent);
             else if (comComponent is TPD.PlantGroupJunction pjgComponent)
                 return new PlantGroupJunction(pjgComponent);
+            else if (comComponent is TPD.PlantJunction pjComponent)
+                return new PlantJunction(pjComponent);
             else if (comComponent is TPD.Pump pgComponent)
                 return new Pump(pgComponent);
             else if (comComponent is TPD.PVPanel pvComponent)
