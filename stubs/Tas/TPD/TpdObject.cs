@@ -98,6 +98,14 @@ namespace TPD
             return (T)W(e);
         }
 
+        // a file path held relative to the systems document's folder
+        internal string PathOf(string name)
+        {
+            var p = Raw(name);
+            return p == null || global::System.IO.Path.IsPathRooted(p) || Doc.GetPathName() == null ? p
+                : global::System.IO.Path.Combine(global::System.IO.Path.GetDirectoryName(global::System.IO.Path.GetFullPath(Doc.GetPathName())), p);
+        }
+
         internal T Obj<T>(string name) where T : TpdObject => (T)(Member(name) ?? (TpdObject)Up<T>());
 
         internal object Any(string name) => (object)Member(name) ?? Parse(Raw(name));

@@ -1319,8 +1319,8 @@ namespace TPD
         public ZoneLoadGroup GetZoneLoadGroup(object a0) => (ZoneLoadGroup)Nth(typeof(ZoneLoadGroup), a0);
         public int GetZoneLoadGroupCount() => Count(typeof(ZoneLoadGroup));
         public int StartDay { get => Get<int>("StartDay"); set => Put("StartDay", value); }
-        public string TBDPath { get => Get<string>("TBDPath"); set => Put("TBDPath", value); }
-        public string TSDPath { get => Get<string>("TSDPath"); set => Put("TSDPath", value); }
+        public string TBDPath { get => PathOf("TBDPath"); set => Put("TBDPath", value); }
+        public string TSDPath { get => PathOf("TSDPath"); set => Put("TSDPath", value); }
     }
 
     public class Valve : PlantComponent
