@@ -106,9 +106,12 @@ namespace TPD
                 : global::System.IO.Path.Combine(global::System.IO.Path.GetDirectoryName(global::System.IO.Path.GetFullPath(Doc.GetPathName())), p);
         }
 
+        // a component's design conditions are those its duty is sized for, when it has a duty part
+        internal TpdObject DesignOwner() => Member("Duty") ?? this;
+
         internal T Obj<T>(string name) where T : TpdObject => (T)(Member(name) ?? (TpdObject)Up<T>());
 
-        internal object Any(string name) => (object)Member(name) ?? Parse(Raw(name));
+        internal object Any(string name) => (object)Member(name) ?? (Raw(name) is string s ? new Value(s) : null);
 
         internal void Put(string name, object value)
         {
@@ -117,7 +120,6 @@ namespace TPD
             El.SetAttributeValue(name, value == null ? null : value is Enum ? Convert.ToInt32(value).ToString(Inv) : Convert.ToString(value, Inv));
         }
 
-        static object Parse(string s) => s == null ? null : double.TryParse(s, NumberStyles.Float, Inv, out var d) ? (object)d : s;
 
         internal static object ConvertTo(string s, Type t)
         {
@@ -183,13 +185,48 @@ namespace TPD
         // a named value of the additional data store
         internal static string Key(string name) => "Data." + global::System.Xml.XmlConvert.EncodeLocalName(name);
 
-        // control arcs of the controllers around that end at this component (at a control port)
-        internal int ArcsTo(object port)
+        // control or sensor arcs of the controllers around that end at this component (at a port)
+        internal IEnumerable<TpdObject> ArcsAt(string kind, object port)
         {
             var room = (TpdObject)Up<System>() ?? Up<PlantRoom>();
-            return room == null ? 0 : room.El.Descendants().Where(e => (e.Name.LocalName == "ControlArc" || e.Name.LocalName == "PlantControlArc")
-                && (string)e.Attribute("Component") == GUIDValue && ((int?)e.Attribute("ControlPort") ?? 0) == Convert.ToInt32(port)).Count();
+            var portName = kind == "ControlArc" ? "ControlPort" : "SensorPort";
+            return room == null ? Enumerable.Empty<TpdObject>() : room.El.Descendants()
+                .Where(e => (e.Name.LocalName == kind || e.Name.LocalName == "Plant" + kind) && (string)e.Attribute("Component") == GUIDValue
+                    && (port == null || ((int?)e.Attribute(portName) ?? 0) == Convert.ToInt32(port))).Select(W);
         }
+
+        internal int ArcsTo(object port) => ArcsAt("ControlArc", port).Count();
+
+        // the type a member name stands for, as the host names it in its methods
+        internal Type Kind(string x)
+        {
+            bool plant = Up<System>() == null && !(this is System);
+            switch (x)
+            {
+                case "Component": return plant ? typeof(PlantComponent) : typeof(SystemComponent);
+                case "Controller": return plant ? typeof(PlantController) : typeof(Controller);
+                case "Group": return plant ? typeof(PlantComponentGroup) : typeof(ComponentGroup);
+                case "Junction": return plant ? typeof(PlantJunction) : typeof(Junction);
+                case "Label": return plant ? typeof(PlantLabel) : typeof(SystemLabel);
+                case "DesignCondition": return typeof(DesignConditionLoad);
+                case "DesignDay": return typeof(DesignDayLoad);
+                case "Schedule": return typeof(PlantSchedule);
+                case "ScheduleDay": return typeof(PlantScheduleDay);
+                case "DayType": return typeof(PlantDayType);
+                case "Calendar": return typeof(PlantCalendar);
+                case "Surface": return typeof(SurfaceLoad);
+                case "Fluid": return typeof(fluid);
+                case "Boiler": return typeof(BoilerPlant);
+                case "Chp": return typeof(CHP);
+                case "Profile": return typeof(ProfileData);
+                case "Zone": return typeof(SystemZone);
+            }
+            return TypeOf(x) ?? (x.StartsWith("Modifier") ? TypeOf("ProfileData" + x) : null);
+        }
+
+        // a profile's modifiers: its children of the ProfileDataModifier kinds
+        IEnumerable<XElement> Modifiers() => El.Elements().Where(e => e.Attribute("of") == null && e.Name.LocalName.StartsWith("ProfileDataModifier")
+            && Enum.IsDefined(typeof(tpdProfileDataModifierType), "tpd" + e.Name.LocalName));
 
         // the stand-in holds a systems document, not the engine that simulates it
         internal static string NoEngine() => "The systems engine is not part of the stand-in; results come from the document's file";
@@ -218,39 +255,57 @@ namespace TPD
         {
             result = null;
             var n = binder.Name;
-            if (n == "GetFuelSourceCount" && args.Length == 0) { result = Raw("FuelSource") == null ? 0 : 1; return true; }
-            if (n.StartsWith("Get", StringComparison.OrdinalIgnoreCase) && n.EndsWith("Count", StringComparison.Ordinal) && args.Length == 0)
+            var a = args.Length;
+            string x = n.StartsWith("Get", StringComparison.OrdinalIgnoreCase) || n.StartsWith("Set") || n.StartsWith("Add") ? n.Substring(3) : n.StartsWith("Remove") ? n.Substring(6) : null;
+            switch (n)
             {
-                var t = TypeOf(n.Substring(3, n.Length - 8));
-                if (t == null) return false;
-                result = Count(t); return true;
-            }
-            if (n.StartsWith("Get", StringComparison.OrdinalIgnoreCase))
-            {
-                var x = n.Substring(3);
                 // a component's fuel is a reference to one of the energy centre's fuel sources
-                if (x == "FuelSource" && args.Length == 1) { result = Member("FuelSource"); return true; }
-                if (args.Length == 0 && x == "Position") { result = Position(); return true; }
-                if (args.Length == 0 && (x == "FullName" || x == "DynamicName")) { result = FullName(); return true; }
-                if (args.Length == 0)
-                {
-                    result = Member(x) ?? (TypeOf(x) is Type u ? W(El.Ancestors().FirstOrDefault(e => TypeOf(e.Name.LocalName) is Type k && u.IsAssignableFrom(k))) : null);
-                    if (result == null && Raw(x) is string s) result = new Value(s);
-                    return true;
-                }
-                if (args.Length == 2 && (x == "InputPipe" || x == "OutputPipe")) { result = Joined<Pipe>(x == "InputPipe", args[0]).Skip(Convert.ToInt32(args[1]) - 1).FirstOrDefault(); return true; }
-                if (args.Length == 2 && (x == "InputDuct" || x == "OutputDuct")) { result = Joined<Duct>(x == "InputDuct", args[0]).Skip(Convert.ToInt32(args[1]) - 1).FirstOrDefault(); return true; }
-                if (args.Length == 1 && (x == "InputPipeCount" || x == "OutputPipeCount")) { result = Joined<Pipe>(x == "InputPipeCount", args[0]).Count(); return true; }
-                if (args.Length == 1 && (x == "InputDuctCount" || x == "OutputDuctCount")) { result = Joined<Duct>(x == "InputDuctCount", args[0]).Count(); return true; }
-                if (args.Length == 1 && TypeOf(x) is Type t) { result = Nth(t, args[0]); return true; }
-                if (args.Length == 1) { result = At(x, args[0]); return true; }
+                case "GetFuelSourceCount": result = Raw("FuelSource") == null ? 0 : 1; return true;
+                case "GetFuelSource": result = Member("FuelSource"); return true;
+                case "SetFuelSource": Put("FuelSource", args[1]); return true;
+                case "GetFullName": case "GetDynamicName": result = FullName(); return true;
+                case "GetPosition": result = Position(); return true;
+                case "SetPosition": Put("PosX", args[0]); Put("PosY", args[1]); return true;
+                case "SetSize": Put("Width", args[0]); Put("Height", args[1]); return true;
+                case "GetModifierCount": result = Modifiers().Count(); return true;
+                case "GetModifier": result = W(Modifiers().Skip(Convert.ToInt32(args[0]) - 1).FirstOrDefault()); return true;
+                case "GetModifierType": result = Enum.Parse(typeof(tpdProfileDataModifierType), "tpd" + Modifiers().Skip(Convert.ToInt32(args[0]) - 1).First().Name.LocalName); return true;
+                case "RemoveModifier": Modifiers().Skip(Convert.ToInt32(args[0]) - 1).Take(1).ToList().ForEach(e => e.Remove()); return true;
+                case "ClearModifiers": Modifiers().ToList().ForEach(e => e.Remove()); return true;
+                case "DeleteAllControllers": El.Elements().Where(e => Kind("Controller").IsAssignableFrom(TypeOf(e.Name.LocalName) ?? typeof(string))).Remove(); return true;
+                case "GetControlArcCount": case "GetSensorArcCount": result = ArcsAt(x.Substring(0, x.Length - 5), a == 1 ? args[0] : null).Count(); return true;
+                case "GetControlArc": case "GetSensorArc": result = ArcsAt(x, args[0]).Skip(Convert.ToInt32(args[1]) - 1).FirstOrDefault(); return true;
+                case "GetInputPipe": case "GetOutputPipe": result = Joined<Pipe>(x == "InputPipe", args[0]).Skip(Convert.ToInt32(args[1]) - 1).FirstOrDefault(); return true;
+                case "GetInputDuct": case "GetOutputDuct": result = Joined<Duct>(x == "InputDuct", args[0]).Skip(Convert.ToInt32(args[1]) - 1).FirstOrDefault(); return true;
+                case "GetInputPipeCount": case "GetOutputPipeCount": result = Joined<Pipe>(x == "InputPipeCount", args[0]).Count(); return true;
+                case "GetInputDuctCount": case "GetOutputDuctCount": result = Joined<Duct>(x == "InputDuctCount", args[0]).Count(); return true;
             }
-            if (n == "SetPosition" && args.Length == 2) { Put("PosX", args[0]); Put("PosY", args[1]); return true; }
-            if (n == "SetSize" && args.Length == 2) { Put("Width", args[0]); Put("Height", args[1]); return true; }
-            if (n == "SetFuelSource" && args.Length == 2) { Put("FuelSource", args[1]); return true; }
-            if (n.StartsWith("Set", StringComparison.Ordinal) && args.Length == 1) { Put(n.Substring(3), args[0]); return true; }
-            if (n.StartsWith("Set", StringComparison.Ordinal) && args.Length == 2) { SetAt(n.Substring(3), args[0], args[1]); return true; }
-            if (n.StartsWith("Remove", StringComparison.Ordinal) && args.Length == 0) { Put(n.Substring(6), null); return true; }
+            if (x == null) return false;
+            if (n.StartsWith("Get", StringComparison.OrdinalIgnoreCase) && x.EndsWith("Count") && a == 0)
+            {
+                // children of a kind, else a count the file holds
+                var t = Kind(x.Substring(0, x.Length - 5));
+                result = t != null ? Count(t) : Get<int>(x);
+                return true;
+            }
+            if (n.StartsWith("Get", StringComparison.OrdinalIgnoreCase) && a == 0)
+            {
+                // the part or reference of that name, else the nearest enclosing object of that kind, else a value
+                result = Member(x) ?? (Kind(x) is Type u ? W(El.Ancestors().FirstOrDefault(e => TypeOf(e.Name.LocalName) is Type k && u.IsAssignableFrom(k))) : null);
+                if (result == null && Raw(x) is string v) result = new Value(v);
+                return true;
+            }
+            if (n.StartsWith("Get", StringComparison.OrdinalIgnoreCase) && a == 1)
+            {
+                result = Kind(x) is Type t ? (object)Nth(t, args[0]) : At(x, args[0]);
+                return true;
+            }
+            if (n.StartsWith("Add") && a == 0 && Kind(x) is Type add) { result = Add(add); return true; }
+            if (n.StartsWith("Add") && a == 1 && args[0] is TpdObject o) { AddRef(o); return true; }
+            if (n.StartsWith("Remove") && a == 1 && args[0] is TpdObject r) { RemoveKid(r); return true; }
+            if (n.StartsWith("Remove") && a == 0) { Put(x, null); return true; }
+            if (n.StartsWith("Set") && a == 1) { Put(x, args[0]); return true; }
+            if (n.StartsWith("Set") && a == 2) { SetAt(x, args[0], args[1]); return true; }
             return false;
         }
 

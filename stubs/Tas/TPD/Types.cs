@@ -210,8 +210,8 @@ namespace TPD
         public object DutyType { get => Any("DutyType"); }
         public int GetControlArcCount(object a0) => ArcsTo(a0);
         public CoolingGroup GetCoolingGroup() => Obj<CoolingGroup>("CoolingGroup");
-        public DesignConditionLoad GetDesignCondition(object a0) => (DesignConditionLoad)Nth(typeof(DesignConditionLoad), a0);
-        public int GetDesignConditionCount() => Count(typeof(DesignConditionLoad));
+        public DesignConditionLoad GetDesignCondition(object a0) => (DesignConditionLoad)DesignOwner().Nth(typeof(DesignConditionLoad), a0);
+        public int GetDesignConditionCount() => DesignOwner().Count(typeof(DesignConditionLoad));
         public string GetFullName() => FullName();
         public PlantSchedule GetSchedule() => Obj<PlantSchedule>("Schedule");
         public string GUID { get => GUIDValue; set => Put("GUID", value); }
@@ -599,8 +599,8 @@ namespace TPD
         public object DutyType { get => Any("DutyType"); }
         public object Efficiency { get => Any("Efficiency"); }
         public int GetControlArcCount(object a0) => ArcsTo(a0);
-        public DesignConditionLoad GetDesignCondition(object a0) => (DesignConditionLoad)Nth(typeof(DesignConditionLoad), a0);
-        public int GetDesignConditionCount() => Count(typeof(DesignConditionLoad));
+        public DesignConditionLoad GetDesignCondition(object a0) => (DesignConditionLoad)DesignOwner().Nth(typeof(DesignConditionLoad), a0);
+        public int GetDesignConditionCount() => DesignOwner().Count(typeof(DesignConditionLoad));
         public string GetFullName() => FullName();
         public HeatingGroup GetHeatingGroup() => Obj<HeatingGroup>("HeatingGroup");
         public PlantSchedule GetSchedule() => Obj<PlantSchedule>("Schedule");
@@ -1152,8 +1152,8 @@ namespace TPD
         public object Effectiveness { get => Any("Effectiveness"); }
         public object ElectricalLoad { get => Any("ElectricalLoad"); }
         public object Flags { get => Any("Flags"); }
-        public DesignConditionLoad GetDesignCondition(object a0) => (DesignConditionLoad)Nth(typeof(DesignConditionLoad), a0);
-        public int GetDesignConditionCount() => Count(typeof(DesignConditionLoad));
+        public DesignConditionLoad GetDesignCondition(object a0) => (DesignConditionLoad)DesignOwner().Nth(typeof(DesignConditionLoad), a0);
+        public int GetDesignConditionCount() => DesignOwner().Count(typeof(DesignConditionLoad));
         public string GetFullName() => FullName();
         public PlantSchedule GetSchedule() => Obj<PlantSchedule>("Schedule");
         public string GUID { get => GUIDValue; set => Put("GUID", value); }
@@ -1172,8 +1172,8 @@ namespace TPD
     {
         public object Duty { get => Any("Duty"); }
         public object DutyFraction { get => Any("DutyFraction"); }
-        public DesignConditionLoad GetDesignCondition(object a0) => (DesignConditionLoad)Nth(typeof(DesignConditionLoad), a0);
-        public int GetDesignConditionCount() => Count(typeof(DesignConditionLoad));
+        public DesignConditionLoad GetDesignCondition(object a0) => (DesignConditionLoad)DesignOwner().Nth(typeof(DesignConditionLoad), a0);
+        public int GetDesignConditionCount() => DesignOwner().Count(typeof(DesignConditionLoad));
         public ElectricalGroup GetElectricalGroup() => Obj<ElectricalGroup>("ElectricalGroup");
         public string GetFullName() => FullName();
         public PlantSchedule GetSchedule() => Obj<PlantSchedule>("Schedule");
