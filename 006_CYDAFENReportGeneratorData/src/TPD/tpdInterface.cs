@@ -3,7 +3,6 @@ namespace TPD
     /// <summary>
     /// What type of external conditions are used in a simulation.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdExternalConditionsSource")]
     public enum tpdExternalConditionsSource {
         /// <summary>
         /// TSD weather data is used (default).
@@ -19,7 +18,6 @@ namespace TPD
     /// <summary>
     /// Fan control types
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdFanControlType")]
     public enum tpdFanControlType {
         /// <summary>
         /// &lt;i&gt;Constant flow and fixed fan speed&lt;/i&gt;.
@@ -32,11 +30,11 @@ namespace TPD
         /// loads.
         /// </summary>
         tpdFanControlVariableSpeed,
+        tpdFanControlTemperature,
     }
     /// <summary>
     /// Fan Coil Control Method.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdFancoilControlMethod")]
     public enum tpdFancoilControlMethod {
         /// <summary>
         /// &lt;i&gt;Constant fan speed constant air flow&lt;/i&gt;.
@@ -60,7 +58,6 @@ namespace TPD
     /// <summary>
     /// Flow Rate sources.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdFlowRateType")]
     public enum tpdFlowRateType {
         /// <summary>Not a valid flow rate.</summary>
         tpdFlowRateNone,
@@ -83,11 +80,15 @@ namespace TPD
         /// Use the sized flow as a proportion of all attached zones.
         /// </summary>
         tpdFlowRateAllAttachedZonesSized,
+        tpdFlowRate_FlowPerArea,
+        tpdFlowRate_FlowPerAreaofZone,
+        tpdFlowRate_FlowPerOccupant,
+        tpdFlowRate_FlowPerTotalFloorArea,
+        tpdFlowRate_Total,
     }
     /// <summary>
     /// Free cooling enhancements to built-up fans.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdFreeCoolingType")]
     public enum tpdFreeCoolingType {
         /// <summary>
         /// Not active.
@@ -110,7 +111,6 @@ namespace TPD
     /// <summary>
     /// Type of data item to graph.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdGraphType")]
     public enum tpdGraphType {
         /// <summary>Graph demand and consumption.</summary>
         tpdGraphTypeDemandConsumption = 1,
@@ -138,7 +138,6 @@ namespace TPD
     /// <summary>
     /// Type of heat pump heating system.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdHeatPumpType")]
     public enum tpdHeatPumpType {
         /// <summary>
         /// A single-split heat pump.
@@ -165,7 +164,6 @@ namespace TPD
     /// <summary>
     /// Load distribution methods.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdLoadDistribution")]
     public enum tpdLoadDistribution {
         /// <summary>
         /// None-Simple.
@@ -196,7 +194,6 @@ namespace TPD
     /// <summary>
     /// Manufacturer indicator for icon display.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdManufacturerIcon")]
     public enum tpdManufacturerIcon {
         /// <summary>
         /// tpdManuNone is set to -1 so that it sits below every real manufacturer value; zero is
@@ -216,7 +213,6 @@ namespace TPD
     /// <summary>
     /// Optimiser Schedule Mode.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdOptimiserScheduleMode")]
     public enum tpdOptimiserScheduleMode {
         /// <summary>
         /// Economiser available.
@@ -242,7 +238,6 @@ namespace TPD
     /// <summary>
     /// Type of curve used for modifier.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdProfileDataCurveType")]
     public enum tpdProfileDataCurveType {
         /// <summary>No-curve used</summary>
         tpdProfileDataCurveLinear,
@@ -264,7 +259,6 @@ namespace TPD
     /// <summary>
     /// How the profile data is modified against other system values.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdProfileDataModifierMultiplier")]
     public enum tpdProfileDataModifierMultiplier {
         /// <summary>Data is multiplied by the modified.</summary>
         tpdProfileDataModifierMultiply,
@@ -278,7 +272,6 @@ namespace TPD
     /// <summary>
     /// Type of profile data driving modifier.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdProfileDataModifierType")]
     public enum tpdProfileDataModifierType {
         /// <summary>Data is driven to a user specified once only value.</summary>
         tpdProfileDataModifierYearly,
@@ -296,7 +289,6 @@ namespace TPD
     /// <summary>
     /// Type of internal and external data to be modifier by table (controlled) profile.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdProfileDataVariableType")]
     public enum tpdProfileDataVariableType {
         /// <summary>External dry bulb temperature, in °C.</summary>
         tpdProfileDataVariableODB,
@@ -400,7 +392,6 @@ namespace TPD
     /// <summary>
     /// Periods of Time for Results.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdResultsPeriod")]
     public enum tpdResultsPeriod {
         /// <summary>
         /// The period members are numbered implicitly from 0 in order of increasing length: hourly
@@ -412,6 +403,7 @@ namespace TPD
         tpdResultsPeriodWeekly,
         tpdResultsPeriodMonthly,
         tpdResultsPeriodAnnual,
+        tpdPeakDayEachMonth,
     }
     /// <summary>
     /// Describes the type of a schedule function - the method by which it is
@@ -423,7 +415,6 @@ namespace TPD
     /// another zone, or,  on many other things. Functions are built-in, or can
     /// be Lua scripts.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdScheduleFunctionType")]
     public enum tpdScheduleFunctionType {
         /// <summary>A non-functional schedule that is still a schedule.</summary>
         tpdScheduleFunctionNone,
@@ -436,7 +427,6 @@ namespace TPD
     /// Type of schedule (the duration is from the parent).
     /// We do not have a daily schedule... as this would be part of a bigger one.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdScheduleType")]
     public enum tpdScheduleType {
         /// <summary>Schedule is Off.</summary>
         tpdScheduleNone,
@@ -452,7 +442,6 @@ namespace TPD
     /// create a composite sensor which is capable of triggering calculation
     /// when different conditions are satisfied.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdSensorPresetType")]
     public enum tpdSensorPresetType {
         /// <summary>Lower limit of a variable.</summary>
         tpdLowerLimit = 1,
@@ -464,7 +453,6 @@ namespace TPD
     /// <summary>
     /// Type of sensor present.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdSensorType")]
     public enum tpdSensorType {
         /// <summary>Sensor reads temperature.</summary>
         tpdTempSensor = 1,
@@ -501,7 +489,6 @@ namespace TPD
     /// another condition. Typically this is used to allow an internal condition
     /// to track the temperature of the external air to extend free-cooling periods.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdSetpointMethod")]
     public enum tpdSetpointMethod {
         /// <summary>No setpoint changes.</summary>
         tpdSetpointNone,
@@ -516,7 +503,6 @@ namespace TPD
     /// Data intervals calculated in the simulation.
     /// Fields are set in tpsSIMData_t struct is the file to OR to indicate what is output
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdSimulationData")]
     public enum tpdSimulationData {
         /// <summary>No Simulartion.</summary>
         tpdSimulationDataNone = 0,
@@ -540,7 +526,6 @@ namespace TPD
     /// <summary>
     /// Determines how a secondary air flow rate will be used in the sizing process.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdSizeFlowMethod")]
     public enum tpdSizeFlowMethod {
         /// <summary>A flow rate defined by value and units of m3/s per square metre.</summary>
         tpdSizeFlowPerMeterSquared,
@@ -570,7 +555,6 @@ namespace TPD
     /// <summary>
     /// Sizing methods.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdSizeMethod")]
     public enum tpdSizeMethod {
         /// <summary>No sizing calculation is performed.</summary>
         tpdSizeMethodNormal,
@@ -592,7 +576,6 @@ namespace TPD
     /// <summary>
     /// Determines which beginning quantity is used to size a ZType.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdSizedVariable")]
     public enum tpdSizedVariable {
         /// <summary>No variable is sized.</summary>
         tpdSizedVariableNone,
@@ -602,11 +585,12 @@ namespace TPD
         tpdSizedVariableSize,
         /// <summary>Size is set and sizing not needed.</summary>
         tpdSizedVariableSizeDone,
+        tpdSizedVariableextractoractiveheatingload,
+        tpdSizedVariableRatio,
     }
     /// <summary>
     /// Surface classification types.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdSurfaceMarkSpec")]
     public enum tpdSurfaceMarkSpec {
         /// <summary>
         /// These members are spaced as single bit values, 0, 2 and 4, so they can be tested with a
@@ -624,7 +608,6 @@ namespace TPD
     /// <summary>
     /// Flags defining how many elements of the u_special array are used.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdSystemZoneFlags")]
     public enum tpdSystemZoneFlags {
         /// <summary>Displacement ventilation flag.</summary>
         tpdSystemZoneFlagDisplacementVent = 1 << 0,
@@ -636,7 +619,6 @@ namespace TPD
     /// <summary>
     /// Simulation data intervals calculated in the simulation
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdTimeOfUseType")]
     public enum tpdTimeOfUseType {
         /// <summary>Direct value.</summary>
         tpdTimeOfUseValue = 1,
@@ -650,7 +632,6 @@ namespace TPD
     /// <summary>
     /// Allocation of the component to the zone, or system.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeIdentifier("bf6249f7-0436-4d7d-b97b-00f850f194ad", "TPD.tpdZoneComponentPosition")]
     public enum tpdZoneComponentPosition {
         /// <summary>Not part of the zone, or a system.</summary>
         tpdZoneComponentInZone,
