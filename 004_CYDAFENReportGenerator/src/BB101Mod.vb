@@ -89,7 +89,7 @@ Module BB101Mod
             ' Naturally ventilated zones use 1500 ppm for the daily average and 2000 ppm for the
             ' peak; mechanically ventilated zones use 1000 and 1500. Hybrid limits are set per day
             ' below, and other types keep 0.
-            If keyval.Value.systemType = BB101SystemType.Naturally Then
+            If keyval.Value.systemType = BB101SystemType.NaturalVent Then
                 dailyAverageLimit = nonScholClassroomLimit
                 absoluteLimit = scholOccupierLimit
             ElseIf keyval.Value.systemType = BB101SystemType.MechVent Then

@@ -286,9 +286,9 @@ Module DaylightingMod
                                 ' The Lux display option plots lux. Any other option plots
                                 ' daylight factor.
                                 If b_Metric = True Then
-                                    oZonePlan.DisplayResults(Controls.TasDrawZones.ZoneResultDisplays.rdLux)
+                                    oZonePlan.DisplayResults(Controls.TasDrawZones.ZoneResultDisplays.Lux)
                                 Else
-                                    oZonePlan.DisplayResults(Controls.TasDrawZones.ZoneResultDisplays.rdDaylightFactor)
+                                    oZonePlan.DisplayResults(Controls.TasDrawZones.ZoneResultDisplays.DaylightFactor)
                                 End If
 
                                 oZonePlan.DisplaySettings.ColourBar.SetColourMap(Controls.TasDrawZones.ColourMaps.NewRainbowColours) 'This one looks nice

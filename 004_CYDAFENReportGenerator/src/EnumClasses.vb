@@ -48,4 +48,5 @@ Public Enum BETypes
     SOLARPANEL = 18
     EXPOSEDFLOOR = 19
     VEHICLEDOOR = 20
+    tAirflowPath = 21
 End Enum

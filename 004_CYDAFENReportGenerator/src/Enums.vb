@@ -150,3 +150,52 @@ Public Enum sideFacingZone As Integer
     inner = 0
     outer = 1
 End Enum
+
+''' <summary>
+''' Data source numbers for AddDataSourceItem: the sizing rows go to the report's first source.
+''' </summary>
+Public Enum DataItemTypes As Integer
+    ditSizingItem = 1
+End Enum
+
+''' <summary>
+''' Results columns of the systems components read by SystemsComponentMethods.getResults; columns 1
+''' to 8 of an air-side component hold the air state, its own results follow from 9.
+''' </summary>
+Public Enum resObjectIHeatingCoil As Integer
+    LossGainIdx = 9
+End Enum
+
+Public Enum resObjectICoolingCoil As Integer
+    LossGainIdx = 9
+    LakeHeatGainIdx = 10
+End Enum
+
+Public Enum resObjectIDXCoil As Integer
+    LossGain1Idx = 9
+    LossGain2Idx = 10
+    LakeHeatGainIdx = 11
+End Enum
+
+Public Enum resObjectIFan As Integer
+    FanLoadIdx = 9
+End Enum
+
+Public Enum resObjectISteamHumidifier As Integer
+    HumidifierMoistureIdx = 9
+    ElectricTrackingIdx = 10
+End Enum
+
+Public Enum resObjectISprayhumidifier As Integer
+    sprayHumidifierFreshwaterUse = 9
+    sprayHumidifierLakeHeatGain = 10
+    sprayHumidifierElecLoad = 11
+End Enum
+
+Public Enum resObjectILoad As Integer
+    LoadLoadIdx = 1
+End Enum
+
+Public Enum resObjectIRadiator As Integer
+    LossGainIdx = 1
+End Enum

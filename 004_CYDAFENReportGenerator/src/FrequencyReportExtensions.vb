@@ -4,6 +4,7 @@ Module FrequencyReportExtensions
     ''' Maps each option to its localized resource string. Any option without a case here throws, so
     ''' each new enum member needs its own case.
     ''' </summary>
+    <Runtime.CompilerServices.Extension()>
     Public Function ToTranslatedString(o As ConnectedZoneOption) As String
         Select Case o
             Case ConnectedZoneOption.EquipmentLatent : Return My.Resources.tpdFreq_EquipmentLatent

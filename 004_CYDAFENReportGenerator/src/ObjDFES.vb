@@ -86,7 +86,7 @@ Public Class DFESLoadsStorage
             Dim Temparray(24) As Single
             Dim ArrayStart As Integer = day * 24 - 23
             Dim TempIteration As Integer = 1
-            For hour = ArrayStart To ArrayStart + 23
+            For hour As Integer = ArrayStart To ArrayStart + 23
                 ' With WindSpeed 0.1, dry bulb 24 and radiant 26 give 25. With WindSpeed 0 the
                 ' result is the radiant value alone. The same formula is used in
                 ' calculateDeltaTArray.
@@ -103,7 +103,7 @@ Public Class DFESLoadsStorage
             Dim Temparray(24) As Boolean
             Dim ArrayStart As Integer = day * 24 - 23
             Dim TempIteration As Integer = 1
-            For hour = ArrayStart To ArrayStart + 23
+            For hour As Integer = ArrayStart To ArrayStart + 23
                 Temparray(TempIteration) = occupancyArrayField(hour)
                 TempIteration += 1
             Next
@@ -119,13 +119,13 @@ Public Class DFESLoadsStorage
         Dim TempIteration As Integer = 1
         ' Type 1 fills dry bulb and type 2 fills radiant. Any other type throws.
         If temperatureType = 1 Then
-            For hour = ArrayStart To ArrayStart + 23
+            For hour As Integer = ArrayStart To ArrayStart + 23
                 drybulbArrayField(hour) = array(TempIteration)
                 TempIteration += 1
             Next
 
         ElseIf temperatureType = 2 Then
-            For hour = ArrayStart To ArrayStart + 23
+            For hour As Integer = ArrayStart To ArrayStart + 23
                 radiantArrayField(hour) = array(TempIteration)
                 TempIteration += 1
             Next
@@ -137,7 +137,7 @@ Public Class DFESLoadsStorage
     Public Sub calculateOccHours(ByVal array As Array, ByVal day As Integer)
         Dim ArrayStart As Integer = day * 24 - 23
         Dim TempIteration As Integer = 1
-        For hour = ArrayStart To ArrayStart + 23
+        For hour As Integer = ArrayStart To ArrayStart + 23
             ' Only values above zero count as occupied. Earlier flags for these hours are
             ' overwritten.
             If array(TempIteration) > 0 Then
@@ -152,7 +152,7 @@ Public Class DFESLoadsStorage
     Public Sub addToVentilationArray(ByVal array As Array, day As Integer)
         Dim ArrayStart As Integer = day * 24 - 23
         Dim TempIteration As Integer = 1
-        For hour = ArrayStart To ArrayStart + 23
+        For hour As Integer = ArrayStart To ArrayStart + 23
             ventArray(hour) = array(TempIteration)
             TempIteration += 1
         Next
@@ -161,7 +161,7 @@ Public Class DFESLoadsStorage
     Public Sub addToPollutantArray(ByVal array As Array, day As Integer)
         Dim ArrayStart As Integer = day * 24 - 23
         Dim TempIteration As Integer = 1
-        For hour = ArrayStart To ArrayStart + 23
+        For hour As Integer = ArrayStart To ArrayStart + 23
             pollutantArray(hour) = array(TempIteration)
             TempIteration += 1
         Next
@@ -176,7 +176,7 @@ Public Class DFESLoadsStorage
             Dim ArrayStart As Integer = day * 24 - 23
             Dim TempIteration As Integer = 1
             Dim operativeTemp As Single
-            For hour = ArrayStart To ArrayStart + 23
+            For hour As Integer = ArrayStart To ArrayStart + 23
                 operativeTemp = (drybulbArrayField(hour) * Math.Sqrt((10 * WindSpeed)) + radiantArrayField(hour)) / (1 + Math.Sqrt((10 * WindSpeed)))
                 ' Rounds away from zero to whole degrees: operative 25.5 against 24 stores 2, and
                 ' 22.5 stores -2.
@@ -191,7 +191,7 @@ Public Class DFESLoadsStorage
             Dim Temparray(24) As Single
             Dim ArrayStart As Integer = day * 24 - 23
             Dim TempIteration As Integer = 1
-            For hour = ArrayStart To ArrayStart + 23
+            For hour As Integer = ArrayStart To ArrayStart + 23
                 Temparray(TempIteration) = deltaTarray(hour)
                 TempIteration += 1
             Next

@@ -69,7 +69,7 @@ Friend Module SolarMod
                 tsdZone = simData.GetBuildingData.GetZoneData(zoneindex)
                 DailyZoneResultsArray = tsdZone.GetDailyZoneResult(day, 7)
                 c3Zone = dictZone.Item(tsdZone.zoneGUID)
-                For hour = 1 To 24
+                For hour As Integer = 1 To 24
                     c3Zone.SolarGain += DailyZoneResultsArray(hour)
                 Next hour
                 zoneindex += 1

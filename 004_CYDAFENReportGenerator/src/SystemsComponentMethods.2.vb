@@ -85,7 +85,7 @@ Partial Class SystemsComponentMethods
             If HeX.ExchCalcType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcEfficiency Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
                 _obj.ComponentPropertySet(i + 1) = RM.GetString("System_Efficiency")
-                modifierCheck(HeX.Efficiency, _obj, i + 1, TasConv.UnitType.tasUnitless)
+                modifierCheck(HeX.Efficiency, _obj, i + 1, TasConv.UnitType.typeDimensionless)
                 i = i + 2
             ElseIf HeX.ExchCalcType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcNTU Then
                 ' No increment follows the NTU helper. The bypass row below is therefore written
@@ -111,7 +111,7 @@ Partial Class SystemsComponentMethods
                     i = i + 1
                     Return
                 Else
-                    modifierCheck(HeX.Setpoint, _obj, i, TasConv.UnitType.tasTemperature)
+                    modifierCheck(HeX.Setpoint, _obj, i, TasConv.UnitType.typeTemperature)
                 End If
                 i = i + 1
 
@@ -122,7 +122,7 @@ Partial Class SystemsComponentMethods
                 ' A second setpoint row appears only for the two both-ways setpoint positions.
                 If HeX.setpointposition = TPD.tpdExchangerPosition.tpdExchangerPositionBothWaysPrim Or HeX.setpointposition = TPD.tpdExchangerPosition.tpdExchangerPositionBothWaysSec Then
                     _obj.ComponentPropertySet(i) = RM.GetString("System_Setpoint2")
-                    modifierCheck(HeX.Setpoint2, _obj, i, TasConv.UnitType.tasTemperature)
+                    modifierCheck(HeX.Setpoint2, _obj, i, TasConv.UnitType.typeTemperature)
                     i = i + 1
                     Return
                 End If
@@ -149,7 +149,7 @@ Partial Class SystemsComponentMethods
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_OverallEfficiency")
 
-            modifierCheck(pump.OverallEfficiency, _obj, i, TasConv.UnitType.tasUnitless)
+            modifierCheck(pump.OverallEfficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Partload")
@@ -164,7 +164,7 @@ Partial Class SystemsComponentMethods
             ' The stored pressure is converted to display units and rounded to 2 decimals.
             ' Math.Round defaults to round-half-to-even, so a display value of 0.125 shows as
             ' 0.12. ToString uses the current culture's decimal separator.
-            pressure.Init(pump.Pressure, TasConv.UnitType.tasTotalPressure)
+            pressure.Init(pump.Pressure, TasConv.UnitType.typePressure)
             _obj.ComponentPropertySet(i) = String.Format("{0} {1}", Math.Round(pressure.GetDisplayVal, 2).ToString, pressure.GetUnitString)
             i = i + 1
 
@@ -188,7 +188,7 @@ Partial Class SystemsComponentMethods
             ' component type, and the header text set just before it must describe that selection.
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_Load") '4th parameter boolean showElectrical
 
-            getResults(pump, _obj, 4, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(pump, _obj, 4, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
         ElseIf isTypeTank Then
@@ -205,15 +205,15 @@ Partial Class SystemsComponentMethods
             ' row sits one index lower when the bit is set.
             If (tank.Flags And TPD.tpdTankFlags.tpdTankFlagLossRateDefined) <> 0 Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_DefinedHeatLossRate")
-                setDoubleValue(tank.DefinedHeatLoss, _obj, i, TasConv.UnitType.tasHeatLossRate)
+                setDoubleValue(tank.DefinedHeatLoss, _obj, i, TasConv.UnitType.typeThermalPower)
                 i = i + 1
             Else
                 _obj.ComponentPropertySet(i) = RM.GetString("System_InsulationConductivity")
-                setDoubleValue(tank.InsConductivity, _obj, i, TasConv.UnitType.tasThermalConductivity)
+                setDoubleValue(tank.InsConductivity, _obj, i, TasConv.UnitType.typeConductivity)
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_InsulationThickness")
-                setDoubleValue(tank.InsThickness, _obj, i, TasConv.UnitType.tasLength)
+                setDoubleValue(tank.InsThickness, _obj, i, TasConv.UnitType.typeDistance)
                 i = i + 1
             End If
 
@@ -234,12 +234,12 @@ Partial Class SystemsComponentMethods
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Volume")
-            setDoubleValue(tank.Volume, _obj, i, TasConv.UnitType.tasVolume)
+            setDoubleValue(tank.Volume, _obj, i, TasConv.UnitType.typeVolume)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_HeightTopToBottom")
 
-            setDoubleValue(tank.Height, _obj, i, TasConv.UnitType.tasHeight)
+            setDoubleValue(tank.Height, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_SetpointMethod")
@@ -253,7 +253,7 @@ Partial Class SystemsComponentMethods
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_Setpoint")
 
-                modifierCheck(tank.Setpoint, _obj, i, TasConv.UnitType.tasTemperature)
+                modifierCheck(tank.Setpoint, _obj, i, TasConv.UnitType.typeTemperature)
                 i = i + 1
 
             Else
@@ -262,20 +262,20 @@ Partial Class SystemsComponentMethods
             End If
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_HE2")
-            setDoubleValue(tank.HeatExEff1, _obj, i, TasConv.UnitType.tasUnitless)
+            setDoubleValue(tank.HeatExEff1, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_HE3")
-            setDoubleValue(tank.HeatExEff2, _obj, i, TasConv.UnitType.tasUnitless)
+            setDoubleValue(tank.HeatExEff2, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_AmbTempOutsideTank")
-            modifierCheck(tank.AmbTemp, _obj, i, TasConv.UnitType.tasTemperature)
+            modifierCheck(tank.AmbTemp, _obj, i, TasConv.UnitType.typeTemperature)
             i = i + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_StorageLosses") '4th parameter boolean showElectrical
 
-            getResults(tank, _obj, 5, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(tank, _obj, 5, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
         ElseIf isTypeValve Then
@@ -296,7 +296,7 @@ Partial Class SystemsComponentMethods
             If (v.Capacity <> 0 And v.DesignPressureDrop = 0) Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_Capacity")
 
-                setDoubleValue(v.Capacity, _obj, i, TasConv.UnitType.tasFlowCapacity)
+                setDoubleValue(v.Capacity, _obj, i, TasConv.UnitType.typeFlowCapacity)
                 i = i + 1
             ElseIf (v.Capacity = 0 And v.DesignPressureDrop = 0) Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_Capacity")
@@ -311,7 +311,7 @@ Partial Class SystemsComponentMethods
             Else
                 _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop")
 
-                setDoubleValue(v.DesignPressureDrop, _obj, i, TasConv.UnitType.tasPipeFriction)
+                setDoubleValue(v.DesignPressureDrop, _obj, i, TasConv.UnitType.typePressure)
                 i = i + 1
 
                 getPlantRoomFlowRate(v, _obj, i)
@@ -324,7 +324,7 @@ Partial Class SystemsComponentMethods
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_DesignFlowCapacitySignal")
 
-                setDoubleValue(v.DesignCapacitySignal, _obj, i, TasConv.UnitType.tasUnitless)
+                setDoubleValue(v.DesignCapacitySignal, _obj, i, TasConv.UnitType.typeDimensionless)
                 i = i + 1
             End If
         ElseIf isTypePipeLoss Then
@@ -340,28 +340,28 @@ Partial Class SystemsComponentMethods
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Length")
-            setDoubleValue(p.length, _obj, i, TasConv.UnitType.tasLength)
+            setDoubleValue(p.length, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_PipeInsideDiameter")
-            setDoubleValue(p.PipeDiamIn, _obj, i, TasConv.UnitType.tasLength)
+            setDoubleValue(p.PipeDiamIn, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_PipeOutsideDiameter")
-            setDoubleValue(p.PipeDiamOut, _obj, i, TasConv.UnitType.tasLength)
+            setDoubleValue(p.PipeDiamOut, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_PipeConductivity")
-            setDoubleValue(p.PipeConductivity, _obj, i, TasConv.UnitType.tasThermalConductivity)
+            setDoubleValue(p.PipeConductivity, _obj, i, TasConv.UnitType.typeConductivity)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_InsulThick")
-            setDoubleValue(p.InsThickness, _obj, i, TasConv.UnitType.tasLength)
+            setDoubleValue(p.InsThickness, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_InsulConductivity")
 
-            setDoubleValue(p.InsConductivity, _obj, i, TasConv.UnitType.tasThermalConductivity)
+            setDoubleValue(p.InsConductivity, _obj, i, TasConv.UnitType.typeConductivity)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_HeatExchangerType")
@@ -372,15 +372,15 @@ Partial Class SystemsComponentMethods
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_GroundConductivity")
-                setDoubleValue(p.GrConductivity, _obj, i, TasConv.UnitType.tasThermalConductivity)
+                setDoubleValue(p.GrConductivity, _obj, i, TasConv.UnitType.typeConductivity)
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_GroundHeatCapacity")
-                setDoubleValue(p.GrHeatCapacity, _obj, i, TasConv.UnitType.tasVolumetricHeatCapacity)
+                setDoubleValue(p.GrHeatCapacity, _obj, i, TasConv.UnitType.typeDimensionless)
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_GroundDensity")
-                setDoubleValue(p.GrDensity, _obj, i, TasConv.UnitType.tasDensity)
+                setDoubleValue(p.GrDensity, _obj, i, TasConv.UnitType.typeDensity)
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_UndisturbedGroundTemperature")
@@ -393,7 +393,7 @@ Partial Class SystemsComponentMethods
                     ' leaving the branch.
                     Return
                 Else
-                    setDoubleValue(p.GrTemp, _obj, i, TasConv.UnitType.tasTemperature)
+                    setDoubleValue(p.GrTemp, _obj, i, TasConv.UnitType.typeTemperature)
                 End If
 
             Else
@@ -401,7 +401,7 @@ Partial Class SystemsComponentMethods
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_AmbientTemp")
-                modifierCheck(p.AmbTemp, _obj, i, TasConv.UnitType.tasTemperature)
+                modifierCheck(p.AmbTemp, _obj, i, TasConv.UnitType.typeTemperature)
                 i = i + 1
                 Return
             End If
@@ -449,25 +449,25 @@ Partial Class SystemsComponentMethods
 
             ' The helper fills the setpoint row at i. Exactly one row is counted for its output by
             ' the increment that follows.
-            checkForSetpointAndController(c, _obj, i, 1, TasConv.UnitType.tasTemperature)
+            checkForSetpointAndController(c, _obj, i, 1, TasConv.UnitType.typeTemperature)
 
 
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
-            modifierCheck(c.Efficiency, _obj, i, TasConv.UnitType.tasUnitless)
+            modifierCheck(c.Efficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Duty")
-            reportSizedVariablesWithModifiers(c.Duty, _obj, i, TasConv.UnitType.tasPower)
+            reportSizedVariablesWithModifiers(c.Duty, _obj, i, TasConv.UnitType.typeThermalPower)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_ExtraFanLoad")
-            modifierCheck(c.CondenserFanLoad, _obj, i, TasConv.UnitType.tasPercent)
+            modifierCheck(c.CondenserFanLoad, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_Demand") '4th parameter boolean showElectrical
-            getResults(c, _obj, 4, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(c, _obj, 4, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             If c.IsDirectAbsChiller = 0 Then
@@ -475,7 +475,7 @@ Partial Class SystemsComponentMethods
             Else
                 _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_TotalConsumption") '4th parameter boolean showElectrical
             End If
-            getResults(c, _obj, 5, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(c, _obj, 5, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             If c.IsDirectAbsChiller = 0 Then
@@ -484,12 +484,12 @@ Partial Class SystemsComponentMethods
                 _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_PrimaryConsumption") '4th parameter boolean showElectrical
             End If
 
-            getResults(c, _obj, 6, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(c, _obj, 6, True, TasConv.UnitType.typeThermalPower, resultsHeader)
 
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_FanLoad") '4th parameter boolean showElectrical
-            getResults(c, _obj, 7, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(c, _obj, 7, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
         ElseIf isTypeWaterSourceChillers Then
@@ -534,25 +534,25 @@ Partial Class SystemsComponentMethods
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Setpoint") 'Setpoint
-            checkForSetpointAndController(WSc, _obj, i, 1, TasConv.UnitType.tasTemperature)
+            checkForSetpointAndController(WSc, _obj, i, 1, TasConv.UnitType.typeTemperature)
 
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
 
-            modifierCheck(WSc.Efficiency, _obj, i, TasConv.UnitType.tasUnitless)
+            modifierCheck(WSc.Efficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Duty")
 
-            reportSizedVariablesWithModifiers(WSc.Duty, _obj, i, TasConv.UnitType.tasPower)
+            reportSizedVariablesWithModifiers(WSc.Duty, _obj, i, TasConv.UnitType.typeThermalPower)
             i = i + 1
 
             If WSc.IsDirectAbsChiller = 0 Then 'if it is not an absorption chiller
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_MotorEfficiency")
 
-                modifierCheck(WSc.MotorEfficiency, _obj, i, TasConv.UnitType.tasPercent)
+                modifierCheck(WSc.MotorEfficiency, _obj, i, TasConv.UnitType.typePercentage)
                 i = i + 1
             End If
 
@@ -578,7 +578,7 @@ Partial Class SystemsComponentMethods
                 If WSc.ExchCalcType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcEfficiency Then
                     _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
                     _obj.ComponentPropertySet(i + 1) = RM.GetString("System_ExchangerEfficiency")
-                    modifierCheck(WSc.ExchangerEfficiency, _obj, i + 1, TasConv.UnitType.tasUnitless)
+                    modifierCheck(WSc.ExchangerEfficiency, _obj, i + 1, TasConv.UnitType.typeDimensionless)
                     i = i + 2
                 ElseIf WSc.ExchCalcType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcNTU Then
                     GetExchangerNTUProperties(WSc, _obj, i)
@@ -586,11 +586,11 @@ Partial Class SystemsComponentMethods
             End If
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryLoad")
-            modifierCheck(WSc.AncillaryLoad, _obj, i, TasConv.UnitType.tasPercent)
+            modifierCheck(WSc.AncillaryLoad, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_Demand") '4th parameter boolean showElectrical
-            getResults(WSc, _obj, 4, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(WSc, _obj, 4, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             If WSc.IsDirectAbsChiller = 0 Then
@@ -598,7 +598,7 @@ Partial Class SystemsComponentMethods
             Else
                 _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_TotalConsumption") '4th parameter boolean showElectrical
             End If
-            getResults(WSc, _obj, 5, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(WSc, _obj, 5, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             If WSc.IsDirectAbsChiller = 0 Then
@@ -607,11 +607,11 @@ Partial Class SystemsComponentMethods
                 _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_PrimaryConsumption") '4th parameter boolean showElectrical
             End If
 
-            getResults(WSc, _obj, 6, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(WSc, _obj, 6, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_AncillaryLoad") '4th parameter boolean showElectrical
-            getResults(WSc, _obj, 7, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(WSc, _obj, 7, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
         ElseIf isTypeAbsChillers Then
@@ -646,23 +646,23 @@ Partial Class SystemsComponentMethods
                 i = i + 1
             End If
             _obj.ComponentPropertySet(i) = RM.GetString("System_Setpoint") 'Setpoint
-            checkForSetpointAndController(abs, _obj, i, 1, TasConv.UnitType.tasTemperature)
+            checkForSetpointAndController(abs, _obj, i, 1, TasConv.UnitType.typeTemperature)
 
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
 
-            modifierCheck(abs.Efficiency, _obj, i, TasConv.UnitType.tasUnitless)
+            modifierCheck(abs.Efficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Duty")
 
-            reportSizedVariablesWithModifiers(abs.Duty, _obj, i, TasConv.UnitType.tasPower)
+            reportSizedVariablesWithModifiers(abs.Duty, _obj, i, TasConv.UnitType.typeThermalPower)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_MinimumLeavingTempTop") 'setpoint
 
-            modifierCheck(abs.MinOutTempSource, _obj, i, TasConv.UnitType.tasTemperature)
+            modifierCheck(abs.MinOutTempSource, _obj, i, TasConv.UnitType.typeTemperature)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryFuelSource")
@@ -670,19 +670,19 @@ Partial Class SystemsComponentMethods
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryLoad")
-            modifierCheck(abs.AncillaryLoad, _obj, i, TasConv.UnitType.tasPercent)
+            modifierCheck(abs.AncillaryLoad, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_Demand")
-            getResults(abs, _obj, 4, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(abs, _obj, 4, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_Consumption")
-            getResults(abs, _obj, 5, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(abs, _obj, 5, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_AncillaryLoad")
-            getResults(abs, _obj, 6, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(abs, _obj, 6, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
         ElseIf isTypeIceChillers Then
@@ -755,38 +755,38 @@ Partial Class SystemsComponentMethods
 
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Setpoint") 'Setpoint
-            checkForSetpointAndController(ic, _obj, i, 1, TasConv.UnitType.tasTemperature)
+            checkForSetpointAndController(ic, _obj, i, 1, TasConv.UnitType.typeTemperature)
 
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
 
-            modifierCheck(ic.Efficiency, _obj, i, TasConv.UnitType.tasUnitless)
+            modifierCheck(ic.Efficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
             If ic.IsWaterSource = 0 Then 'this is a bug in tpd to workaround
                 _obj.ComponentPropertySet(i) = RM.GetString("System_IceMakingEff")
 
-                modifierCheck(ic.IceMakingEfficiency, _obj, i, TasConv.UnitType.tasUnitless)
+                modifierCheck(ic.IceMakingEfficiency, _obj, i, TasConv.UnitType.typeDimensionless)
                 i = i + 1
             End If
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Duty")
 
-            reportSizedVariablesWithModifiers(ic.Duty, _obj, i, TasConv.UnitType.tasPower)
+            reportSizedVariablesWithModifiers(ic.Duty, _obj, i, TasConv.UnitType.typeThermalPower)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_IceCapacity")
-            reportSizedVariablesWithModifiers(ic.IceCapacity, _obj, i, TasConv.UnitType.tasEnergy)
+            reportSizedVariablesWithModifiers(ic.IceCapacity, _obj, i, TasConv.UnitType.typeThermalEnergy)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_InitialIceReserve")
 
-            setDoubleValue(ic.InitialIceReserve, _obj, i, TasConv.UnitType.tasPercent)
+            setDoubleValue(ic.InitialIceReserve, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_IceMeltChillerFraction")
 
-            setDoubleValue(ic.IceMeltChillerFraction, _obj, i, TasConv.UnitType.tasUnitless)
+            setDoubleValue(ic.IceMeltChillerFraction, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_CoolingWithIce")
@@ -812,45 +812,45 @@ Partial Class SystemsComponentMethods
             If ic.IsWaterSource <> 0 Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_MotorEfficiency")
 
-                modifierCheck(ic.MotorEfficiency, _obj, i, TasConv.UnitType.tasPercent)
+                modifierCheck(ic.MotorEfficiency, _obj, i, TasConv.UnitType.typePercentage)
                 i = i + 1
             End If
             If ic.IsWaterSource = 0 Then '1 sizing
                 _obj.ComponentPropertySet(i) = RM.GetString("System_ExtraFanLoad")
 
-                modifierCheck(ic.CondenserFanLoad, _obj, i, TasConv.UnitType.tasPercent)
+                modifierCheck(ic.CondenserFanLoad, _obj, i, TasConv.UnitType.typePercentage)
                 i = i + 1
             End If
             _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryLoad")
 
-            modifierCheck(ic.AncillaryLoad, _obj, i, TasConv.UnitType.tasPercent)
+            modifierCheck(ic.AncillaryLoad, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_Demand") '4th parameter boolean showElectrical
-            getResults(ic, _obj, 4, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(ic, _obj, 4, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_Consumption") '4th parameter boolean showElectrical
-            getResults(ic, _obj, 5, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(ic, _obj, 5, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_WaterCooling") '4th parameter boolean showElectrical
-            getResults(ic, _obj, 6, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(ic, _obj, 6, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_Compressor") '4th parameter boolean showElectrical
-            getResults(ic, _obj, 8, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(ic, _obj, 8, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_AncillaryLoad") '4th parameter boolean showElectrical
-            getResults(ic, _obj, 9, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(ic, _obj, 9, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             ' Only the non-water-source ice chiller gets the fan load header, so this type ends
             ' with five or six results headers.
             If ic.IsWaterSource = 0 Then '1 sizing
                 _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_FanLoad") '4th parameter boolean showElectrical
-                getResults(ic, _obj, 10, True, TasConv.UnitType.tasPower, resultsHeader)
+                getResults(ic, _obj, 10, True, TasConv.UnitType.typeThermalPower, resultsHeader)
                 resultsHeader = resultsHeader + 1
             End If
 
@@ -889,35 +889,35 @@ Partial Class SystemsComponentMethods
             getRefrigeHeatPumpDuty(AShp, _obj, i, True)
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_StandbyPower")
-            setDoubleValue(AShp.StandbyPower, _obj, i, TasConv.UnitType.tasPower)
+            setDoubleValue(AShp.StandbyPower, _obj, i, TasConv.UnitType.typeThermalPower)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryLoad")
-            modifierCheck(AShp.AncillaryLoad, _obj, i, TasConv.UnitType.tasPercent)
+            modifierCheck(AShp.AncillaryLoad, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_HeatingDemand") '4th parameter boolean showElectrical
-            getResults(AShp, _obj, 1, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(AShp, _obj, 1, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_CoolingDemand") '4th parameter boolean showElectrical
-            getResults(AShp, _obj, 2, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(AShp, _obj, 2, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_Consumption") '4th parameter boolean showElectrical
-            getResults(AShp, _obj, 3, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(AShp, _obj, 3, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_Compressor") '4th parameter boolean showElectrical
-            getResults(AShp, _obj, 4, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(AShp, _obj, 4, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_FanLoad") '4th parameter boolean showElectrical
-            getResults(AShp, _obj, 5, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(AShp, _obj, 5, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_AncillaryLoad") '4th parameter boolean showElectrical
-            getResults(AShp, _obj, 6, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(AShp, _obj, 6, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
         ElseIf isTypeWaterSourcesdHP Then
@@ -956,35 +956,35 @@ Partial Class SystemsComponentMethods
             getRefrigeHeatPumpDuty(WShp, _obj, i, False)
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_MotorEfficiency")
-            modifierCheck(WShp.MotorEfficiency, _obj, i, TasConv.UnitType.tasPercent)
+            modifierCheck(WShp.MotorEfficiency, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_StandbyPower")
-            setDoubleValue(WShp.StandbyPower, _obj, i, TasConv.UnitType.tasPower)
+            setDoubleValue(WShp.StandbyPower, _obj, i, TasConv.UnitType.typeThermalPower)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryLoad")
-            modifierCheck(WShp.AncillaryLoad, _obj, i, TasConv.UnitType.tasPercent)
+            modifierCheck(WShp.AncillaryLoad, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_HeatingDemand") '4th parameter boolean showElectrical
-            getResults(WShp, _obj, 4, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(WShp, _obj, 4, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_CoolingDemand") '4th parameter boolean showElectrical
-            getResults(WShp, _obj, 5, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(WShp, _obj, 5, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_Consumption") '4th parameter boolean showElectrical
-            getResults(WShp, _obj, 6, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(WShp, _obj, 6, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_Compressor") '4th parameter boolean showElectrical
-            getResults(WShp, _obj, 7, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(WShp, _obj, 7, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_AncillaryLoad") '4th parameter boolean showElectrical
-            getResults(WShp, _obj, 8, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(WShp, _obj, 8, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
         ElseIf isTypeWaterSourceHP2 Then
@@ -1031,7 +1031,7 @@ Partial Class SystemsComponentMethods
             If WShp2.getControlArcCount(2) > 0 Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_ControllerTemp")
             Else
-                modifierCheck(WShp2.HeatingSetpoint, _obj, i, TasConv.UnitType.tasTemperature)
+                modifierCheck(WShp2.HeatingSetpoint, _obj, i, TasConv.UnitType.typeTemperature)
             End If
             i = i + 1
 
@@ -1041,57 +1041,57 @@ Partial Class SystemsComponentMethods
             If WShp2.getControlArcCount(1) > 0 Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_ControllerTemp")
             Else
-                modifierCheck(WShp2.CoolingSetpoint, _obj, i, TasConv.UnitType.tasTemperature)
+                modifierCheck(WShp2.CoolingSetpoint, _obj, i, TasConv.UnitType.typeTemperature)
             End If
 
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_HeatingEfficiency")
 
-            modifierCheck(WShp2.HeatingEfficiency, _obj, i, TasConv.UnitType.tasUnitless)
+            modifierCheck(WShp2.HeatingEfficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_CoolingEfficiency")
 
-            modifierCheck(WShp2.CoolingEfficiency, _obj, i, TasConv.UnitType.tasUnitless)
+            modifierCheck(WShp2.CoolingEfficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_HeatingDuty")
-            reportSizedVariablesWithModifiers(WShp2.HeatingDuty, _obj, i, TasConv.UnitType.tasPower)
+            reportSizedVariablesWithModifiers(WShp2.HeatingDuty, _obj, i, TasConv.UnitType.typeThermalPower)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_CoolingDuty")
-            reportSizedVariablesWithModifiers(WShp2.CoolingDuty, _obj, i, TasConv.UnitType.tasPower)
+            reportSizedVariablesWithModifiers(WShp2.CoolingDuty, _obj, i, TasConv.UnitType.typeThermalPower)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_MotorEfficiency")
 
-            modifierCheck(WShp2.MotorEfficiency, _obj, i, TasConv.UnitType.tasPercent)
+            modifierCheck(WShp2.MotorEfficiency, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryLoad")
-            modifierCheck(WShp2.AncillaryLoad, _obj, i, TasConv.UnitType.tasPercent)
+            modifierCheck(WShp2.AncillaryLoad, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_HeatingDemand") '4th parameter boolean showElectrical
-            getResults(WShp2, _obj, 4, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(WShp2, _obj, 4, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_CoolingDemand") '4th parameter boolean showElectrical
-            getResults(WShp2, _obj, 5, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(WShp2, _obj, 5, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_Consumption") '4th parameter boolean showElectrical
-            getResults(WShp2, _obj, 6, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(WShp2, _obj, 6, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_Compressor") '4th parameter boolean showElectrical
-            getResults(WShp2, _obj, 7, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(WShp2, _obj, 7, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_AncillaryLoad") '4th parameter boolean showElectrical
-            getResults(WShp2, _obj, 8, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(WShp2, _obj, 8, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
         ElseIf isTypeCoolingTowers Then
             Dim ct As TPD.CoolingTower = TryCast(_component, TPD.CoolingTower)
@@ -1121,12 +1121,12 @@ Partial Class SystemsComponentMethods
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_CoolingSetpoint")
 
-            checkForSetpointAndController(ct, _obj, i, 1, TasConv.UnitType.tasTemperature)
+            checkForSetpointAndController(ct, _obj, i, 1, TasConv.UnitType.typeTemperature)
 
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_MinimumApproach")
-            setDoubleValue(ct.MinApproach, _obj, i, TasConv.UnitType.tasDeltaTemperature)
+            setDoubleValue(ct.MinApproach, _obj, i, TasConv.UnitType.typeTemperatureRange)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_VariableSpeedFans")
@@ -1141,16 +1141,16 @@ Partial Class SystemsComponentMethods
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_FanSFP")
 
-            modifierCheck(ct.FanSFP, _obj, i, TasConv.UnitType.tasSFP)
+            modifierCheck(ct.FanSFP, _obj, i, TasConv.UnitType.typeSFP)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_HeatTransferCoe")
-            setDoubleValue(ct.HeatTransCoeff, _obj, i, TasConv.UnitType.tasThermalConductivity)
+            setDoubleValue(ct.HeatTransCoeff, _obj, i, TasConv.UnitType.typeConductivity)
             i = i + 1
             _obj.ComponentPropertySet(i) = RM.GetString("System_HeatTransferSurfaceArea")
 
             ' The value text written here is what the sized test further down inspects.
-            reportSizedVariablesWithModifiers(ct.HeatTransSurfArea, _obj, i, TasConv.UnitType.tasArea, True)
+            reportSizedVariablesWithModifiers(ct.HeatTransSurfArea, _obj, i, TasConv.UnitType.typeArea, True)
             ' Keeps the surface area row index so its value can be inspected after the air flow
             ' rows have moved i on.
             Dim HeatTransSurfAreaProperty As Integer = i
@@ -1164,11 +1164,11 @@ Partial Class SystemsComponentMethods
             ' Absolute fan sizing writes the maximum and minimum air flow rows in turn. The other
             ' sizings keep the maximum row for later and add ratio rows.
             If ct.FanSizingType = TPD.tpdSizedVariable.tpdSizedVariableValue Then
-                modifierCheck(ct.MaxAirFlowRate, _obj, i, TasConv.UnitType.tasFlowRate)
+                modifierCheck(ct.MaxAirFlowRate, _obj, i, TasConv.UnitType.typeVolumeFlowRate)
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_MinAirFlowRate")
-                setDoubleValue(ct.MinAirFlowRate, _obj, i, TasConv.UnitType.tasFlowRate)
+                setDoubleValue(ct.MinAirFlowRate, _obj, i, TasConv.UnitType.typeVolumeFlowRate)
                 i = i + 1
             Else
                 ' Steps past the maximum air flow row without writing its value, so the minimum
@@ -1177,16 +1177,16 @@ Partial Class SystemsComponentMethods
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_MinAirFlowRate")
-                setDoubleValue(ct.MinAirFlowRate, _obj, i, TasConv.UnitType.tasFlowRate)
+                setDoubleValue(ct.MinAirFlowRate, _obj, i, TasConv.UnitType.typeVolumeFlowRate)
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_MinAirFlowSizeRatio")
-                setDoubleValue(ct.FanLoadRatio, _obj, i, TasConv.UnitType.tasUnitless)
+                setDoubleValue(ct.FanLoadRatio, _obj, i, TasConv.UnitType.typeDimensionless)
                 i = i + 1
 
                 If ct.FanSizingType = TPD.tpdSizedVariable.tpdSizedVariableextractoractiveheatingload Then
                     _obj.ComponentPropertySet(i) = RM.GetString("System_FanLoadRatio")
-                    setDoubleValue(ct.FanLoadRatio, _obj, i, TasConv.UnitType.tasUnitless)
+                    setDoubleValue(ct.FanLoadRatio, _obj, i, TasConv.UnitType.typeDimensionless)
                     i = i + 1
                     ' Fills the value of the maximum air flow row kept earlier with the ratio
                     ' label. If FanSizingType matches neither ratio branch, that row keeps only
@@ -1194,7 +1194,7 @@ Partial Class SystemsComponentMethods
                     _obj.ComponentPropertySet(MaxAirFlowRateProperty) = RM.GetString("System_FanLoadRatio")
                 ElseIf ct.FanSizingType = TPD.tpdSizedVariable.tpdSizedVariableRatio Then
                     _obj.ComponentPropertySet(i) = RM.GetString("System_AirFlowToWaterFlowRatio")
-                    setDoubleValue(ct.AirWaterFlowRatio, _obj, i, TasConv.UnitType.tasUnitless)
+                    setDoubleValue(ct.AirWaterFlowRatio, _obj, i, TasConv.UnitType.typeDimensionless)
                     i = i + 1
                     ' Same fill-in of the kept maximum air flow row, for the air-to-water flow
                     ' ratio case.
@@ -1214,7 +1214,7 @@ Partial Class SystemsComponentMethods
             If _obj.ComponentPropertyRead(HeatTransSurfAreaProperty).Substring(0, key.Length) = key Then 'its a sizing
                 _obj.ComponentPropertySet(i) = RM.GetString("System_DesignWaterFlowRate")
                 If ct.WaterFlowSizingType = TPD.tpdSizedVariable.tpdSizedVariableValue Then
-                    setDoubleValue(ct.DesignWaterFlowRate, _obj, i, TasConv.UnitType.tasVolumetricFlowRate)
+                    setDoubleValue(ct.DesignWaterFlowRate, _obj, i, TasConv.UnitType.typeLiquidVolumeFlowRate)
                     i = i + 1
                 ElseIf ct.WaterFlowSizingType = TPD.tpdSizedVariable.tpdSizedVariableextractoractiveheatingload Or ct.WaterFlowSizingType = TPD.tpdSizedVariable.tpdSizedVariableRatio Then
                     _obj.ComponentPropertySet(i) = RM.GetString("System_AsPumpDesignFlowRate")
@@ -1226,11 +1226,11 @@ Partial Class SystemsComponentMethods
                 ' An absolute wetbulb source shows the plain value. The other sources show a
                 ' described value, and only the final case adds the limiting wetbulb row.
                 If ct.DesignExternalWetbulbSource = TPD.tpdSizedVariable.tpdSizedVariableValue Then
-                    setDoubleValue(ct.DesignExternalWetbulb, _obj, i, TasConv.UnitType.tasTemperature)
+                    setDoubleValue(ct.DesignExternalWetbulb, _obj, i, TasConv.UnitType.typeTemperature)
                     i = i + 1
                 ElseIf ct.DesignExternalWetbulbSource = TPD.tpdSizedVariable.tpdSizedVariableextractoractiveheatingload Then
                     des = RM.GetString("System_PeakExternalTemperature")
-                    setDoubleValue(ct.DesignExternalWetbulb, _obj, i, TasConv.UnitType.tasTemperature)
+                    setDoubleValue(ct.DesignExternalWetbulb, _obj, i, TasConv.UnitType.typeTemperature)
                     ' Reads back the value text that setDoubleValue just wrote at i and prefixes
                     ' it, so setDoubleValue must run first. For a value text X the row becomes the
                     ' peak external temperature text, a space, then X.
@@ -1239,59 +1239,59 @@ Partial Class SystemsComponentMethods
                     i = i + 1
                 Else
                     des = RM.GetString("System_MaxOperatingTemperature")
-                    setDoubleValue(ct.DesignExternalWetbulb, _obj, i, TasConv.UnitType.tasTemperature)
+                    setDoubleValue(ct.DesignExternalWetbulb, _obj, i, TasConv.UnitType.typeTemperature)
                     ' Same prefixing with the maximum operating temperature text. This source, and
                     ' any source not matched above, also adds a limiting wetbulb row.
                     _obj.ComponentPropertySet(i) = des & " " & _obj.ComponentPropertyRead(i)
 
                     i = i + 1
                     _obj.ComponentPropertySet(i) = RM.GetString("System_LimitingWetbulb")
-                    setDoubleValue(ct.LimitingWetbulb, _obj, i, TasConv.UnitType.tasTemperature)
+                    setDoubleValue(ct.LimitingWetbulb, _obj, i, TasConv.UnitType.typeTemperature)
                     i = i + 1
                 End If
                 _obj.ComponentPropertySet(i) = RM.GetString("System_DesignApproach")
-                setDoubleValue(ct.DesignApproach, _obj, i, TasConv.UnitType.tasDeltaTemperature)
+                setDoubleValue(ct.DesignApproach, _obj, i, TasConv.UnitType.typeTemperatureRange)
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_DesignRange")
-                setDoubleValue(ct.DesignRange, _obj, i, TasConv.UnitType.tasDeltaTemperature)
+                setDoubleValue(ct.DesignRange, _obj, i, TasConv.UnitType.typeTemperatureRange)
                 i = i + 1
             End If
             _obj.ComponentPropertySet(i) = RM.GetString("System_DriftLossAtMaxAirFlow")
 
-            setDoubleValue(ct.WaterDriftLoss, _obj, i, TasConv.UnitType.tasPercent)
+            setDoubleValue(ct.WaterDriftLoss, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_BlowdownConcentrationRatio")
 
-            setDoubleValue(ct.BlowdownConcentrationRatio, _obj, i, TasConv.UnitType.tasUnitless)
+            setDoubleValue(ct.BlowdownConcentrationRatio, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryLoad")
 
-            modifierCheck(ct.AncillaryLoad, _obj, i, TasConv.UnitType.tasPercent)
+            modifierCheck(ct.AncillaryLoad, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_CoolingOutput") '4th parameter boolean showElectrical
-            getResults(ct, _obj, 5, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(ct, _obj, 5, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_TotalConsumption") '4th parameter boolean showElectrical
-            getResults(ct, _obj, 6, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(ct, _obj, 6, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_FanLoad") '4th parameter boolean showElectrical
-            getResults(ct, _obj, 7, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(ct, _obj, 7, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_AncillaryLoad") '4th parameter boolean showElectrical
-            getResults(ct, _obj, 8, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(ct, _obj, 8, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_MakeUpWater") '4th parameter boolean showElectrical
             ' Make-up water is the only result here reported in volume units; the others use
             ' power.
-            getResults(ct, _obj, 9, True, TasConv.UnitType.tasVolume, resultsHeader)
+            getResults(ct, _obj, 9, True, TasConv.UnitType.typeVolume, resultsHeader)
             resultsHeader = resultsHeader + 1
 
         ElseIf isTypeHGHE Then
@@ -1307,48 +1307,48 @@ Partial Class SystemsComponentMethods
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_GroundDensity")
-            setDoubleValue(hghe.GroundDensity, _obj, i, TasConv.UnitType.tasDensity)
+            setDoubleValue(hghe.GroundDensity, _obj, i, TasConv.UnitType.typeDensity)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_GroundHeatCapacity")
-            setDoubleValue(hghe.GroundHeatCap, _obj, i, TasConv.UnitType.tasVolumetricHeatCapacity)
+            setDoubleValue(hghe.GroundHeatCap, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_GroundConductivity")
-            setDoubleValue(hghe.GroundConductivity, _obj, i, TasConv.UnitType.tasThermalConductivity)
+            setDoubleValue(hghe.GroundConductivity, _obj, i, TasConv.UnitType.typeConductivity)
             i = i + 1
 
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_GroundSolarReflectance")
-            setDoubleValue(hghe.GroundSolarReflectance, _obj, i, TasConv.UnitType.tasUnitless)
+            setDoubleValue(hghe.GroundSolarReflectance, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_PipeInsideDiameter")
-            setDoubleValue(hghe.PipeDiamIn, _obj, i, TasConv.UnitType.tasLength)
+            setDoubleValue(hghe.PipeDiamIn, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_PipeOutsideDiameter")
-            setDoubleValue(hghe.PipeDiamOut, _obj, i, TasConv.UnitType.tasLength)
+            setDoubleValue(hghe.PipeDiamOut, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_PipeConductivity")
-            setDoubleValue(hghe.PipeConductivity, _obj, i, TasConv.UnitType.tasThermalConductivity)
+            setDoubleValue(hghe.PipeConductivity, _obj, i, TasConv.UnitType.typeConductivity)
 
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_TotalPipeLength")
-            setDoubleValue(hghe.PipeLength, _obj, i, TasConv.UnitType.tasLength)
+            setDoubleValue(hghe.PipeLength, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_PipeSeperation")
-            setDoubleValue(hghe.PipeSeparation, _obj, i, TasConv.UnitType.tasLength)
+            setDoubleValue(hghe.PipeSeparation, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_PipeDepth")
-            setDoubleValue(hghe.PipeDepth, _obj, i, TasConv.UnitType.tasLength)
+            setDoubleValue(hghe.PipeDepth, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
         ElseIf isTypeSurfaceWaterExchangers Then
@@ -1364,28 +1364,28 @@ Partial Class SystemsComponentMethods
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
-            modifierCheck(SWE.Efficiency, _obj, i, TasConv.UnitType.tasUnitless)
+            modifierCheck(SWE.Efficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_PondVolume")
-            setDoubleValue(SWE.PondVolume, _obj, i, TasConv.UnitType.tasVolume)
+            setDoubleValue(SWE.PondVolume, _obj, i, TasConv.UnitType.typeVolume)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_PondSurfaceArea")
-            setDoubleValue(SWE.PondSurfaceArea, _obj, i, TasConv.UnitType.tasArea)
+            setDoubleValue(SWE.PondSurfaceArea, _obj, i, TasConv.UnitType.typeArea)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_PondPerimeter")
-            setDoubleValue(SWE.PondPerimeter, _obj, i, TasConv.UnitType.tasLength)
+            setDoubleValue(SWE.PondPerimeter, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_GroundConductivity")
-            setDoubleValue(SWE.GroundConductivity, _obj, i, TasConv.UnitType.tasThermalConductivity)
+            setDoubleValue(SWE.GroundConductivity, _obj, i, TasConv.UnitType.typeConductivity)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_WaterTableDepthBeneathPond")
 
-            setDoubleValue(SWE.WaterTableDepth, _obj, i, TasConv.UnitType.tasLength)
+            setDoubleValue(SWE.WaterTableDepth, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
         ElseIf isTypeSlinkyCoils Then
@@ -1400,49 +1400,49 @@ Partial Class SystemsComponentMethods
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_GroundDensity")
-            setDoubleValue(sCoil.GroundDensity, _obj, i, TasConv.UnitType.tasDensity)
+            setDoubleValue(sCoil.GroundDensity, _obj, i, TasConv.UnitType.typeDensity)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_GroundHeatCapacity")
-            setDoubleValue(sCoil.GroundHeatCap, _obj, i, TasConv.UnitType.tasVolumetricHeatCapacity)
+            setDoubleValue(sCoil.GroundHeatCap, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_GroundConductivity")
-            setDoubleValue(sCoil.GroundConductivity, _obj, i, TasConv.UnitType.tasThermalConductivity)
+            setDoubleValue(sCoil.GroundConductivity, _obj, i, TasConv.UnitType.typeConductivity)
             i = i + 1
 
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_GroundSolarReflectance")
-            setDoubleValue(sCoil.GroundSolarReflectance, _obj, i, TasConv.UnitType.tasUnitless)
+            setDoubleValue(sCoil.GroundSolarReflectance, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_PipeInsideDiameter")
-            setDoubleValue(sCoil.PipeDiamIn, _obj, i, TasConv.UnitType.tasLength)
+            setDoubleValue(sCoil.PipeDiamIn, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_PipeOutsideDiameter")
-            setDoubleValue(sCoil.PipeDiamOut, _obj, i, TasConv.UnitType.tasLength)
+            setDoubleValue(sCoil.PipeDiamOut, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_PipeConductivity")
 
-            setDoubleValue(sCoil.PipeConductivity, _obj, i, TasConv.UnitType.tasThermalConductivity)
+            setDoubleValue(sCoil.PipeConductivity, _obj, i, TasConv.UnitType.typeConductivity)
             i = i + 1
 
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_TrenchLength")
-            setDoubleValue(sCoil.TrenchLength, _obj, i, TasConv.UnitType.tasLength)
+            setDoubleValue(sCoil.TrenchLength, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_TrenchDepth")
-            setDoubleValue(sCoil.TrenchDepth, _obj, i, TasConv.UnitType.tasLength)
+            setDoubleValue(sCoil.TrenchDepth, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_LoopPitchDisplacement")
-            setDoubleValue(sCoil.LoopPitch, _obj, i, TasConv.UnitType.tasLength)
+            setDoubleValue(sCoil.LoopPitch, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_CoilConfiguration")
@@ -1453,7 +1453,7 @@ Partial Class SystemsComponentMethods
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_LoopWidth")
-                setDoubleValue(sCoil.LoopWidth, _obj, i, TasConv.UnitType.tasLength)
+                setDoubleValue(sCoil.LoopWidth, _obj, i, TasConv.UnitType.typeDistance)
                 i = i + 1
 
             Else
@@ -1461,7 +1461,7 @@ Partial Class SystemsComponentMethods
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_LoopHeight")
-                setDoubleValue(sCoil.LoopHeight, _obj, i, TasConv.UnitType.tasLength)
+                setDoubleValue(sCoil.LoopHeight, _obj, i, TasConv.UnitType.typeDistance)
                 i = i + 1
 
             End If
@@ -1482,27 +1482,27 @@ Partial Class SystemsComponentMethods
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_NumberOfBoreholes")
-            setDoubleValue(bh.NumBoreholes, _obj, i, TasConv.UnitType.tasUnitless)
+            setDoubleValue(bh.NumBoreholes, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_BoreholeLength")
-            setDoubleValue(bh.Bhlength, _obj, i, TasConv.UnitType.tasLength)
+            setDoubleValue(bh.Bhlength, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_BoreholeDiameter")
-            setDoubleValue(bh.Bhdiameter, _obj, i, TasConv.UnitType.tasLength)
+            setDoubleValue(bh.Bhdiameter, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_GroundConductivity")
-            setDoubleValue(bh.GroundConductivity, _obj, i, TasConv.UnitType.tasThermalConductivity)
+            setDoubleValue(bh.GroundConductivity, _obj, i, TasConv.UnitType.typeConductivity)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_GroundHeatCapacity")
-            setDoubleValue(bh.GroundHeatCapacity, _obj, i, TasConv.UnitType.tasVolumetricHeatCapacity)
+            setDoubleValue(bh.GroundHeatCapacity, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_GroundDensity")
-            setDoubleValue(bh.GroundDensity, _obj, i, TasConv.UnitType.tasDensity)
+            setDoubleValue(bh.GroundDensity, _obj, i, TasConv.UnitType.typeDensity)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_GFunctionReferenceRatio")
@@ -1512,19 +1512,19 @@ Partial Class SystemsComponentMethods
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_PipeInsideDiameter")
-            setDoubleValue(bh.PipeInDiameter, _obj, i, TasConv.UnitType.tasLength)
+            setDoubleValue(bh.PipeInDiameter, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_PipeOutsideDiameter")
-            setDoubleValue(bh.PipeOutDiameter, _obj, i, TasConv.UnitType.tasLength)
+            setDoubleValue(bh.PipeOutDiameter, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_PipeConductivity")
-            setDoubleValue(bh.PipeConductivity, _obj, i, TasConv.UnitType.tasThermalConductivity)
+            setDoubleValue(bh.PipeConductivity, _obj, i, TasConv.UnitType.typeConductivity)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_GroutThermalConductivity")
-            setDoubleValue(bh.GroutConductivity, _obj, i, TasConv.UnitType.tasThermalConductivity)
+            setDoubleValue(bh.GroutConductivity, _obj, i, TasConv.UnitType.typeConductivity)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_AverageGroundTemperature")
@@ -1536,7 +1536,7 @@ Partial Class SystemsComponentMethods
                 _obj.ComponentPropertySet(i) = RM.GetString("System_AsGroundWaterTemp")
 
             Else
-                setDoubleValue(bh.GroundTemp, _obj, i, TasConv.UnitType.tasTemperature)
+                setDoubleValue(bh.GroundTemp, _obj, i, TasConv.UnitType.typeTemperature)
             End If
             i = i + 1
 
@@ -1572,7 +1572,7 @@ Partial Class SystemsComponentMethods
             If dc.GetControlArcCount(TPD.tpdControlVariable.tpdControlVariableTemperature) > 0 Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_ControllerTemp")
             Else
-                modifierCheck(dc.CoolingSetpoint, _obj, i, TasConv.UnitType.tasTemperature)
+                modifierCheck(dc.CoolingSetpoint, _obj, i, TasConv.UnitType.typeTemperature)
             End If
             i = i + 1
 
@@ -1586,7 +1586,7 @@ Partial Class SystemsComponentMethods
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_FanSFP")
 
-            modifierCheck(dc.FanSFP, _obj, i, TasConv.UnitType.tasSFP)
+            modifierCheck(dc.FanSFP, _obj, i, TasConv.UnitType.typeSFP)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_CalcMethod")
@@ -1594,7 +1594,7 @@ Partial Class SystemsComponentMethods
             If dc.DryCoolerExchType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcEfficiency Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
                 _obj.ComponentPropertySet(i + 1) = RM.GetString("System_ExchangerEfficiency")
-                modifierCheck(dc.Efficiency, _obj, i + 1, TasConv.UnitType.tasUnitless)
+                modifierCheck(dc.Efficiency, _obj, i + 1, TasConv.UnitType.typeDimensionless)
                 i = i + 2
             ElseIf dc.DryCoolerExchType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcNTU Then
                 GetExchangerNTUProperties(dc, _obj, i)
@@ -1610,14 +1610,14 @@ Partial Class SystemsComponentMethods
                     _obj.ComponentPropertySet(i) = RM.GetString("System_UsingModifier")
                 Else
                     Dim flowRate As New TasConv.TasUnit
-                    flowRate.Init(dc.MaxFlowRate.Value(), TasConv.UnitType.tasFlowRate)
+                    flowRate.Init(dc.MaxFlowRate.Value(), TasConv.UnitType.typeVolumeFlowRate)
 
                     _obj.ComponentPropertySet(i) = String.Format("{0} {1}", Math.Round(flowRate.GetDisplayVal, 2).ToString, flowRate.GetUnitString)
                 End If
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_MinAirFlowRate")
-                setDoubleValue(dc.MinAirFlowRate, _obj, i, TasConv.UnitType.tasFlowRate)
+                setDoubleValue(dc.MinAirFlowRate, _obj, i, TasConv.UnitType.typeVolumeFlowRate)
                 i = i + 1
             ElseIf (dc.MaxFlowRate.Type = TPD.tpdSizedVariable.tpdSizedVariableextractoractiveheatingload) Or (dc.MaxFlowRate.Type = TPD.tpdSizedVariable.tpdSizedVariableextractoractiveheatingload) Then
                 ' A sized maximum air flow shows the hyphen-free sized text as its value.
@@ -1626,16 +1626,16 @@ Partial Class SystemsComponentMethods
 
                 i = i + 1
                 _obj.ComponentPropertySet(i) = RM.GetString("System_MinAirFlowRate")
-                setDoubleValue(dc.MinAirFlowRate, _obj, i, TasConv.UnitType.tasFlowRate)
+                setDoubleValue(dc.MinAirFlowRate, _obj, i, TasConv.UnitType.typeVolumeFlowRate)
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_MinAirFlowSizeRatio")
-                setDoubleValue(dc.MinAFRRatio, _obj, i, TasConv.UnitType.tasUnitless)
+                setDoubleValue(dc.MinAFRRatio, _obj, i, TasConv.UnitType.typeDimensionless)
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_DesignWaterFlowRate")
                 If dc.WaterFlowSizingType = TPD.tpdSizedVariable.tpdSizedVariableValue Then
-                    setDoubleValue(dc.DesignWaterFlowRate, _obj, i, TasConv.UnitType.tasVolumetricFlowRate)
+                    setDoubleValue(dc.DesignWaterFlowRate, _obj, i, TasConv.UnitType.typeLiquidVolumeFlowRate)
                     i = i + 1
                 ElseIf dc.WaterFlowSizingType = TPD.tpdSizedVariable.tpdSizedVariableextractoractiveheatingload Or dc.WaterFlowSizingType = TPD.tpdSizedVariable.tpdSizedVariableRatio Then
                     _obj.ComponentPropertySet(i) = RM.GetString("System_AsPumpDesignFlowRate")
@@ -1645,11 +1645,11 @@ Partial Class SystemsComponentMethods
                 _obj.ComponentPropertySet(i) = RM.GetString("System_DesignDrybulbTemperature")
                 Dim des As String = ""
                 If dc.DesignExternalDBSource = TPD.tpdSizedVariable.tpdSizedVariableValue Then
-                    setDoubleValue(dc.DesignExternalDB, _obj, i, TasConv.UnitType.tasTemperature)
+                    setDoubleValue(dc.DesignExternalDB, _obj, i, TasConv.UnitType.typeTemperature)
                     i = i + 1
                 ElseIf dc.DesignExternalDBSource = TPD.tpdSizedVariable.tpdSizedVariableextractoractiveheatingload Then
                     des = RM.GetString("System_PeakExternalTemperature")
-                    setDoubleValue(dc.DesignExternalDB, _obj, i, TasConv.UnitType.tasTemperature)
+                    setDoubleValue(dc.DesignExternalDB, _obj, i, TasConv.UnitType.typeTemperature)
 
                     ' Reads back the value just written at i and prefixes the peak external
                     ' temperature text with a space between. The setDoubleValue call above must
@@ -1658,7 +1658,7 @@ Partial Class SystemsComponentMethods
                     i = i + 1
                 Else
                     des = RM.GetString("System_MaxOperatingTemperature")
-                    setDoubleValue(dc.DesignExternalDB, _obj, i, TasConv.UnitType.tasTemperature)
+                    setDoubleValue(dc.DesignExternalDB, _obj, i, TasConv.UnitType.typeTemperature)
                     ' Same prefixing with the maximum operating temperature text. Any design
                     ' source other than the two above ends up here and adds the limiting drybulb
                     ' row.
@@ -1666,19 +1666,19 @@ Partial Class SystemsComponentMethods
                     i = i + 1
 
                     _obj.ComponentPropertySet(i) = RM.GetString("System_LimitingDrybulb")
-                    setDoubleValue(dc.LimitingDB, _obj, i, TasConv.UnitType.tasTemperature)
+                    setDoubleValue(dc.LimitingDB, _obj, i, TasConv.UnitType.typeTemperature)
                     i = i + 1
                 End If
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_DesignRange")
-                setDoubleValue(dc.DesignRange, _obj, i, TasConv.UnitType.tasDeltaTemperature)
+                setDoubleValue(dc.DesignRange, _obj, i, TasConv.UnitType.typeTemperatureRange)
                 i = i + 1
 
             End If
 
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_MinimumCoolingSetpointDeltaT")
-            setDoubleValue(dc.MinSetPDeltaTCooling, _obj, i, TasConv.UnitType.tasDeltaTemperature)
+            setDoubleValue(dc.MinSetPDeltaTCooling, _obj, i, TasConv.UnitType.typeTemperatureRange)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_UseEvaporativePreCooling")
@@ -1693,12 +1693,12 @@ Partial Class SystemsComponentMethods
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_Effectiveness")
 
-                modifierCheck(dc.PreCoolEffectiveness, _obj, i, TasConv.UnitType.tasUnitless)
+                modifierCheck(dc.PreCoolEffectiveness, _obj, i, TasConv.UnitType.typeDimensionless)
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_WaterFlowCapacity")
 
-                reportSizedVariablesWithModifiers(dc.PreCoolWaterFlowCap, _obj, i, TasConv.UnitType.tasFlowRate, True)
+                reportSizedVariablesWithModifiers(dc.PreCoolWaterFlowCap, _obj, i, TasConv.UnitType.typeVolumeFlowRate, True)
                 i = i + 1
             End If
 
@@ -1713,33 +1713,33 @@ Partial Class SystemsComponentMethods
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_HeatingSetpoint")
-                modifierCheck(dc.HeatingSetpoint, _obj, i, TasConv.UnitType.tasTemperature)
+                modifierCheck(dc.HeatingSetpoint, _obj, i, TasConv.UnitType.typeTemperature)
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_MinimumHeatingSetpointDeltaT")
-                setDoubleValue(dc.MinSetPDeltaTHeating, _obj, i, TasConv.UnitType.tasDeltaTemperature)
+                setDoubleValue(dc.MinSetPDeltaTHeating, _obj, i, TasConv.UnitType.typeTemperatureRange)
                 i = i + 1
             End If
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryLoad")
 
-            modifierCheck(dc.AncillaryLoad, _obj, i, TasConv.UnitType.tasPercent)
+            modifierCheck(dc.AncillaryLoad, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_HeatRejected") '4th parameter boolean showElectrical
-            getResults(dc, _obj, 5, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(dc, _obj, 5, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_TotalConsumption") '4th parameter boolean showElectrical
-            getResults(dc, _obj, 6, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(dc, _obj, 6, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_FanLoad") '4th parameter boolean showElectrical
-            getResults(dc, _obj, 7, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(dc, _obj, 7, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_AncillaryLoad") '4th parameter boolean showElectrical
-            getResults(dc, _obj, 8, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(dc, _obj, 8, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
         ElseIf isTypeBoilerPlant Then
@@ -1775,38 +1775,38 @@ Partial Class SystemsComponentMethods
 
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Setpoint") 'Setpoint
-            checkForSetpointAndController(b, _obj, i, 1, TasConv.UnitType.tasTemperature)
+            checkForSetpointAndController(b, _obj, i, 1, TasConv.UnitType.typeTemperature)
 
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
 
-            modifierCheck(b.Efficiency, _obj, i, TasConv.UnitType.tasUnitless)
+            modifierCheck(b.Efficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Duty")
 
-            reportSizedVariablesWithModifiers(b.Duty, _obj, i, TasConv.UnitType.tasPower)
+            reportSizedVariablesWithModifiers(b.Duty, _obj, i, TasConv.UnitType.typeThermalPower)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryLoad")
-            modifierCheck(b.AncillaryLoad, _obj, i, TasConv.UnitType.tasPercent)
+            modifierCheck(b.AncillaryLoad, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_Demand") '4th parameter boolean showElectrical
-            getResults(b, _obj, 4, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(b, _obj, 4, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_TotalConsumption") '4th parameter boolean showElectrical
-            getResults(b, _obj, 5, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(b, _obj, 5, True, TasConv.UnitType.typeThermalPower, resultsHeader)
 
             resultsHeader = resultsHeader + 1
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_PrimaryConsumption") '4th parameter boolean showElectrical
-            getResults(b, _obj, 6, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(b, _obj, 6, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_AncillaryLoad") '4th parameter boolean showElectrical
-            getResults(b, _obj, 7, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(b, _obj, 7, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
         ElseIf isTypeChps Then
@@ -1843,36 +1843,36 @@ Partial Class SystemsComponentMethods
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Setpoint") 'Setpoint
-            checkForSetpointAndController(ch, _obj, i, 1, TasConv.UnitType.tasTemperature)
+            checkForSetpointAndController(ch, _obj, i, 1, TasConv.UnitType.typeTemperature)
 
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
 
-            modifierCheck(ch.Efficiency, _obj, i, TasConv.UnitType.tasUnitless)
+            modifierCheck(ch.Efficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_HeatToPowerRatio")
 
-            modifierCheck(ch.HeatPowerRatio, _obj, i, TasConv.UnitType.tasUnitless)
+            modifierCheck(ch.HeatPowerRatio, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Duty")
 
-            reportSizedVariablesWithModifiers(ch.Duty, _obj, i, TasConv.UnitType.tasPower)
+            reportSizedVariablesWithModifiers(ch.Duty, _obj, i, TasConv.UnitType.typeThermalPower)
             i = i + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_HeatingDemand") '4th parameter boolean showElectrical
 
-            getResults(ch, _obj, 4, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(ch, _obj, 4, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_HeatingConsumption") '4th parameter boolean showElectrical
-            getResults(ch, _obj, 5, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(ch, _obj, 5, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_ElectricityGenerated") '4th parameter boolean showElectrical
-            getResults(ch, _obj, 6, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(ch, _obj, 6, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
         ElseIf isTypeSolarPanels Then
@@ -1891,17 +1891,17 @@ Partial Class SystemsComponentMethods
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Eta0")
 
-            setDoubleValue(sp.EtaZero, _obj, i, TasConv.UnitType.tasUnitless)
+            setDoubleValue(sp.EtaZero, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Alpha1")
 
-            setDoubleValue(sp.AlphaOne, _obj, i, TasConv.UnitType.tasKA)
+            setDoubleValue(sp.AlphaOne, _obj, i, TasConv.UnitType.typeThermalConductance)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Alpha2")
 
-            setDoubleValue(sp.AlphaTwo, _obj, i, TasConv.UnitType.tasKA2)
+            setDoubleValue(sp.AlphaTwo, _obj, i, TasConv.UnitType.typeSecondOrderConductance)
             i = i + 1
 
             ' No increment follows the shared panel helper, so the design flow rate row is written
@@ -1909,7 +1909,7 @@ Partial Class SystemsComponentMethods
             getGlobalPanelProperties(sp, _obj, i)
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_DesignFlowRate")
-            setDoubleValue(sp.DesignFlowPerM2, _obj, i, TasConv.UnitType.tasVolumetricFlowPerArea)
+            setDoubleValue(sp.DesignFlowPerM2, _obj, i, TasConv.UnitType.typeLiquidVolumeFlowRatePerArea)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_BypassIfGenerationIsNegative")
@@ -1922,7 +1922,7 @@ Partial Class SystemsComponentMethods
 
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_Generated") '4th parameter boolean showElectrical
-            getResults(sp, _obj, 4, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(sp, _obj, 4, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
         ElseIf isTypePVPanels Then
@@ -1944,47 +1944,47 @@ Partial Class SystemsComponentMethods
             If pv.UseSTC <> 0 Then
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_OutputAtSTC")
-                setDoubleValue(pv.OutputAtSTC, _obj, i, TasConv.UnitType.tasIrradiance)
+                setDoubleValue(pv.OutputAtSTC, _obj, i, TasConv.UnitType.typeThermalPowerSurfaceDensity)
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_DeratingFactor")
-                setDoubleValue(pv.DeratingFactor, _obj, i, TasConv.UnitType.tasPercentPerDeltaT)
+                setDoubleValue(pv.DeratingFactor, _obj, i, TasConv.UnitType.typeDimensionless)
                 i = i + 1
 
             Else
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_SolarConversionEfficiency")
 
-                modifierCheck(pv.PanelEfficiency, _obj, i, TasConv.UnitType.tasPercent)
+                modifierCheck(pv.PanelEfficiency, _obj, i, TasConv.UnitType.typePercentage)
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_ACInverterSize")
 
-                reportSizedVariablesWithModifiers(pv.InverterSize, _obj, i, TasConv.UnitType.tasPower, False)
+                reportSizedVariablesWithModifiers(pv.InverterSize, _obj, i, TasConv.UnitType.typeThermalPower, False)
                 i = i + 1
 
                 _obj.ComponentPropertySet(i) = RM.GetString("System_InverterEfficiency")
 
 
-                modifierCheck(pv.InverterEfficiency, _obj, i, TasConv.UnitType.tasPercent)
+                modifierCheck(pv.InverterEfficiency, _obj, i, TasConv.UnitType.typePercentage)
                 i = i + 1
 
             End If
 
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_MinimumIrradiance")
-            setDoubleValue(pv.MinIrradiance, _obj, i, TasConv.UnitType.tasIrradiance)
+            setDoubleValue(pv.MinIrradiance, _obj, i, TasConv.UnitType.typeThermalPowerSurfaceDensity)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_PowerTemperatureCoefficient")
-            setDoubleValue(pv.PowerTempCoeff, _obj, i, TasConv.UnitType.tasEnergyTemperatureRatio)
+            setDoubleValue(pv.PowerTempCoeff, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
             ' No increment follows this helper. It is the last property step for the PV panel.
             getGlobalPanelProperties(pv, _obj, i)
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_Generated") '4th parameter boolean showElectrical
-            getResults(pv, _obj, 1, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(pv, _obj, 1, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
         ElseIf isTypeWindTurbines Then
@@ -2003,31 +2003,31 @@ Partial Class SystemsComponentMethods
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_HubHeight")
-            setDoubleValue(wt.HubHeight, _obj, i, TasConv.UnitType.tasHeight)
+            setDoubleValue(wt.HubHeight, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_SweptHeight")
-            setDoubleValue(wt.Area, _obj, i, TasConv.UnitType.tasArea)
+            setDoubleValue(wt.Area, _obj, i, TasConv.UnitType.typeArea)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_MinimumWindSpeed")
-            setDoubleValue(wt.MinSpeed, _obj, i, TasConv.UnitType.tasSpeed)
+            setDoubleValue(wt.MinSpeed, _obj, i, TasConv.UnitType.typeSpeed)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_CutOffWindSpeed")
-            setDoubleValue(wt.CutOffSpeed, _obj, i, TasConv.UnitType.tasSpeed)
+            setDoubleValue(wt.CutOffSpeed, _obj, i, TasConv.UnitType.typeSpeed)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Multiplicity")
-            setDoubleValue(wt.Multiplicity, _obj, i, TasConv.UnitType.tasUnitless)
+            setDoubleValue(wt.Multiplicity, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
 
-            modifierCheck(wt.Efficiency, _obj, i, TasConv.UnitType.tasUnitless)
+            modifierCheck(wt.Efficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_Generated") '4th parameter boolean showElectrical
-            getResults(wt, _obj, 2, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(wt, _obj, 2, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
         ElseIf isTypeHeatingGroup Then
@@ -2054,11 +2054,11 @@ Partial Class SystemsComponentMethods
             i = i + 1
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_MinimumReturnTemperature")
-            setDoubleValue(hcol.MinimumReturnTemp, _obj, i, TasConv.UnitType.tasTemperature)
+            setDoubleValue(hcol.MinimumReturnTemp, _obj, i, TasConv.UnitType.typeTemperature)
             i = i + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_HeatingDemand") '4th parameter boolean showElectrical
-            getResults(hcol, _obj, 4, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(hcol, _obj, 4, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
         ElseIf isTypeCoolingGroup Then
@@ -2084,11 +2084,11 @@ Partial Class SystemsComponentMethods
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_MaximumReturnTemp")
 
-            setDoubleValue(cCol.MaximumReturnTemp, _obj, i, TasConv.UnitType.tasTemperature)
+            setDoubleValue(cCol.MaximumReturnTemp, _obj, i, TasConv.UnitType.typeTemperature)
             i = i + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_CoolingDemand") '4th parameter boolean showElectrical
-            getResults(cCol, _obj, 4, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(cCol, _obj, 4, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
         ElseIf isTypeDHWGroup Then
 
@@ -2116,11 +2116,11 @@ Partial Class SystemsComponentMethods
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_MinimumReturnTemperature")
 
-            setDoubleValue(dhw.MinimumReturnTemp, _obj, i, TasConv.UnitType.tasTemperature)
+            setDoubleValue(dhw.MinimumReturnTemp, _obj, i, TasConv.UnitType.typeTemperature)
             i = i + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_DHWDemand") '4th parameter boolean showElectrical
-            getResults(dhw, _obj, 4, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(dhw, _obj, 4, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
         ElseIf isTypeRefrigerantGroup Then
 
@@ -2134,15 +2134,15 @@ Partial Class SystemsComponentMethods
 
             _obj.ComponentPropertySet(i) = RM.GetString("System_PipeLength")
 
-            modifierCheck(rg.PipeLength, _obj, i, TasConv.UnitType.tasLength)
+            modifierCheck(rg.PipeLength, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_DHWDemand") '4th parameter boolean showElectrical
-            getResults(rg, _obj, 2, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(rg, _obj, 2, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_CoolingDemand") '4th parameter boolean showElectrical
-            getResults(rg, _obj, 3, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(rg, _obj, 3, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
         ElseIf isTypeFuelGroup Then
@@ -2159,7 +2159,7 @@ Partial Class SystemsComponentMethods
             i = i + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_FuelDemand") '4th parameter boolean showElectrical
-            getResults(fc, _obj, 4, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(fc, _obj, 4, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 
         ElseIf isTypeElectricalGroup Then
@@ -2195,7 +2195,7 @@ Partial Class SystemsComponentMethods
             i = i + 1
 
             _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_ElectricalDemand") '4th parameter boolean showElectrical
-            getResults(ecol, _obj, 4, True, TasConv.UnitType.tasPower, resultsHeader)
+            getResults(ecol, _obj, 4, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
         End If
     End Sub

@@ -30,7 +30,7 @@ Partial Friend Class SystemsComponentMethods
 
             i += 1
             _obj(i) = reportGlobals.RM.GetString("System_Setpoint") 'A94
-            checkForSetpointAndController(chiller, _obj, i, 1, TasConv.UnitType.utTemperature)
+            checkForSetpointAndController(chiller, _obj, i, 1, TasConv.UnitType.typeTemperature)
 
             i += 1
             ' Unlike the other rows, no label is set for this row before the call.
@@ -43,7 +43,7 @@ Partial Friend Class SystemsComponentMethods
 
             i += 1
             _obj(i) = reportGlobals.RM.GetString("System_PercentMultiChiller")
-            setDoubleValue(chiller.GetChillerPercentage(multiInt), _obj, i, TasConv.UnitType.utPercent)
+            setDoubleValue(chiller.GetChillerPercentage(multiInt), _obj, i, TasConv.UnitType.typePercentage)
 
 
             i += 1
@@ -59,30 +59,30 @@ Partial Friend Class SystemsComponentMethods
 
             i += 1
             _obj(i) = reportGlobals.RM.GetString("System_Efficiency") 'A98
-            modifierCheck(chiller.GetChillerEfficiency(multiInt), _obj, i, TasConv.UnitType.utNone)
+            modifierCheck(chiller.GetChillerEfficiency(multiInt), _obj, i, TasConv.UnitType.typeDimensionless)
 
             i += 1
             _obj(i) = reportGlobals.RM.GetString("System_ExtraFanLoad") 'A990
-            modifierCheck(chiller.GetChillerCondenserFanLoad(multiInt), _obj, i, TasConv.UnitType.utPower)
+            modifierCheck(chiller.GetChillerCondenserFanLoad(multiInt), _obj, i, TasConv.UnitType.typeThermalPower)
 
             i += 1
             _obj.ComponentResultsHeaderSet(j) = reportGlobals.RM.GetString("System_Demand") 'A728/A743
             ' Each unit owns four consecutive annual result series starting at 4 times multiInt,
             ' so unit 1 reads series 4 to 7 and unit 2 reads 8 to 11. The header order here must
             ' match that series order.
-            getResults(chiller, _obj, (4 * multiInt), True, TasConv.UnitType.utEnergy, j)
+            getResults(chiller, _obj, (4 * multiInt), True, TasConv.UnitType.typeThermalEnergy, j)
 
             j += 1
             _obj.ComponentResultsHeaderSet(j) = reportGlobals.RM.GetString("System_Consumption") 'A721/A743
-            getResults(chiller, _obj, (4 * multiInt) + 1, True, TasConv.UnitType.utEnergy, j)
+            getResults(chiller, _obj, (4 * multiInt) + 1, True, TasConv.UnitType.typeThermalEnergy, j)
 
             j += 1
             _obj.ComponentResultsHeaderSet(j) = reportGlobals.RM.GetString("System_Compressor") 'A925/A743
-            getResults(chiller, _obj, (4 * multiInt) + 2, True, TasConv.UnitType.utEnergy, j)
+            getResults(chiller, _obj, (4 * multiInt) + 2, True, TasConv.UnitType.typeThermalEnergy, j)
 
             j += 1
             _obj.ComponentResultsHeaderSet(j) = reportGlobals.RM.GetString("System_FanLoad") 'A729/A743
-            getResults(chiller, _obj, (4 * multiInt) + 3, True, TasConv.UnitType.utTotalCapacity, j)
+            getResults(chiller, _obj, (4 * multiInt) + 3, True, TasConv.UnitType.typeThermalPower, j)
 
             j += 1
 
@@ -106,7 +106,7 @@ Partial Friend Class SystemsComponentMethods
 
             i += 1
             _obj(i) = reportGlobals.RM.GetString("System_Setpoint") 'AA2
-            checkForSetpointAndController(boiler, _obj, i, 1, TasConv.UnitType.utTemperature)
+            checkForSetpointAndController(boiler, _obj, i, 1, TasConv.UnitType.typeTemperature)
 
             i += 1
             getMultiComponentSequence(boiler.Sequence, _obj, i)
@@ -117,7 +117,7 @@ Partial Friend Class SystemsComponentMethods
 
             i += 1
             _obj(i) = reportGlobals.RM.GetString("System_PercentTotalDutyMetByBoiler") 'A988
-            setDoubleValue(boiler.GetBoilerPercentage(multiInt), _obj, i, TasConv.UnitType.utPercent)
+            setDoubleValue(boiler.GetBoilerPercentage(multiInt), _obj, i, TasConv.UnitType.typePercentage)
 
             i += 1
             _obj(i) = reportGlobals.RM.GetString("System_FuelSource") 'A97
@@ -131,28 +131,28 @@ Partial Friend Class SystemsComponentMethods
 
             i += 1
             _obj(i) = reportGlobals.RM.GetString("System_Efficiency") 'AA7
-            modifierCheck(boiler.GetBoilerEfficiency(multiInt), _obj, i, TasConv.UnitType.utNone)
+            modifierCheck(boiler.GetBoilerEfficiency(multiInt), _obj, i, TasConv.UnitType.typeDimensionless)
 
             i += 1
             _obj(i) = reportGlobals.RM.GetString("System_AncillaryLoad") 'AA9
-            modifierCheck(boiler.GetBoilerAncillaryLoad(multiInt), _obj, i, TasConv.UnitType.utPower)
+            modifierCheck(boiler.GetBoilerAncillaryLoad(multiInt), _obj, i, TasConv.UnitType.typeThermalPower)
 
             i += 1
             _obj.ComponentResultsHeaderSet(j) = reportGlobals.RM.GetString("System_Demand") 'A728/A743
             ' Same four-series block as the chiller: unit n reads series 4n to 4n+3.
-            getResults(boiler, _obj, (4 * multiInt), True, TasConv.UnitType.utEnergy, j)
+            getResults(boiler, _obj, (4 * multiInt), True, TasConv.UnitType.typeThermalEnergy, j)
 
             j += 1
             _obj.ComponentResultsHeaderSet(j) = reportGlobals.RM.GetString("System_TotalConsumption") 'A721/A743
-            getResults(boiler, _obj, (4 * multiInt) + 1, True, TasConv.UnitType.utEnergy, j)
+            getResults(boiler, _obj, (4 * multiInt) + 1, True, TasConv.UnitType.typeThermalEnergy, j)
 
             j += 1
             _obj.ComponentResultsHeaderSet(j) = reportGlobals.RM.GetString("System_PrimaryConsumption") 'A723/A743
-            getResults(boiler, _obj, (4 * multiInt) + 2, True, TasConv.UnitType.utEnergy, j)
+            getResults(boiler, _obj, (4 * multiInt) + 2, True, TasConv.UnitType.typeThermalEnergy, j)
 
             j += 1
             _obj.ComponentResultsHeaderSet(j) = reportGlobals.RM.GetString("System_AncillaryLoad") 'A723/A743
-            getResults(boiler, _obj, (4 * multiInt) + 3, True, TasConv.UnitType.utTotalCapacity, j)
+            getResults(boiler, _obj, (4 * multiInt) + 3, True, TasConv.UnitType.typeThermalPower, j)
 
             j += 1
         End If
@@ -161,7 +161,7 @@ Partial Friend Class SystemsComponentMethods
     ''' <summary>
     ''' Writes one property value for row i. It does not write the label.
     ''' </summary>
-    Private Shared Function modifierCheck(ByVal profileData As TPD.ProfileData, ByRef _obj As objTPDComponentData, ByVal i As Integer, ByRef tuType As TasConv.UnitType) As Boolean
+    Private Shared Function modifierCheck(ByVal profileData As TPD.ProfileData, ByRef _obj As objTPDComponentData, ByVal i As Integer, Optional ByRef tuType As TasConv.UnitType = TasConv.UnitType.typeDimensionless) As Boolean
         Dim unitConverter As TasConv.TasUnit
         unitConverter = New TasConv.TasUnit
         unitConverter.Init(0.0, tuType)
@@ -171,7 +171,7 @@ Partial Friend Class SystemsComponentMethods
         If profileData.GetModifierCount > 0 Then    'If the profiledata has modifiers replace the value with a' Using Modifiers'
             _obj.ComponentPropertySet(i) = reportGlobals.RM.GetString("System_UsingModifier")
             modifierCheck = True
-        ElseIf tuType <> TasConv.UnitType.utNone Then
+        ElseIf tuType <> TasConv.UnitType.typeDimensionless Then
             unitConverter.SetSIVal(profileData.Value)
             _obj.ComponentPropertySet(i) = String.Format("{0} {1}", Math.Round(unitConverter.GetDisplayVal, 2).ToString, unitConverter.GetUnitString)
             modifierCheck = False
@@ -183,7 +183,7 @@ Partial Friend Class SystemsComponentMethods
         End If
     End Function
 
-    Private Shared Function modifierCheck(ByVal profileData As TPD.SizedVariable, ByRef _obj As objTPDComponentData, ByVal i As Integer, ByRef tuType As TasConv.UnitType, ByVal isSized As Boolean, ByVal notDuty As Boolean) As Boolean
+    Private Shared Function modifierCheck(ByVal profileData As TPD.SizedVariable, ByRef _obj As objTPDComponentData, ByVal i As Integer, ByRef tuType As TasConv.UnitType, ByVal isSized As Boolean, Optional ByVal notDuty As Boolean = False) As Boolean
         Dim unitConverter As TasConv.TasUnit
         unitConverter = New TasConv.TasUnit
         unitConverter.Init(0.0, tuType)
@@ -222,7 +222,7 @@ Partial Friend Class SystemsComponentMethods
 
 
     Private Shared Sub reportSizedVariablesWithModifiers(ByVal sizedVariable As TPD.SizedVariable, ByRef _obj As objTPDComponentData,
-                                            ByVal i As Integer, ByRef tuType As TasConv.UnitType, ByVal notDuty As Boolean)
+                                            ByVal i As Integer, ByRef tuType As TasConv.UnitType, Optional ByVal notDuty As Boolean = False)
         'TPDphase TPD.SizedVariable.Type = SizedVariableType
         Select Case sizedVariable.Type
             Case 0 'SizedVariableType.sizedVariableUnlimited
@@ -312,7 +312,7 @@ Partial Friend Class SystemsComponentMethods
             modifierCheck(genericSystemsComponent.Setpoint, _obj, i, tuType)
         End If
     End Sub
-    Private Shared Sub designPressureDrop(ByVal designPressureDrop As Double, ByRef _obj As objTPDComponentData, ByVal i As Integer, ByRef tuType As TasConv.UnitType)
+    Private Shared Sub designPressureDrop(ByVal designPressureDrop As Double, ByRef _obj As objTPDComponentData, ByVal i As Integer, Optional ByRef tuType As TasConv.UnitType = TasConv.UnitType.typePressure)
         Dim unitConverter As TasConv.TasUnit
         unitConverter = New TasConv.TasUnit
         unitConverter.Init(0.0, tuType)

@@ -58,7 +58,7 @@ Partial Class SystemsComponentMethods
                 Dim tempHeatingEfficiency As TPD.ProfileData
                 _obj(i) = RM.GetString("System_HeatingEfficiency")
                 tempHeatingEfficiency = genericComponent.HeatingEfficiency
-                modifierCheck(tempHeatingEfficiency, _obj, i, TasConv.UnitType.tuNone)
+                modifierCheck(tempHeatingEfficiency, _obj, i, TasConv.UnitType.typeDimensionless)
                 i += 1
             End If
         End If
@@ -88,31 +88,31 @@ Partial Class SystemsComponentMethods
         i += 1
 
         _obj(i) = RM.GetString("System_HeatingDuty")
-        reportSizedVariablesWithModifiers(genericComponent.HeatingDuty, _obj, i, TasConv.UnitType.tuKiloWatt, False)
+        reportSizedVariablesWithModifiers(genericComponent.HeatingDuty, _obj, i, TasConv.UnitType.typeThermalPowerLarge, False)
         i += 1
 
         _obj(i) = RM.GetString("System_CoolingDuty")
-        reportSizedVariablesWithModifiers(genericComponent.CoolingDuty, _obj, i, TasConv.UnitType.tuKiloWatt, False)
+        reportSizedVariablesWithModifiers(genericComponent.CoolingDuty, _obj, i, TasConv.UnitType.typeThermalPowerLarge, False)
         i += 1
 
         _obj(i) = RM.GetString("System_BypassFactor")
-        modifierCheck(genericComponent.BypassFactor, _obj, i, TasConv.UnitType.tuNone)
+        modifierCheck(genericComponent.BypassFactor, _obj, i, TasConv.UnitType.typeDimensionless)
         i += 1
 
         _obj(i) = RM.GetString("System_DesignFlowRate")
-        getFlowRate(genericComponent.DesignFlowRate, _obj, i, TasConv.UnitType.tuLiterSec)
+        getFlowRate(genericComponent.DesignFlowRate, _obj, i, TasConv.UnitType.typeVolumeFlowRate)
         i += 1
 
         ' Only VAV control has a minimum flow row, so the rows after it sit one lower for VAV
         ' units.
         If genericComponent.ControlMethod = TPD.tpdFancoilControlMethod.tpdFancoilControlVAV Then
             _obj(i) = RM.GetString("System_MinimumFlowRate")
-            getFlowRate(genericComponent.MinimumFlowRate, _obj, i, TasConv.UnitType.tuLiterSec)
+            getFlowRate(genericComponent.MinimumFlowRate, _obj, i, TasConv.UnitType.typeVolumeFlowRate)
             i += 1
         End If
 
         _obj(i) = RM.GetString("System_OverallEfficiency")
-        modifierCheck(genericComponent.OverallEfficiency, _obj, i, TasConv.UnitType.tuNone)
+        modifierCheck(genericComponent.OverallEfficiency, _obj, i, TasConv.UnitType.typeDimensionless)
         i += 1
 
         _obj(i) = RM.GetString("System_HeatGainFactor")
@@ -136,16 +136,16 @@ Partial Class SystemsComponentMethods
         ' latent cooling and electrical load. The sensible cooling header is set after its
         ' getResults call but goes into the same column, so keep each header paired with its
         ' result type if this is reordered.
-        getResults(genericComponent, _obj, 1, True, TasConv.UnitType.tuThermalKiloWatt, j)
+        getResults(genericComponent, _obj, 1, True, TasConv.UnitType.typeThermalPowerLarge, j)
         j += 1
-        getResults(genericComponent, _obj, 2, True, TasConv.UnitType.tuThermalKiloWatt, j)
+        getResults(genericComponent, _obj, 2, True, TasConv.UnitType.typeThermalPowerLarge, j)
         _obj.ComponentResultsHeaderSet(j) = RM.GetString("System_SensibleCoolingLoad")
         j += 1
         _obj.ComponentResultsHeaderSet(j) = RM.GetString("System_LatentCoolingLoad")
-        getResults(genericComponent, _obj, 3, True, TasConv.UnitType.tuThermalKiloWatt, j)
+        getResults(genericComponent, _obj, 3, True, TasConv.UnitType.typeThermalPowerLarge, j)
         j += 1
         _obj.ComponentResultsHeaderSet(j) = RM.GetString("System_ElectricalLoad")
-        getResults(genericComponent, _obj, 4, True, TasConv.UnitType.tuElectricalKiloWatt, j)
+        getResults(genericComponent, _obj, 4, True, TasConv.UnitType.typeElectricalPowerLarge, j)
         j += 1
     End Sub
 
@@ -160,14 +160,14 @@ Partial Class SystemsComponentMethods
         _obj(i) = RM.GetString("System_HeatTransferSurfaceArea")
         Dim tuHeatTransferSurfaceArea As TasConv.TasUnit
         tuHeatTransferSurfaceArea = New TasConv.TasUnitClass
-        tuHeatTransferSurfaceArea.Init(exchanger.HeatTransSurfArea, TasConv.UnitType.tuSquaredMetre)
+        tuHeatTransferSurfaceArea.Init(exchanger.HeatTransSurfArea, TasConv.UnitType.typeArea)
         _obj.ComponentPropertySet(i) = String.Format("{0} {1}", Math.Round(tuHeatTransferSurfaceArea.GetDisplayVal(), 2), tuHeatTransferSurfaceArea.GetUnitString)
         i += 1
 
         _obj(i) = RM.GetString("System_HeatTransferCoe")
         Dim tuOverallHeatTransCoeffient As TasConv.TasUnit
         tuOverallHeatTransCoeffient = New TasConv.TasUnitClass
-        tuOverallHeatTransCoeffient.Init(exchanger.HeatTransCoeff, TasConv.UnitType.tuWattsPerMetreKelvin)
+        tuOverallHeatTransCoeffient.Init(exchanger.HeatTransCoeff, TasConv.UnitType.typeConductivity)
         _obj.ComponentPropertySet(i) = String.Format("{0} {1}", Math.Round(tuOverallHeatTransCoeffient.GetDisplayVal(), 2), tuOverallHeatTransCoeffient.GetUnitString)
         i += 1
 
@@ -185,7 +185,7 @@ Partial Class SystemsComponentMethods
         i += 1
     End Sub
 
-    Private Shared Sub getPlantRoomFlowRate(ByVal genericPlantComponent As Object, ByRef _obj As objTPDComponentData, ByVal i As Integer, ByRef tuType As TasConv.UnitType)
+    Private Shared Sub getPlantRoomFlowRate(ByVal genericPlantComponent As Object, ByRef _obj As objTPDComponentData, ByVal i As Integer, Optional ByRef tuType As TasConv.UnitType = TasConv.UnitType.typeLiquidVolumeFlowRate)
         Dim tuTypeTemp As TasConv.TasUnit
         tuTypeTemp = New TasConv.TasUnitClass
         tuTypeTemp.Init(0, tuType)
@@ -224,7 +224,7 @@ Partial Class SystemsComponentMethods
     ''' Rounds to 2 decimal places with Math.Round's default round-half-to-even. A display value of
     ''' 0.125 shows as 0.12, followed by the unit label.
     ''' </summary>
-    Private Shared Sub setDoubleValue(ByVal value As Double, ByRef _obj As objTPDComponentData, ByVal i As Integer, ByRef tuType As TasConv.UnitType)
+    Private Shared Sub setDoubleValue(ByVal value As Double, ByRef _obj As objTPDComponentData, ByVal i As Integer, Optional ByRef tuType As TasConv.UnitType = TasConv.UnitType.typeDimensionless)
         Dim tuTypeTemp As TasConv.TasUnit
         tuTypeTemp = New TasConv.TasUnitClass
         tuTypeTemp.Init(value, tuType)
@@ -236,7 +236,7 @@ Partial Class SystemsComponentMethods
         If value = 0 Then
             _obj.ComponentPropertySet(i) = RM.GetString("System_None")
         Else
-            setDoubleValue(value, _obj, i, TasConv.UnitType.tuDeg)
+            setDoubleValue(value, _obj, i, TasConv.UnitType.typeTemperatureRange)
         End If
     End Sub
 
@@ -254,16 +254,16 @@ Partial Class SystemsComponentMethods
     Private Shared Sub getDesignPressureDrop(ByVal pressureValue As Double, _
                                         ByRef _obj As objTPDComponentData, _
                                         ByVal i As Integer, _
-                                        ByVal additionalString As String, _
-                                        ByVal capacityValue As Double)
+                                        Optional ByVal additionalString As String = "", _
+                                        Optional ByVal capacityValue As Double = 0)
 
         ' When the capacity is used, the row label is replaced with Capacity plus
         ' additionalString, and the value is given in litres.
         If pressureValue = 0 Then ' Makes no sense to have zero pressure, so we use capacity
             _obj(i) = RM.GetString("System_Capacity") & " " & additionalString
-            setDoubleValue(capacityValue, _obj, i, TasConv.UnitType.tuLiter)
+            setDoubleValue(capacityValue, _obj, i, TasConv.UnitType.typeVolumeSmall)
         Else
-            setDoubleValue(pressureValue, _obj, i, TasConv.UnitType.tuPa)
+            setDoubleValue(pressureValue, _obj, i, TasConv.UnitType.typePressure)
         End If
     End Sub
 
@@ -273,9 +273,9 @@ Partial Class SystemsComponentMethods
     ''' </summary>
     Private Shared Sub getHPConsumptionPerPort(ByVal heatpump As Object, ByRef _obj As objTPDComponentData, ByVal i As Integer)
         _obj(i) = RM.GetString("System_ConsumptionPerPortHeating")
-        setDoubleValue(heatpump.PowHeatPort, _obj, i, TasConv.UnitType.tuWatts)
+        setDoubleValue(heatpump.PowHeatPort, _obj, i, TasConv.UnitType.typeThermalPower)
         _obj(i + 1) = RM.GetString("System_ConsumptionPerPortCooling")
-        setDoubleValue(heatpump.PowCoolPort, _obj, i + 1, TasConv.UnitType.tuWatts)
+        setDoubleValue(heatpump.PowCoolPort, _obj, i + 1, TasConv.UnitType.typeThermalPower)
     End Sub
 
     ''' <summary>
@@ -297,10 +297,10 @@ Partial Class SystemsComponentMethods
                 _obj.ComponentPropertySet(i) = RM.GetString("System_VRF")
                 i += 1
                 _obj(i) = RM.GetString("System_ExchangeDemandFactorHeat")
-                setDoubleValue(genericComponent.ADFHeatMode, _obj, i, TasConv.UnitType.tuNone)
+                setDoubleValue(genericComponent.ADFHeatMode, _obj, i, TasConv.UnitType.typeDimensionless)
                 i += 1
                 _obj(i) = RM.GetString("System_ExchangeDemandFactorCool")
-                setDoubleValue(genericComponent.ADFCoolMode, _obj, i, TasConv.UnitType.tuNone)
+                setDoubleValue(genericComponent.ADFCoolMode, _obj, i, TasConv.UnitType.typeDimensionless)
                 i += 1
                 getHPConsumptionPerPort(genericComponent, _obj, i)
                 i += 2

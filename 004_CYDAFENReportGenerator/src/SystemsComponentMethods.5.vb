@@ -19,7 +19,7 @@ Partial Friend Class SystemsComponentMethods
 		_obj(i) = RM.GetString("System_CoolingDuty")
 		' i is passed by value here, so this call never moves the row. _isSized changes only for
 		' the sized-variable types it handles.
-		reportSizedVariablesWithModifiersHeatPump(genericComponent.CoolingCapacity, _obj, i, UnitType.unitPOWER, _isSized)
+		reportSizedVariablesWithModifiersHeatPump(genericComponent.CoolingCapacity, _obj, i, UnitType.typeThermalPower, _isSized)
 
 		If _isSized Then
 			' Labels the preceding Duty heading row. This has to wait until the cooling capacity
@@ -32,17 +32,17 @@ Partial Friend Class SystemsComponentMethods
 		' heating Capacity
 		i += 1
 		_obj(i) = RM.GetString("System_HeatingDuty")
-		modifierCheck(genericComponent.HeatingCapacity, _obj, i, UnitType.unitPOWER)
+		modifierCheck(genericComponent.HeatingCapacity, _obj, i, UnitType.typeThermalPower)
 
 		' cooling power
 		i += 1
 		_obj(i) = RM.GetString("System_CoolingPower")
-		modifierCheck(genericComponent.CoolingPower, _obj, i, UnitType.unitENERGY)
+		modifierCheck(genericComponent.CoolingPower, _obj, i, UnitType.typeThermalEnergy)
 
 		' heating power
 		i += 1
 		_obj(i) = RM.GetString("System_HeatingPower")
-		modifierCheck(genericComponent.HeatingPower, _obj, i, UnitType.unitENERGY)
+		modifierCheck(genericComponent.HeatingPower, _obj, i, UnitType.typeThermalEnergy)
 
 		'extra condenser fan load if there is an aircooled condenser
 
@@ -50,7 +50,7 @@ Partial Friend Class SystemsComponentMethods
 
 		If airSource Then
 			_obj(i) = RM.GetString("System_ExtraFanLoad")
-			modifierCheck(genericComponent.CondenserFanLoad, _obj, i, UnitType.unitENERGY)
+			modifierCheck(genericComponent.CondenserFanLoad, _obj, i, UnitType.typeThermalEnergy)
 			i += 1
 		End If
 
@@ -174,7 +174,7 @@ Partial Friend Class SystemsComponentMethods
 
 		i += 1
 		_obj(i) = RM.GetString("System_DistributionEfficiency")
-		modifierCheck(coll.DistributionEfficiency, _obj, i, UnitType.unitPERCENT)
+		modifierCheck(coll.DistributionEfficiency, _obj, i, UnitType.typePercentage)
 
 		i += 1
 		_obj(i) = RM.GetString("System_DesignFlowDeltaT")

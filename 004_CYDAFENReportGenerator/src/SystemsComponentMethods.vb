@@ -53,19 +53,19 @@ Partial Class SystemsComponentMethods
 
       'Now we handle the Offcoil and setpoint properties that all have modifiers.
       _obj(lngcol) = reportGlobals.RM.GetString("System_MaxOffcoil")
-      modifierCheck(component.MaximumOffcoil, _obj, lngcol, TasConv.UnitType.tcdtemperature)
+      modifierCheck(component.MaximumOffcoil, _obj, lngcol, TasConv.UnitType.typeTemperature)
       lngcol += 1
 
       _obj(lngcol) = reportGlobals.RM.GetString("System_Setpoint")
       ' named setp modifier
-      checkForSetpointAndController(component, _obj, lngcol, TPD.tpdSystemController.tpd_fixed + 1, TasConv.UnitType.tcdtemperature)
+      checkForSetpointAndController(component, _obj, lngcol, TPD.tpdSystemController.tpd_fixed + 1, TasConv.UnitType.typeTemperature)
       lngcol += 1
 
       _obj(lngcol) = reportGlobals.RM.GetString("System_Duty")
-      reportSizedVariablesWithModifiers(component.Duty, _obj, lngcol, TasConv.UnitType.tcdheating)
+      reportSizedVariablesWithModifiers(component.Duty, _obj, lngcol, TasConv.UnitType.typeThermalPower)
 
       _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_HeatingLoad")
-      getResults(component, _obj, resObjectIHeatingCoil.LossGainIdx, True, TasConv.UnitType.tcdsensible, lngResultsCol)
+      getResults(component, _obj, resObjectIHeatingCoil.LossGainIdx, True, TasConv.UnitType.typeThermalPower, lngResultsCol)
 
     ElseIf ttyp = TypeOf (_component) Is TPD.CoolingCoil Then
 
@@ -87,11 +87,11 @@ Partial Class SystemsComponentMethods
       'Now we handle the Offcoil and setpoint properties that all have modifiers.
       lngcol += 1
       _obj(lngcol) = reportGlobals.RM.GetString("System_MinOffcoil")
-      modifierCheck(component.MinimumOffcoil, _obj, lngcol, TasConv.UnitType.tcdtemperature)
+      modifierCheck(component.MinimumOffcoil, _obj, lngcol, TasConv.UnitType.typeTemperature)
 
       lngcol += 1
       _obj(lngcol) = reportGlobals.RM.GetString("System_Setpoint")
-      checkForSetpointAndController(component, _obj, lngcol, TPD.tpdSystemController.tpd_fixed + 1, TasConv.UnitType.tcdtemperature)
+      checkForSetpointAndController(component, _obj, lngcol, TPD.tpdSystemController.tpd_fixed + 1, TasConv.UnitType.typeTemperature)
 
       'Next we deal with the non modifier properties (enumerations or double with no modifier)
 
@@ -101,16 +101,16 @@ Partial Class SystemsComponentMethods
 
       lngcol += 1
       _obj(lngcol) = reportGlobals.RM.GetString("System_Duty")
-      reportSizedVariablesWithModifiers(component.Duty, _obj, lngcol, TasConv.UnitType.tcdcooling)
+      reportSizedVariablesWithModifiers(component.Duty, _obj, lngcol, TasConv.UnitType.typeThermalPower)
 
       ' Column 0 is filled before its header is set. Both address the same index, which only
       ' advances between columns, so the two cooling columns come out as 0 sensible and 1 latent.
-      getResults(component, _obj, resObjectICoolingCoil.LossGainIdx, True, TasConv.UnitType.tcdsensible, lngResultsCol)
+      getResults(component, _obj, resObjectICoolingCoil.LossGainIdx, True, TasConv.UnitType.typeThermalPower, lngResultsCol)
 
       _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_SensibleCoolingLoad")
       lngResultsCol += 1
       _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_LatentCoolingLoad")
-      getResults(component, _obj, resObjectICoolingCoil.LakeHeatGainIdx, True, TasConv.UnitType.tcdlatent, lngResultsCol)
+      getResults(component, _obj, resObjectICoolingCoil.LakeHeatGainIdx, True, TasConv.UnitType.typeThermalPower, lngResultsCol)
 
     ElseIf ttyp = TypeOf (_component) Is TPD.DXCoil Then
 
@@ -142,7 +142,7 @@ Partial Class SystemsComponentMethods
       If lngArcCount > 0 Then
         _obj.ComponentPropertySet(lngcol) = reportGlobals.RM.GetString("System_ControllerTemp")
       Else
-        modifierCheck(component.HeatingSetpoint, _obj, lngcol, TasConv.UnitType.tcdtemperature)
+        modifierCheck(component.HeatingSetpoint, _obj, lngcol, TasConv.UnitType.typeTemperature)
       End If
 
       lngcol += 1
@@ -154,7 +154,7 @@ Partial Class SystemsComponentMethods
       If lngArcCount2 > 0 Then
         _obj.ComponentPropertySet(lngcol) = reportGlobals.RM.GetString("System_ControllerTemp")
       Else
-        modifierCheck(component.CoolingSetpoint, _obj, lngcol, TasConv.UnitType.tcdtemperature)
+        modifierCheck(component.CoolingSetpoint, _obj, lngcol, TasConv.UnitType.typeTemperature)
       End If
 
       lngcol += 1
@@ -176,12 +176,12 @@ Partial Class SystemsComponentMethods
       End If
 
       _obj(lngcol) = reportGlobals.RM.GetString("System_MaxOffcoil")
-      modifierCheck(component.MaximumOffcoil, _obj, lngcol, TasConv.UnitType.tcdtemperature)
+      modifierCheck(component.MaximumOffcoil, _obj, lngcol, TasConv.UnitType.typeTemperature)
 
       lngcol += 1
 
       _obj(lngcol) = reportGlobals.RM.GetString("System_MinOffcoil")
-      modifierCheck(component.MinimumOffcoil, _obj, lngcol, TasConv.UnitType.tcdtemperature)
+      modifierCheck(component.MinimumOffcoil, _obj, lngcol, TasConv.UnitType.typeTemperature)
 
       lngcol += 1
       _obj(lngcol) = reportGlobals.RM.GetString("System_BypassFactor")
@@ -189,11 +189,11 @@ Partial Class SystemsComponentMethods
 
       lngcol += 1
       _obj(lngcol) = reportGlobals.RM.GetString("System_HeatingDuty")
-      reportSizedVariablesWithModifiers(component.HeatingDuty, _obj, lngcol, TasConv.UnitType.tcdheating)
+      reportSizedVariablesWithModifiers(component.HeatingDuty, _obj, lngcol, TasConv.UnitType.typeThermalPower)
 
       lngcol += 1
       _obj(lngcol) = reportGlobals.RM.GetString("System_CoolingDuty")
-      reportSizedVariablesWithModifiers(component.CoolingDuty, _obj, lngcol, TasConv.UnitType.tcdcooling)
+      reportSizedVariablesWithModifiers(component.CoolingDuty, _obj, lngcol, TasConv.UnitType.typeThermalPower)
 
       'Use defs to reference correct Tpd results
       lngcol += 1
@@ -201,14 +201,14 @@ Partial Class SystemsComponentMethods
       ' Column 1 gets LossGain2 under the sensible cooling header, and column 2 gets the latent
       ' results. Header and values for a column share one index.
       _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_HeatingLoad")
-      getResults(component, _obj, resObjectIDXCoil.LossGain1Idx, True, TasConv.UnitType.tcdsensible, lngResultsCol)
+      getResults(component, _obj, resObjectIDXCoil.LossGain1Idx, True, TasConv.UnitType.typeThermalPower, lngResultsCol)
       lngResultsCol += 1
-      getResults(component, _obj, resObjectIDXCoil.LossGain2Idx, True, TasConv.UnitType.tcdsensible, lngResultsCol)
+      getResults(component, _obj, resObjectIDXCoil.LossGain2Idx, True, TasConv.UnitType.typeThermalPower, lngResultsCol)
       'True for dx coil and use defs to reference correct combination components and Tpd results
       _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_SensibleCoolingLoad")
       lngResultsCol += 1
       _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_LatentCoolingLoad")
-      getResults(component, _obj, resObjectIDXCoil.LakeHeatGainIdx, True, TasConv.UnitType.tcdlatent, lngResultsCol)
+      getResults(component, _obj, resObjectIDXCoil.LakeHeatGainIdx, True, TasConv.UnitType.typeThermalPower, lngResultsCol)
 
     ElseIf ttyp = TypeOf (_component) Is TPD.Fan Then
 
@@ -231,13 +231,13 @@ Partial Class SystemsComponentMethods
 
       lngcol += 1
       _obj(lngcol) = reportGlobals.RM.GetString("System_DesignFlowRate")
-      getFlowRate(component.DesignFlowRate, _obj, lngcol, TasConv.UnitType.tcdvolumeflow)
+      getFlowRate(component.DesignFlowRate, _obj, lngcol, TasConv.UnitType.typeVolumeFlowRate)
 
       lngcol += 1
       ' The minimum flow rate row exists only when a minimum-rate control arc is attached.
       If component.GetControlArcCount(TPD.tpdFlowCtrlMode.FlowCtrlDesign_Minimum_Rate) > 0 Then
         _obj(lngcol) = reportGlobals.RM.GetString("System_MinimumFlowRate")
-        getFlowRate(component.MinimumFlowRate, _obj, lngcol, TasConv.UnitType.tcdvolumeflow)
+        getFlowRate(component.MinimumFlowRate, _obj, lngcol, TasConv.UnitType.typeVolumeFlowRate)
         lngcol += 1
       End If
 
@@ -260,7 +260,7 @@ Partial Class SystemsComponentMethods
       ' Converts the stored pressure into the display unit and its unit string through TasUnit,
       ' rather than through modifierCheck as the other rows do.
       tasunit = New TasConv.TasUnitClass
-      tasunit.Init(component.Pressure, TasConv.UnitType.tcdpressureunits)
+      tasunit.Init(component.Pressure, TasConv.UnitType.typePressure)
 
       ' Math.Round defaults to round-half-to-even, so 12.345 shows as 12.34 and 12.346 as 12.35.
       ' ToString follows the current culture's decimal separator.
@@ -269,7 +269,7 @@ Partial Class SystemsComponentMethods
       lngcol += 1
 
       _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_Load")
-      getResults(component, _obj, resObjectIFan.FanLoadIdx, True, TasConv.UnitType.tcdpower, lngResultsCol)
+      getResults(component, _obj, resObjectIFan.FanLoadIdx, True, TasConv.UnitType.typeThermalPower, lngResultsCol)
       lngResultsCol = lngResultsCol + 1
 
     ElseIf ttyp = TypeOf (_component) Is TPD.Damper Then
@@ -288,12 +288,12 @@ Partial Class SystemsComponentMethods
 
       lngcol += 1
       _obj(lngcol) = reportGlobals.RM.GetString("System_DesignFlowRate")
-      getFlowRate(component.DesignFlowRate, _obj, lngcol, TasConv.UnitType.tcdvolumeflow)
+      getFlowRate(component.DesignFlowRate, _obj, lngcol, TasConv.UnitType.typeVolumeFlowRate)
 
       lngcol += 1
       If component.GetControlArcCount(TPD.tpdFlowCtrlMode.FlowCtrlDesign_Minimum_Rate) > 0 Then
         _obj(lngcol) = reportGlobals.RM.GetString("System_MinimumFlowRate")
-        getFlowRate(component.MinimumFlowRate, _obj, lngcol, TasConv.UnitType.tcdvolumeflow)
+        getFlowRate(component.MinimumFlowRate, _obj, lngcol, TasConv.UnitType.typeVolumeFlowRate)
         lngcol += 1
       End If
 
@@ -335,12 +335,12 @@ Partial Class SystemsComponentMethods
 
       'design flowrate modifier
       _obj(lngcol) = reportGlobals.RM.GetString("System_DesignFlowRate")
-      getFlowRate(component.DesignFlowRate, _obj, lngcol, TasConv.UnitType.tcdvolumeflow)
+      getFlowRate(component.DesignFlowRate, _obj, lngcol, TasConv.UnitType.typeVolumeFlowRate)
       lngcol += 1
 
       'minimum fresh air rate modifier
       _obj(lngcol) = reportGlobals.RM.GetString("System_MinimumFreshAir")
-      getFlowRate(component.MinFreshAirRate, _obj, lngcol, TasConv.UnitType.tcdvolumeflow)
+      getFlowRate(component.MinFreshAirRate, _obj, lngcol, TasConv.UnitType.typeVolumeFlowRate)
       lngcol += 1
 
       'pressuredrop (no modifier)
@@ -357,7 +357,7 @@ Partial Class SystemsComponentMethods
       If component.Flags = TPD.tpdOptimiserFlags.OP_NOOPTIMISATION Then
         _obj.ComponentPropertySet(lngcol) = reportGlobals.RM.GetString("System_NoOptimisation")
       Else
-        checkForSetpointAndController(component, _obj, lngcol, TPD.tpdSystemController.tpd_fixed + 1, TasConv.UnitType.tcdtemperature)
+        checkForSetpointAndController(component, _obj, lngcol, TPD.tpdSystemController.tpd_fixed + 1, TasConv.UnitType.typeTemperature)
         ' The setpoint cell is read back after checkForSetpointAndController fills it. If it holds
         ' neither the controller text nor the modifier text, it is overwritten with the
         ' optimisation label. The comparison uses the same resource strings, so renaming either
@@ -387,23 +387,23 @@ Partial Class SystemsComponentMethods
       lngcol += 1
 
       _obj(lngcol) = reportGlobals.RM.GetString("System_WaterSupplyTemperature")
-      modifierCheck(component.WaterSupplyTemp, _obj, lngcol, TasConv.UnitType.tcdtemperature)
+      modifierCheck(component.WaterSupplyTemp, _obj, lngcol, TasConv.UnitType.typeTemperature)
       lngcol += 1
 
       _obj(lngcol) = reportGlobals.RM.GetString("System_Setpoint")
-      checkForSetpointAndController(component, _obj, lngcol, TPD.tpdSystemController.tpd_fixed + 1, TasConv.UnitType.tcdhumidity)
+      checkForSetpointAndController(component, _obj, lngcol, TPD.tpdSystemController.tpd_fixed + 1, TasConv.UnitType.typePercentage)
       lngcol += 1
 
       _obj(lngcol) = reportGlobals.RM.GetString("System_Duty")
-      reportSizedVariablesWithModifiers(component.Duty, _obj, lngcol, TasConv.UnitType.tcdhumidityratio)
+      reportSizedVariablesWithModifiers(component.Duty, _obj, lngcol, TasConv.UnitType.typeHumidityRatio)
       lngcol += 1
 
       _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_Load")
-      getResults(component, _obj, resObjectISteamHumidifier.HumidifierMoistureIdx, True, TasConv.UnitType.tcdpower, lngResultsCol)
+      getResults(component, _obj, resObjectISteamHumidifier.HumidifierMoistureIdx, True, TasConv.UnitType.typeThermalPower, lngResultsCol)
       lngResultsCol += 1
 
       _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_WaterUse")
-      getResults(component, _obj, resObjectISteamHumidifier.ElectricTrackingIdx, False, TasConv.UnitType.tcdweight, lngResultsCol)
+      getResults(component, _obj, resObjectISteamHumidifier.ElectricTrackingIdx, False, TasConv.UnitType.typeMass, lngResultsCol)
       lngResultsCol += 1
 
     ElseIf ttyp = TypeOf (_component) Is TPD.SprayHumidifier Then
@@ -436,9 +436,9 @@ Partial Class SystemsComponentMethods
       ' The same Flags test picks the setpoint unit: humidity for a humidifier, temperature
       ' otherwise.
       If component.Flags = TPD.tpdSprayHumidifierModes.SPRAYHUM_HUMIDIFIER Then
-        user = TasConv.UnitType.tcdhumidity
+        user = TasConv.UnitType.typePercentage
       Else
-        user = TasConv.UnitType.tcdtemperature
+        user = TasConv.UnitType.typeTemperature
       End If
 
       _obj(lngcol) = reportGlobals.RM.GetString("System_Setpoint")
@@ -450,7 +450,7 @@ Partial Class SystemsComponentMethods
       lngcol += 1
 
       _obj(lngcol) = reportGlobals.RM.GetString("System_WaterFlowCapacity")
-      reportSizedVariablesWithModifiers(component.WaterFlowCapacity, _obj, lngcol, TasConv.UnitType.tcdmassflow, True)
+      reportSizedVariablesWithModifiers(component.WaterFlowCapacity, _obj, lngcol, TasConv.UnitType.typeMassFlowRate, True)
       lngcol += 1
 
       _obj(lngcol) = reportGlobals.RM.GetString("System_ElectricalLoad")
@@ -461,7 +461,7 @@ Partial Class SystemsComponentMethods
       ' the later columns stay contiguous.
       If component.Flags = 1 Then
         _obj(lngcol) = reportGlobals.RM.GetString("System_TankVolume")
-        reportSizedVariablesWithModifiers(component.TankVolume, _obj, lngcol, TasConv.UnitType.tcdvolume, True)
+        reportSizedVariablesWithModifiers(component.TankVolume, _obj, lngcol, TasConv.UnitType.typeVolume, True)
         lngcol += 1
         _obj(lngcol) = reportGlobals.RM.GetString("System_TankPurge")
         ' A TankHours of 0 shows the not-purged text. Any other value is written as the bare
@@ -475,15 +475,15 @@ Partial Class SystemsComponentMethods
       End If
 
       _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_WaterUse")
-      getResults(component, _obj, resObjectISprayhumidifier.sprayHumidifierFreshwaterUse, False, TasConv.UnitType.tcdweight, lngResultsCol)
+      getResults(component, _obj, resObjectISprayhumidifier.sprayHumidifierFreshwaterUse, False, TasConv.UnitType.typeMass, lngResultsCol)
       lngResultsCol += 1
 
       _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_CoolingLoad")
-      getResults(component, _obj, resObjectISprayhumidifier.sprayHumidifierLakeHeatGain, True, TasConv.UnitType.tcdlatent, lngResultsCol)
+      getResults(component, _obj, resObjectISprayhumidifier.sprayHumidifierLakeHeatGain, True, TasConv.UnitType.typeThermalPower, lngResultsCol)
       lngResultsCol += 1
 
       _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_ElectricalLoad")
-      getResults(component, _obj, resObjectISprayhumidifier.sprayHumidifierElecLoad, True, TasConv.UnitType.tcdpower, lngResultsCol)
+      getResults(component, _obj, resObjectISprayhumidifier.sprayHumidifierElecLoad, True, TasConv.UnitType.typeThermalPower, lngResultsCol)
       lngResultsCol += 1
 
     ElseIf ttyp = TypeOf (_component) Is TPD.LoadComponent Then
@@ -502,12 +502,12 @@ Partial Class SystemsComponentMethods
 
       lngcol += 1
       _obj(lngcol) = reportGlobals.RM.GetString("System_Load")
-      modifierCheck(component.Load, _obj, lngcol, TasConv.UnitType.tcdhumidityratio)
+      modifierCheck(component.Load, _obj, lngcol, TasConv.UnitType.typeHumidityRatio)
 
       lngcol += 1
 
       _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_Load")
-      getResults(component, _obj, resObjectILoad.LoadLoadIdx, True, TasConv.UnitType.tcdpower, lngResultsCol)
+      getResults(component, _obj, resObjectILoad.LoadLoadIdx, True, TasConv.UnitType.typeThermalPower, lngResultsCol)
       lngResultsCol += 1
 
     ElseIf ttyp = TypeOf (_component) Is TPD.Exchanger Then
@@ -544,7 +544,7 @@ Partial Class SystemsComponentMethods
 
         lngcol += 1
         _obj(lngcol) = reportGlobals.RM.GetString("System_Duty")
-        modifierCheck(com.Duty, _obj, lngcol, TasConv.UnitType.tcdheating, False)
+        modifierCheck(com.Duty, _obj, lngcol, TasConv.UnitType.typeThermalPower, False)
 
         lngcol += 1
         _obj(lngcol) = reportGlobals.RM.GetString("System_BypassFactor")
@@ -577,7 +577,7 @@ Partial Class SystemsComponentMethods
       ' through the controller check when the method is duty or a minimum-rate arc exists;
       ' otherwise it shows the off text.
       If com.SetpointMethod = TPD.tpdSetpointMethod.tpdSetpointOn Or com.GetControlArcCount(TPD.tpdFlowCtrlMode.FlowCtrlDesign_Minimum_Rate) > 0 Then
-        checkForSetpointAndController(com, _obj, lngcol, TPD.tpdSystemController.tpd_fixed + 1, TasConv.UnitType.tcdtemperature)
+        checkForSetpointAndController(com, _obj, lngcol, TPD.tpdSystemController.tpd_fixed + 1, TasConv.UnitType.typeTemperature)
       Else
         _obj.ComponentPropertySet(lngcol) = reportGlobals.RM.GetString("System_Off")
       End If
@@ -635,11 +635,11 @@ Partial Class SystemsComponentMethods
       lngcol += 1
 
       _obj(lngcol) = reportGlobals.RM.GetString("System_MinimumRH")
-      modifierCheck(com.MinimumRH, _obj, lngcol, TasConv.UnitType.tcdhumidity)
+      modifierCheck(com.MinimumRH, _obj, lngcol, TasConv.UnitType.typePercentage)
       lngcol += 1
 
       _obj(lngcol) = reportGlobals.RM.GetString("System_MaxRH")
-      modifierCheck(com.MaximumRH, _obj, lngcol, TasConv.UnitType.tcdhumidity)
+      modifierCheck(com.MaximumRH, _obj, lngcol, TasConv.UnitType.typePercentage)
       lngcol += 1
 
       _obj(lngcol) = reportGlobals.RM.GetString("System_HeatExSensEff")
@@ -654,7 +654,7 @@ Partial Class SystemsComponentMethods
       ' The heat exchanger setpoint is reported only for the fixed method; every other method
       ' shows the off text.
       If com.HESetpointMethod = TPD.tpdSetpointMethod.tpdSetpointOn Then
-        modifierCheck(com.HESetpoint, _obj, lngcol, TasConv.UnitType.tcdtemperature)
+        modifierCheck(com.HESetpoint, _obj, lngcol, TasConv.UnitType.typeTemperature)
       Else
         _obj.ComponentPropertySet(lngcol) = reportGlobals.RM.GetString("System_Off")
       End If
@@ -702,23 +702,23 @@ Partial Class SystemsComponentMethods
       End If
 
       _obj(lngcol) = reportGlobals.RM.GetString("System_Duty")
-      reportSizedVariablesWithModifiers(com.Duty, _obj, lngcol, TasConv.UnitType.tcdheating)
+      reportSizedVariablesWithModifiers(com.Duty, _obj, lngcol, TasConv.UnitType.typeThermalPower)
 
       lngcol += 1
 
       _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_HeatingLoad")
-      getResults(com, _obj, resObjectIRadiator.LossGainIdx, True, TasConv.UnitType.tcdsensible, lngResultsCol)
+      getResults(com, _obj, resObjectIRadiator.LossGainIdx, True, TasConv.UnitType.typeThermalPower, lngResultsCol)
       lngResultsCol += 1
 
     ElseIf ttyp = TypeOf (_component) Is TPD.FanCoilUnit Then
 
       'no more code as all properties for this piece of kit are hidden
-      Call setFancoilAndDXCoilUnitProperties(TryCast(_component, TPD.FanCoilUnit), _obj, lngcol, lngResultsCol, TasConv.UnitType.tcdheating, TasConv.UnitType.tcdnone, TasConv.UnitType.tcdrotationalspeed, TasConv.UnitType.tcdlatent, TasConv.UnitType.tcdpower)
+      Call setFancoilAndDXCoilUnitProperties(TryCast(_component, TPD.FanCoilUnit), _obj, lngcol, lngResultsCol, TasConv.UnitType.typeThermalPower, TasConv.UnitType.typeDimensionless, TasConv.UnitType.typeDimensionless, TasConv.UnitType.typeThermalPower, TasConv.UnitType.typeThermalPower, True)
 
     ElseIf ttyp = TypeOf (_component) Is TPD.DXCoilUnit Then
 
       'no more code as all properties for this piece of kit are hidden
-      Call setFancoilAndDXCoilUnitProperties(TryCast(_component, TPD.DXCoilUnit), _obj, lngcol, lngResultsCol, TasConv.UnitType.tcdcooling, TasConv.UnitType.tcdnone, TasConv.UnitType.tcdrotationalspeed, TasConv.UnitType.tcdlatent, TasConv.UnitType.tcdpower, False)
+      Call setFancoilAndDXCoilUnitProperties(TryCast(_component, TPD.DXCoilUnit), _obj, lngcol, lngResultsCol, TasConv.UnitType.typeThermalPower, TasConv.UnitType.typeDimensionless, TasConv.UnitType.typeDimensionless, TasConv.UnitType.typeThermalPower, TasConv.UnitType.typeThermalPower, False)
 
     ElseIf ttyp = TypeOf (_component) Is TPD.ChilledBeam Then
 
@@ -793,38 +793,38 @@ Partial Class SystemsComponentMethods
 
       If component.Flags = TPD.tpdChilledBeamFlags.CHILEDBEAM_POWERED Then
         _obj(lngcol) = reportGlobals.RM.GetString("System_HeatingDuty")
-        reportSizedVariablesWithModifiers(component.HeatingDuty, _obj, lngcol, TasConv.UnitType.tcdheating)
+        reportSizedVariablesWithModifiers(component.HeatingDuty, _obj, lngcol, TasConv.UnitType.typeThermalPower)
 
         lngcol += 1
       End If
 
       _obj(lngcol) = reportGlobals.RM.GetString("System_CoolingDuty")
-      reportSizedVariablesWithModifiers(component.CoolingDuty, _obj, lngcol, TasConv.UnitType.tcdcooling)
+      reportSizedVariablesWithModifiers(component.CoolingDuty, _obj, lngcol, TasConv.UnitType.typeThermalPower)
 
       lngcol += 1
 
       _obj(lngcol) = reportGlobals.RM.GetString("System_DesignFlowRate")
       ' The chilled beam flow rate uses the mass flow unit, while fans, dampers and economisers
       ' use volume flow.
-      getFlowRate(component.DesignFlowRate, _obj, lngcol, TasConv.UnitType.tcdmassflow)
+      getFlowRate(component.DesignFlowRate, _obj, lngcol, TasConv.UnitType.typeMassFlowRate)
 
       lngcol += 1
 
       ' Result columns: 0 sensible cooling (index 1), 1 latent cooling (index 2), and 2 heating
       ' (index 3), added only when POWERED.
-      getResults(component, _obj, SENSIBLE_COOLING_SUPPLY_LOSS_GAIN_RESULT_INDEX, True, TasConv.UnitType.tcdsensible, lngResultsCol)
+      getResults(component, _obj, SENSIBLE_COOLING_SUPPLY_LOSS_GAIN_RESULT_INDEX, True, TasConv.UnitType.typeThermalPower, lngResultsCol)
 
       _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_SensibleCoolingLoad")
       lngResultsCol += 1
       _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_LatentCoolingLoad")
 
-      getResults(component, _obj, LATENT_COOLING_SUPPLY_LOSS_GAIN_RESULT_INDEX, True, TasConv.UnitType.tcdlatent, lngResultsCol)
+      getResults(component, _obj, LATENT_COOLING_SUPPLY_LOSS_GAIN_RESULT_INDEX, True, TasConv.UnitType.typeThermalPower, lngResultsCol)
       lngResultsCol += 1
 
       If component.Flags = TPD.tpdChilledBeamFlags.CHILEDBEAM_POWERED Then
         _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_HeatingLoad")
 
-        getResults(component, _obj, HEATING_SUPPLY_LOSS_GAIN_INDEX, True, TasConv.UnitType.tcdsensible, lngResultsCol)
+        getResults(component, _obj, HEATING_SUPPLY_LOSS_GAIN_INDEX, True, TasConv.UnitType.typeThermalPower, lngResultsCol)
         lngResultsCol += 1
       End If
 
@@ -867,11 +867,11 @@ Partial Class SystemsComponentMethods
       lngcol += 1
 
       _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_EquipGain")
-      getResults(component, _obj, resObjectSystemZone.OccupantLossGainIdx, True, TasConv.UnitType.tcdpower, lngResultsCol)
+      getResults(component, _obj, resObjectSystemZone.OccupantLossGainIdx, True, TasConv.UnitType.typeThermalPower, lngResultsCol)
       lngResultsCol += 1
 
       _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_LightingGain")
-      getResults(component, _obj, resObjectSystemZone.LightsLossGainIdx, True, TasConv.UnitType.tcdpower, lngResultsCol)
+      getResults(component, _obj, resObjectSystemZone.LightsLossGainIdx, True, TasConv.UnitType.typeThermalPower, lngResultsCol)
       lngResultsCol += 1
 
     End If

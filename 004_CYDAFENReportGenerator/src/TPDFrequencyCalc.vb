@@ -83,7 +83,7 @@ Public Class TPDFrequencyCalc
                     End Try
                     If shouldCountResult = True Then CountResult(hour, component)
 
-                ElseIf Me.options.ScheduleType = TPDFrequencyScheduleOption.Defined Then
+                ElseIf Me.options.ScheduleType = TPDFrequencyScheduleOption.TBD Then
                     ' Defined mode counts the hour only when the chosen schedules are on; the
                     ' connected zone is not used.
                     If tbdDataCache.ScheduleOn(hour, Me.options.Schedules) Then
@@ -126,12 +126,12 @@ Public Class TPDFrequencyCalc
                 Dim lst As New List(Of Data.ResultExtraction.TPDCalc.Components.IComponent)
                 ' The list is filled after it is added as a key. List(Of T) hashes by
                 ' reference, so this does not disturb the lookup.
-                resultsField.Add(lst, New TPDFrequencyResult(Me.options.StartValue, Me.options.EndValue, Me.options.Band, IIf(Me.options.ComparisonType = TPDComparisonType.GreaterThan, True, False), Me.options.GroupingOption, Not (Me.options.FrequencyType = TPDFrequencyType.Individual)))
+                resultsField.Add(lst, New TPDFrequencyResult(Me.options.StartValue, Me.options.EndValue, Me.options.Band, IIf(Me.options.ComparisonType = TPDComparisonType.GreaterThan, True, False), Me.options.GroupingOption, Not (Me.options.FrequencyType = TPDFrequencyReportType.FrequencyHours)))
                 lst.Add(component)
             Next
         Else
             Dim lst As New List(Of Data.ResultExtraction.TPDCalc.Components.IComponent)
-            resultsField.Add(lst, New TPDFrequencyResult(Me.options.StartValue, Me.options.EndValue, Me.options.Band, IIf(Me.options.ComparisonType = TPDComparisonType.GreaterThan, True, False), Me.options.GroupingOption, Not (Me.options.FrequencyType = TPDFrequencyType.Individual)))
+            resultsField.Add(lst, New TPDFrequencyResult(Me.options.StartValue, Me.options.EndValue, Me.options.Band, IIf(Me.options.ComparisonType = TPDComparisonType.GreaterThan, True, False), Me.options.GroupingOption, Not (Me.options.FrequencyType = TPDFrequencyReportType.FrequencyHours)))
             For Each component In Me.options.SelectedComponents
                 lst.Add(component)
             Next

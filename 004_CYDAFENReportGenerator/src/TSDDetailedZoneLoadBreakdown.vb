@@ -56,11 +56,11 @@ Public Module TSDDetailedZoneLoadBreakdown
 			ReportGlobals.AddDataSourceItem(1, z)
 		Next
 
-		Dim hlUnits As New TasUnitHelper(UnitType.UT_HTC)
-		Dim heatFluxDensityUnits As New TasUnitHelper(UnitType.UT_HeatFluxDensity)
-		Dim hldUnits As New TasUnitHelper(UnitType.UT_HLP)
-		Dim temperatureUnits As New TasUnitHelper(UnitType.UT_Temperature)
-		Dim translationUnits As New TasUnitHelper(UnitType.UT_Trans)
+		Dim hlUnits As New TasUnitHelper(UnitType.typeArea)
+		Dim heatFluxDensityUnits As New TasUnitHelper(UnitType.typeVolume)
+		Dim hldUnits As New TasUnitHelper(UnitType.typeVentRate)
+		Dim temperatureUnits As New TasUnitHelper(UnitType.typeTemperature)
+		Dim translationUnits As New TasUnitHelper(UnitType.typeThermalPower)
 
 
 		Dim temp As String = temperatureUnits.GetDisplayUnit

@@ -248,7 +248,7 @@ Public Class objLEEDCBDMResult
         objTasPlanHelper.ExtractZoneData(zoneplan, Me.zoneField, docField, Nothing)
 
         ' Column 3, the 0/1 compliance flag, is the value that gets coloured.
-        zoneplan.Zone_data.LightResults(Controls.TasDrawZones.ZoneResultDisplays.DiscoAverage) = Controls.TasDrawZones.DataConversions.CoordinatesToArray(_CompliantPoints, 3) ' Results
+        zoneplan.Zone_data.LightResults(Controls.TasDrawZones.ZoneResultDisplays.Compliant) = Controls.TasDrawZones.DataConversions.CoordinatesToArray(_CompliantPoints, 3) ' Results
         zoneplan.DisplayResults(objCBDMSettings.GetSettings.AutomaticImageOption)
 
         ' Set up a custom colour pallet

@@ -15,31 +15,31 @@ Public Class objLeedResult
 
     Public ReadOnly Property rptAreaMargin As Double
         Get
-            Return If(DisplayUnit = Report.DisplayUnit.Imperial, Calculation.AreaMargin.Feet, Calculation.AreaMargin.Meters)
+            Return If(DisplayUnit = DisplayUnit.Imerpial, Calculation.AreaMargin.Feet, Calculation.AreaMargin.Meters)
         End Get
     End Property
 
     Public ReadOnly Property rptWorkingPlane As Double
         Get
-            Return If(DisplayUnit = Report.DisplayUnit.Imperial, Calculation.PlaneHeight.Feet, Calculation.PlaneHeight.Meters)
+            Return If(DisplayUnit = DisplayUnit.Imerpial, Calculation.PlaneHeight.Feet, Calculation.PlaneHeight.Meters)
         End Get
     End Property
 
     Public ReadOnly Property rptGridSize As Double
         Get
-            Return If(DisplayUnit = Report.DisplayUnit.Imperial, Calculation.GridSize.Feet, Calculation.GridSize.Meters)
+            Return If(DisplayUnit = DisplayUnit.Imerpial, Calculation.GridSize.Feet, Calculation.GridSize.Meters)
         End Get
     End Property
 
     Public ReadOnly Property rptZoneArea As Double
         Get
-            Return If(DisplayUnit = Report.DisplayUnit.Imperial, ZoneArea.SquareFeet, ZoneArea.SquareMeters)
+            Return If(DisplayUnit = DisplayUnit.Imerpial, ZoneArea.SquareFeet, ZoneArea.SquareMeters)
         End Get
     End Property
 
     Public ReadOnly Property rptCompliantArea As Double
         Get
-            Return If(DisplayUnit = Report.DisplayUnit.Imperial, CompliantArea.SquareFeet, CompliantArea.SquareMeters)
+            Return If(DisplayUnit = DisplayUnit.Imerpial, CompliantArea.SquareFeet, CompliantArea.SquareMeters)
         End Get
     End Property
 

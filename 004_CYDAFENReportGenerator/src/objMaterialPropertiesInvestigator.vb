@@ -200,7 +200,7 @@ Public Class objMaterialPropertiesInvestigator
         tbdDocument.openReadOnly(tmpTbd)
 
         ' Replaces any zone map built by the constructor with zones from the newly exported file.
-        tbdZoneByGuid = New Dictionary(Of Guid, zone)
+        tbdZoneByGuid = New Dictionary(Of Guid, TBD.zone)
         Dim i = 0
         While tbdDocument.Building.GetZone(i) IsNot Nothing
             Dim tbdZone = tbdDocument.Building.GetZone(i)

@@ -32,8 +32,8 @@ Public Class objNPOLightingComplianceBaseline
     ''' here.
     ''' </summary>
     Public Sub New()
-        TUArea.Init(0, UnitType.UT_METER)
-        TUPowerArea.Init(0, UnitType.UT_POWER_PER_AREA)
+        TUArea.Init(0, UnitType.typeDistance)
+        TUPowerArea.Init(0, UnitType.typeElectricalPowerSurfaceDensity)
     End Sub
 
     ''' <summary>
@@ -138,8 +138,8 @@ Public Class objNPOLightingComplianceProposed
     End Property
 
     Public Sub New()
-        TUArea.Init(0, UnitType.UT_METER)
-        TUPowerArea.Init(0, UnitType.UT_POWER_PER_AREA)
+        TUArea.Init(0, UnitType.typeDistance)
+        TUPowerArea.Init(0, UnitType.typeElectricalPowerSurfaceDensity)
     End Sub
 
     ' Proposed lighting power density

@@ -89,6 +89,12 @@ End Class
 <Microsoft.VisualBasic.ComClass()> Public Class objNormalCBDMResult
     Inherits objCBDMResult
 
+    Private Shared totalInstancesCount As Integer = 0
+    Private sortIndexField As Integer
+    Private resultPrecision As Integer
+    Private naitiveResultField(,) As Double
+    Private UDIaField, UDItField, UDIeField, UDIsField, DAField, udiaMinOrPointsField As Single
+
     Sub New(ByVal calcObj As objNormalCBDMCalc)
         MyBase.New(calcObj)
         resultPrecision = 0
@@ -238,9 +244,9 @@ End Class
 
     Sub generateImages(ByVal tdoc As TBD.TBDDocument)
 
-        If objCBDMSettings.GetSettings().AutomaticImageOption = TasDrawZones.ZoneResultDisplays.tNoDisplay Then Return
+        If objCBDMSettings.GetSettings().AutomaticImageOption = TasDrawZones.ZoneResultDisplays.None Then Return
 
-        If objCBDMSettings.GetSettings().AutomaticImageOption = TasDrawZones.ZoneResultDisplays.tNoDisplay Then Exit Sub
+        If objCBDMSettings.GetSettings().AutomaticImageOption = TasDrawZones.ZoneResultDisplays.None Then Exit Sub
 
         ' Reading a cached zone's name probes whether the cached COM objects still respond. A
         ' COMException discards the cache so it is rebuilt below.
@@ -299,7 +305,7 @@ End Class
 
         ' UDIa images use a fixed 0 to 1 colour scale and every other display uses 0 to 100, so
         ' images of one type share a scale.
-        If objCBDMSettings.GetSettings().AutomaticImageOption = TasDrawZones.ZoneResultDisplays.tUDIa Then
+        If objCBDMSettings.GetSettings().AutomaticImageOption = TasDrawZones.ZoneResultDisplays.CBDM_UDIa Then
             zoneplan.DisplaySettings.ColourBar.SetModeStatic(0, 1)
         Else
             zoneplan.DisplaySettings.ColourBar.SetModeStatic(0, 100)

@@ -42,34 +42,34 @@ Public Class objTPDFrequencyScheduleInfo
     ''' Copies item 0 into Hour1 through item 23 into Hour24, so the schedule must hold at least 24
     ''' values in hour order. Each item is converted to Boolean as it is assigned.
     ''' </summary>
-    Public Sub New(ByVal schedule As TBD.TBDSchedule)
+    Public Sub New(ByVal schedule As TBDSchedule)
 
         _Name = schedule.Name
 
-        _Hour1 = schedule.Values.Item(0)
-        _Hour2 = schedule.Values.Item(1)
-        _Hour3 = schedule.Values.Item(2)
-        _Hour4 = schedule.Values.Item(3)
-        _Hour5 = schedule.Values.Item(4)
-        _Hour6 = schedule.Values.Item(5)
-        _Hour7 = schedule.Values.Item(6)
-        _Hour8 = schedule.Values.Item(7)
-        _Hour9 = schedule.Values.Item(8)
-        _Hour10 = schedule.Values.Item(9)
-        _Hour11 = schedule.Values.Item(10)
-        _Hour12 = schedule.Values.Item(11)
-        _Hour13 = schedule.Values.Item(12)
-        _Hour14 = schedule.Values.Item(13)
-        _Hour15 = schedule.Values.Item(14)
-        _Hour16 = schedule.Values.Item(15)
-        _Hour17 = schedule.Values.Item(16)
-        _Hour18 = schedule.Values.Item(17)
-        _Hour19 = schedule.Values.Item(18)
-        _Hour20 = schedule.Values.Item(19)
-        _Hour21 = schedule.Values.Item(20)
-        _Hour22 = schedule.Values.Item(21)
-        _Hour23 = schedule.Values.Item(22)
-        _Hour24 = schedule.Values.Item(23)
+        _Hour1 = schedule.Values(0)
+        _Hour2 = schedule.Values(1)
+        _Hour3 = schedule.Values(2)
+        _Hour4 = schedule.Values(3)
+        _Hour5 = schedule.Values(4)
+        _Hour6 = schedule.Values(5)
+        _Hour7 = schedule.Values(6)
+        _Hour8 = schedule.Values(7)
+        _Hour9 = schedule.Values(8)
+        _Hour10 = schedule.Values(9)
+        _Hour11 = schedule.Values(10)
+        _Hour12 = schedule.Values(11)
+        _Hour13 = schedule.Values(12)
+        _Hour14 = schedule.Values(13)
+        _Hour15 = schedule.Values(14)
+        _Hour16 = schedule.Values(15)
+        _Hour17 = schedule.Values(16)
+        _Hour18 = schedule.Values(17)
+        _Hour19 = schedule.Values(18)
+        _Hour20 = schedule.Values(19)
+        _Hour21 = schedule.Values(20)
+        _Hour22 = schedule.Values(21)
+        _Hour23 = schedule.Values(22)
+        _Hour24 = schedule.Values(23)
 
     End Sub
 
@@ -436,7 +436,7 @@ Public Class objTPDSystem
     ''' ComponentName empty, so the caller must set the flag back to True before starting the rows
     ''' of the next component.
     ''' </summary>
-    Public Sub New(ByVal sys As TPD.System, ByVal imgpath As String, ByVal comp As Object, ByVal prop As String, ByVal val As String, ByRef first As Boolean)
+    Public Sub New(ByVal sys As TPD.System, ByVal imgpath As String, ByVal comp As Object, ByVal prop As String, ByVal val As String, Optional ByRef first As Boolean = True)
         SystemImagePathField = imgpath
         SystemNameField = sys.Name
         SystemGUIDField = sys.GUID

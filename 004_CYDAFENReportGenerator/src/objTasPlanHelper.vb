@@ -127,7 +127,7 @@ Public Class objTasPlanHelper
         ' Lux and daylight factor results are set only when there is more than one row of lux
         ' results.
         If LuxResults IsNot Nothing AndAlso LuxResults.GetLength(0) > 1 Then
-            ZonePlan.Zone_data.LightResults.Item(Controls.TasDrawZones.ZoneResultDisplays.ResultsPanel) = Controls.TasDrawZones.DataConversions.CoordinatesToArray(LuxResults, 3)
+            ZonePlan.Zone_data.LightResults.Item(Controls.TasDrawZones.ZoneResultDisplays.Lux) = Controls.TasDrawZones.DataConversions.CoordinatesToArray(LuxResults, 3)
             Dim UniformityResults(,) As Controls.TasDrawZones.LightResult = Controls.TasDrawZones.DataConversions.CoordinatesToArray(LuxResults, 3)
             Dim GroundLux = daylight.groundlux
 
@@ -138,7 +138,7 @@ Public Class objTasPlanHelper
                     item.V = CSng(item.V / GroundLux * 100)
                 End If
             Next
-            ZonePlan.Zone_data.LightResults.Item(Controls.TasDrawZones.ZoneResultDisplays.DaylightFactors) = UniformityResults
+            ZonePlan.Zone_data.LightResults.Item(Controls.TasDrawZones.ZoneResultDisplays.DaylightFactor) = UniformityResults
         End If
 
         Dim Cbdm_Data As TAS3D.WrCBDM_Data = Nothing
@@ -162,13 +162,13 @@ Public Class objTasPlanHelper
         End If
 
         If CBDMResult IsNot Nothing Then
-            ZonePlan.Zone_data.LightResults.Item(Controls.TasDrawZones.ZoneResultDisplays.CBDM_Soft) = Controls.TasDrawZones.DataConversions.CoordinatesToArray(CBDMResult, 3)
+            ZonePlan.Zone_data.LightResults.Item(Controls.TasDrawZones.ZoneResultDisplays.CBDM_UDIa) = Controls.TasDrawZones.DataConversions.CoordinatesToArray(CBDMResult, 3)
 
-            ZonePlan.Zone_data.LightResults.Item(Controls.TasDrawZones.ZoneResultDisplays.CBDM_LEED_FullDayPercent) = Controls.TasDrawZones.DataConversions.CoordinatesToArray(CBDMResult, 4)
-            ZonePlan.Zone_data.LightResults.Item(Controls.TasDrawZones.ZoneResultDisplays.CBDM_LEED_HalfDayPercent) = Controls.TasDrawZones.DataConversions.CoordinatesToArray(CBDMResult, 5)
-            ZonePlan.Zone_data.LightResults.Item(Controls.TasDrawZones.ZoneResultDisplays.CBDM_Soft_Any) = Controls.TasDrawZones.DataConversions.CoordinatesToArray(CBDMResult, 6)
+            ZonePlan.Zone_data.LightResults.Item(Controls.TasDrawZones.ZoneResultDisplays.CBDM_UDIt) = Controls.TasDrawZones.DataConversions.CoordinatesToArray(CBDMResult, 4)
+            ZonePlan.Zone_data.LightResults.Item(Controls.TasDrawZones.ZoneResultDisplays.CBDM_UDIe) = Controls.TasDrawZones.DataConversions.CoordinatesToArray(CBDMResult, 5)
+            ZonePlan.Zone_data.LightResults.Item(Controls.TasDrawZones.ZoneResultDisplays.CBDM_UDIs) = Controls.TasDrawZones.DataConversions.CoordinatesToArray(CBDMResult, 6)
 
-            ZonePlan.Zone_data.LightResults.Item(Controls.TasDrawZones.ZoneResultDisplays.CBDM_LEED_None) = Controls.TasDrawZones.DataConversions.CoordinatesToArray(CBDMResult, 7)
+            ZonePlan.Zone_data.LightResults.Item(Controls.TasDrawZones.ZoneResultDisplays.CBDM_DFa) = Controls.TasDrawZones.DataConversions.CoordinatesToArray(CBDMResult, 7)
 
         End If
 

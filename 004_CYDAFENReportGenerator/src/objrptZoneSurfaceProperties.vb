@@ -5,7 +5,7 @@
 Public MustInherit Class objrptZoneSurfaceProperties
     Inherits objZoneSurfaceProperties
 
-    Private parentCBDMResultField As objCBDMResult
+    Protected parentCBDMResultField As objCBDMResult
 
     Public Sub New(associatedZoneGuid As Guid, surfProps As objZoneSurfaceProperties, parent As objCBDMResult)
         MyBase.New(associatedZoneGuid)

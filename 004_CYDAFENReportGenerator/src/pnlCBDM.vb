@@ -82,19 +82,19 @@ Public Class pnlCBDM
             settings.AutomaticImageOption = 0
         Else
             If rbDFa.Checked = True Then
-                settings.AutomaticImageOption = ZoneResultDisplays.dfa
+                settings.AutomaticImageOption = ZoneResultDisplays.CBDM_DFa
             End If
             If rbUDIs.Checked = True Then
-                settings.AutomaticImageOption = ZoneResultDisplays.udis
+                settings.AutomaticImageOption = ZoneResultDisplays.CBDM_UDIs
             End If
             If rbUDIa.Checked = True Then
-                settings.AutomaticImageOption = ZoneResultDisplays.udia
+                settings.AutomaticImageOption = ZoneResultDisplays.CBDM_UDIa
             End If
             If rbUDIt.Checked = True Then
-                settings.AutomaticImageOption = ZoneResultDisplays.udit
+                settings.AutomaticImageOption = ZoneResultDisplays.CBDM_UDIt
             End If
             If rbUDIe.Checked = True Then
-                settings.AutomaticImageOption = ZoneResultDisplays.udie
+                settings.AutomaticImageOption = ZoneResultDisplays.CBDM_UDIe
             End If
             If rbCompliant.Checked = True Then
                 settings.AutomaticImageOption = ZoneResultDisplays.compliant

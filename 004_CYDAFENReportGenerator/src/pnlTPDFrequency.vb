@@ -230,7 +230,7 @@ Public Class pnlTPDFrequency
 
     Private Sub LoadTBDDataIntoUI()
         ' On a load error nothing is loaded and saved inputs are not restored.
-        If ScheduleLoader.LastError <> LoadError.NoError Then
+        If ScheduleLoader.LastError <> ScheduleLoaderError.None Then
             Return
         End If
 

@@ -88,13 +88,13 @@ Public Class pnlTSDFrequency
         End If
         ' The pollutant defaults follow the pollutant unit system. Otherwise the display values
         ' 400, 600 and 50 are converted to SI.
-        If converter.GetUnitSystem(TasConv.UnitType.Pollutant) = TasConv.WhichSystem.SI Then
+        If converter.GetUnitSystem(TasConv.UnitType.typePollutantLevel) = TasConv.WhichSystem.SI Then
             startPoll = 600
             endPoll = 850
             bandPoll = 50
         Else
             Dim temp As TasConv.TasUnit = New TasConv.TasUnit
-            temp.Init(0, TasConv.UnitType.Pollutant)
+            temp.Init(0, TasConv.UnitType.typePollutantLevel)
             temp.SetDisplayVal(400)
             startPoll = temp.GetSIVal
             temp.SetDisplayVal(600)
@@ -411,9 +411,9 @@ Public Class pnlTSDFrequency
                     ' to two places for the boxes. The band and x use TemperatureBand, the unit
                     ' type txtBand and txtX are initialised with.
                     Dim tempTU As New TasConv.TasUnit
-                    tempTU.Init(0, TasConv.UnitType.Temperature)
+                    tempTU.Init(0, TasConv.UnitType.typeTemperature)
                     Dim tempTUBand As New TasConv.TasUnit
-                    tempTUBand.Init(freqXML.Band, TasConv.UnitType.TemperatureBand)
+                    tempTUBand.Init(freqXML.Band, TasConv.UnitType.typeTemperatureRange)
 
                     Select Case iParam
                         Case 0, 1, 2, 4, 5
@@ -439,7 +439,7 @@ Public Class pnlTSDFrequency
                             bandHum = freqXML.Band
                         Case 6
                             Dim pollutionTU As New TasConv.TasUnit
-                            pollutionTU.Init(freqXML.StartTempOrHum, TasConv.UnitType.Pollutant)
+                            pollutionTU.Init(freqXML.StartTempOrHum, TasConv.UnitType.typePollutantLevel)
                             txtStart.Text = System.Math.Round(pollutionTU.GetDisplayVal, 2)
                             startPoll = System.Math.Round(pollutionTU.GetDisplayVal, 2)
                             pollutionTU.SetSIVal(freqXML.EndTempOrHum)
@@ -957,27 +957,27 @@ Public Class pnlTSDFrequency
 
         Select Case iParam
             Case 0, 1, 2, 4, 5
-                txtStart.Init(startTemp, TasConv.UnitType.Temperature)
-                txtEnd.Init(endTemp, TasConv.UnitType.Temperature)
-                txtBand.Init(bandTemp, TasConv.UnitType.TemperatureBand)
-                txtX.Init(xTemp, TasConv.UnitType.TemperatureBand)
+                txtStart.Init(startTemp, TasConv.UnitType.typeTemperature)
+                txtEnd.Init(endTemp, TasConv.UnitType.typeTemperature)
+                txtBand.Init(bandTemp, TasConv.UnitType.typeTemperatureRange)
+                txtX.Init(xTemp, TasConv.UnitType.typeTemperatureRange)
                 lblStart.Text = RM.GetString("pnlTSDFrequency_lblStart")
                 lblEnd.Text = RM.GetString("pnlTSDFrequency_lblEnd")
             Case 3
-                txtStart.Init(startHum, TasConv.UnitType.Noconversion)
-                txtEnd.Init(endHum, TasConv.UnitType.Noconversion)
-                txtBand.Init(bandHum, TasConv.UnitType.Noconversion)
+                txtStart.Init(startHum, TasConv.UnitType.typeDimensionless)
+                txtEnd.Init(endHum, TasConv.UnitType.typeDimensionless)
+                txtBand.Init(bandHum, TasConv.UnitType.typeDimensionless)
                 lblStart.Text = RM.GetString("pnlTSDFrequency_lblStart_RH")
                 lblEnd.Text = RM.GetString("pnlTSDFrequency_lblEnd_RH")
             Case 6
                 ' The pollutant boxes are initialised with 0 for their unit type. Their text is
                 ' then set to the stored SI value in the display unit, rounded to two places and
                 ' followed by the unit string.
-                txtStart.Init(0, TasConv.UnitType.Pollutant)
-                txtEnd.Init(0, TasConv.UnitType.Pollutant)
-                txtBand.Init(0, TasConv.UnitType.Pollutant)
+                txtStart.Init(0, TasConv.UnitType.typePollutantLevel)
+                txtEnd.Init(0, TasConv.UnitType.typePollutantLevel)
+                txtBand.Init(0, TasConv.UnitType.typePollutantLevel)
                 Dim temp As TasConv.TasUnit = New TasConv.TasUnit
-                temp.Init(startPoll, TasConv.UnitType.Pollutant)
+                temp.Init(startPoll, TasConv.UnitType.typePollutantLevel)
                 txtStart.Text = System.Math.Round(temp.GetDisplayVal, 2).ToString + " " + temp.GetUnitString
                 temp.SetSIVal(endPoll)
                 txtEnd.Text = System.Math.Round(temp.GetDisplayVal, 2).ToString + " " + temp.GetUnitString

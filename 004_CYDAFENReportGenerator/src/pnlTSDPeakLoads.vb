@@ -138,8 +138,8 @@ Public Class pnlTSDPeakLoads
 
     Public Function Populate(tsdfiles As List(Of String)) As Boolean
         Try
-            txtBoiler.Init(0, TasConv.UnitType.utPD)
-            txtChiller.Init(0, TasConv.UnitType.utPD)
+            txtBoiler.Init(0, TasConv.UnitType.typePercentage)
+            txtChiller.Init(0, TasConv.UnitType.typePercentage)
             txtStart.Text = "1"
             txtEnd.Text = "365"
             txtMulti.Text = "1"

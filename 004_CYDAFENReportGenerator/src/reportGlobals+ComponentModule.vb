@@ -52,7 +52,7 @@ Partial Public Module reportGlobals
                 i += 1
             End If
 
-            If ops.FrequencyType = TPDFrequencyTypeOption.Percentile Then
+            If ops.FrequencyType = TPDFrequencyReportType.CumulativeFrequencyHours Then
                 ' The percentile underflow row uses the bound at index -1 and row index 1, the
                 ' same index the first bin gets below.
                 Dim frequencyRowResults = New objTPDFrequencyResult(DetermineHeader(set1.Value.GetBinLowerBound(-1), ops), set1.Value.ResultsUnderflow, componentHeading, 1)

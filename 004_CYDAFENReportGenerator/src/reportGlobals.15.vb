@@ -283,7 +283,7 @@ Partial Public Module reportGlobals
 
         Dim str As String = Nothing
 
-        If opts.FrequencyType = TPDFrequencyTypes.Frequency Then
+        If opts.FrequencyType = TPDFrequencyReportType.FrequencyHours Then
             ' The band just under StartValue is the catch-all low bucket and the band at EndValue
             ' is the catch-all high bucket. With Start 0, End 30, Band 10 and GreaterThan, v = -10
             ' gives "x ≤ 0", v = 10 gives "10 < x ≤ 20" and v = 30 gives "30 < x". These are exact

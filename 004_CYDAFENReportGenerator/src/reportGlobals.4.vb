@@ -46,7 +46,7 @@ Partial Public Module reportGlobals
 
                 For day = startDay To endDay
 
-                    For hour = 1 To 24
+                    For hour As Integer = 1 To 24
 
                         ' The index is the 1-based hour of the year, so hours() is read at index -
                         ' 1. For example, day 2 hour 1 gives 25 and reads hours(24).
@@ -150,7 +150,7 @@ Partial Public Module reportGlobals
 
                     Dim m As Integer = DayToMonth(day) - 1
 
-                    For hour = 1 To 24
+                    For hour As Integer = 1 To 24
 
                         Dim index As Integer = (day - 1) * 24 + hour
 
@@ -233,7 +233,7 @@ Partial Public Module reportGlobals
 
                 For day = startDay To endDay
 
-                    For hour = 1 To 24
+                    For hour As Integer = 1 To 24
 
                         Dim index As Integer = (day - 1) * 24 + hour
 

@@ -244,7 +244,7 @@ Partial Public Module reportGlobals
         AllAnnual.Add(averageBaseline.Name, averageBaseline)
 
         Dim proposedObj As objNPOAnnualCompare = AllAnnual(RM.GetString("NPO_Proposed"))
-        For month = 1 To 12
+        For month As Integer = 1 To 12
             Dim compObject As New objNPOMonthCompBaseline
             compObject.AddMonthResults(proposedObj, month, True)
             compObject.AddMonthResults(averageBaseline, month, False)
@@ -559,7 +559,7 @@ Partial Public Module reportGlobals
             costChart.Val /= 4
             AddDataSourceItem(1, annualResults)
             AddDataSourceItem(2, costChart)
-            For Each month In monthResults
+            For Each month As objNPOCostCompareMonth In monthResults
                 AddDataSourceItem(3, month)
             Next
         Next

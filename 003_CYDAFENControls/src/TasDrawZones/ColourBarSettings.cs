@@ -67,6 +67,10 @@ namespace CYDAFEN.Controls.TasDrawZones
                         return colmap.Winter();
                     case ColourMaps.Custom:
                         return currentColourMap;
+                    case ColourMaps.tjetInv:
+                        return colmap.TJetInv();
+                    case ColourMaps.NewRainbowColours:
+                        return colmap.NewRainbowColours();
                     default:
                         return colmap.Gray();
                 }

@@ -12,7 +12,9 @@ namespace CYDAFEN.Controls.TasDrawZones
         Spring,
         Summer,
         Winter,
-        Custom
+        Custom,
+        tjetInv,
+        NewRainbowColours
     }
 
     /// <summary>
@@ -55,5 +57,15 @@ namespace CYDAFEN.Controls.TasDrawZones
         public int[,] Spring() { return Build(t => 1, t => t, t => 1 - t); }
         public int[,] Summer() { return Build(t => t, t => 0.5 + t / 2, t => 0.4); }
         public int[,] Winter() { return Build(t => 0, t => t, t => 1 - t / 2); }
+        /// <summary>Jet from red at the lowest value to blue at the highest.</summary>
+        public int[,] TJetInv() { return Build(t => 1.5 - Math.Abs(4 * (1 - t) - 3), t => 1.5 - Math.Abs(4 * (1 - t) - 2), t => 1.5 - Math.Abs(4 * (1 - t) - 1)); }
+        /// <summary>Full-colour hues from violet (270 degrees) at the lowest value to red (0) at the highest.</summary>
+        public int[,] NewRainbowColours() { return Build(t => Hue(5, t), t => Hue(3, t), t => Hue(1, t)); }
+
+        private static double Hue(int n, double t)
+        {
+            double k = (n + 270 * (1 - t) / 60) % 6;
+            return 1 - Math.Max(0, Math.Min(Math.Min(k, 4 - k), 1));
+        }
     }
 }

@@ -12,7 +12,9 @@ namespace CYDAFEN.Controls.TasDrawZones
         CBDM_UDIe,
         CBDM_DFa,
         Existing,
-        Proposed
+        Proposed,
+        /// <summary>The LEED compliance flag of each point (1 compliant, 0 not).</summary>
+        Compliant
     }
 
     /// <summary>Dynamic takes the colour range from the data; Static keeps the range set on the colour bar.</summary>
@@ -27,6 +29,12 @@ namespace CYDAFEN.Controls.TasDrawZones
         None,
         Default,
         Custom
+    }
+
+    public enum SurfaceTypes
+    {
+        Wall,
+        Window
     }
 
     public enum ContourPlotMode

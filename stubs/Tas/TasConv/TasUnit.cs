@@ -9,7 +9,7 @@ namespace TasConv
 {
     public enum WhichSystem { SI = 0 }
 
-    public class TasUnit
+    public class TasUnit : ITasUnit
     {
         // display = SI * Factor + Offset
         internal struct Unit
@@ -62,6 +62,10 @@ namespace TasConv
             { (int)UnitType.typePercentage, new Unit("%") },
             { (int)UnitType.typeAngle, new Unit("°") },
             { (int)UnitType.typePollutantLevel, new Unit("ppm") },
+            { (int)UnitType.typeVentRate, new Unit("ach") },
+            { (int)UnitType.typeSecondOrderConductance, new Unit("W/m²K²") },
+            { (int)UnitType.typeLiquidVolumeFlowRatePerArea, new Unit("l/s/m²", 1000) },
+            { (int)UnitType.typeFlowCapacity, new Unit("W/K") },
         };
 
         private double m_dSI;
