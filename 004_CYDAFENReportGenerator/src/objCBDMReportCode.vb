@@ -110,6 +110,42 @@ Partial Public Class objCBDMReportCode
     End Sub
 
     ''' <summary>
+    ''' One data item per zone result and one per zone surface property record, with the zone
+    ''' images when an automatic image option is set; the same steps as the LEED layout.
+    ''' </summary>
+    Private Shared Sub CreateNormalCBDMReport()
+        reportGlobals.AddDataSource("CYDAFEN_ReportGenerator_objNormalCBDMResult")
+        reportGlobals.AddDataSource("CYDAFEN_ReportGenerator_objrptNormalZoneSurfaceProperties")
+
+        For Each calc As objNormalCBDMCalc In objCBDMSettings.GetSettings().resultsList
+            Dim zones = calc.Zones
+            For Each zone In zones.Values
+                reportGlobals.AddDataSourceItem(1, zone)
+                Try
+                    zone.extractZoneSurfaceProperties(settings.tbdGen.tbddoc)
+                Catch ex As GeometryChangedException
+                End Try
+                If settings.AutomaticImageOption <> Nothing Then
+                    zone.generateImages(settings.tbdGen.tbddoc)
+                End If
+            Next
+
+            For Each surfaceProperty In calc.getReportObjects()
+                reportGlobals.AddDataSourceItem(2, New objrptNormalZoneSurfaceProperties(surfaceProperty.zoneGUID, surfaceProperty, zones(surfaceProperty.zoneGUID)))
+            Next
+        Next
+
+        setParameters(False)
+
+        If settings.IsRunningStandalone Then
+            Dim t3dDocument = objCBDMSettings.GetSettings().t3dDoc
+            t3dDocument.Close()
+            Controls.FileAccess.ClearCOMObject(t3dDocument)
+        End If
+        objCBDMSettings.GetSettings().tbdGen.DeleteTBD()
+    End Sub
+
+    ''' <summary>
     ''' Copies the header fields from settings and resets the report globals before either layout
     ''' adds its own sources and parameters.
     ''' </summary>

@@ -266,7 +266,7 @@ Partial Public Module reportGlobals
         Next
 
         ' Generate the different XML files for each tsd selected based on the annual loads tree selections.
-        For Each tsd In opts.model
+        For Each tsd As pnlTSDAnnualLoads.TSDItem In opts.model
             ' Writes one ALC.xml per model entry with that file's ticked zones, always with
             ' perUnitArea False.
             CreateXML(New ALXMLItem With {.perUnitArea = False, .ALZoneItemList = ZoneItems(tsd.filepath)},

@@ -132,6 +132,32 @@ namespace TBD
         public buildingElement buildingElement => building.FindBuildingElement(E.S("buildingElement"));
         public zoneSurface linkSurface =>
             building.FindZone(E.S("linkZone"))?.E.Elements("surface").FirstOrDefault(x => x.I("number") == E.I("linkSurface")).Wrap(x => new zoneSurface(x, building));
+        /// <summary>0 when the surface's inner side faces its zone.</summary>
+        public int reversed => E.I("reversed");
+        public float planHydraulicDiameter => E.F("planHydraulicDiameter");
+        /// <summary>The index-th (from 0) room surface: its perimeter's face, points x y from 0.</summary>
+        public RoomSurface GetRoomSurface(int index) => E.Nth("roomSurface", index).Wrap(x => new RoomSurface(x));
+    }
+
+    public class RoomSurface
+    {
+        readonly XElement E;
+        internal RoomSurface(XElement e) { E = e; }
+        public Perimeter GetPerimeter() => E.Element("perimeter").Wrap(x => new Perimeter(x));
+    }
+
+    public class Perimeter
+    {
+        readonly XElement E;
+        internal Perimeter(XElement e) { E = e; }
+        public Polygon GetFace() => E.Element("face").Wrap(x => new Polygon(x));
+    }
+
+    public class Polygon
+    {
+        readonly XElement E;
+        internal Polygon(XElement e) { E = e; }
+        public TasPoint GetPoint(int index) => E.Nth("point", index).Wrap(x => new TasPoint(x));
     }
 
     public class ZoneGroup
@@ -161,6 +187,9 @@ namespace TBD
         internal buildingElement(XElement e, Building b) { E = e; building = b; }
         public string name => E.S("name");
         public bool ghost => E.I("ghost") != 0;
+        public string GUID => E.S("GUID");
+        /// <summary>The element's type number (12 glazing, as the report generator's BETypes).</summary>
+        public int BEType => E.I("BEType");
         public Construction GetConstruction() => building.FindConstruction(E.S("construction"));
         /// <summary>The index-th (from 0) substitute element.</summary>
         public SubstituteElement GetSubstituteElement(int index) => E.Nth("substitute", index).Wrap(x => new SubstituteElement(x, building));
@@ -252,6 +281,7 @@ namespace TBD
     {
         readonly XElement E; readonly Building building;
         internal InternalGain(XElement e, Building b) { E = e; building = b; }
+        public int activityID => E.I("activityID");
         public profile GetProfile(int kind) =>
             E.Elements("profile").FirstOrDefault(x => x.S("kind") == ((Profiles)kind).ToString()).Wrap(x => new profile(x, building));
     }
