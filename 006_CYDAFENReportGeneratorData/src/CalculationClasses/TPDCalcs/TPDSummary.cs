@@ -7,7 +7,9 @@ using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
 using System;
 using System.Collections.Generic;
 using TasConv;
-using TPD;
+using tpdSizedVariable = TPD.tpdSizedVariable;
+using tpdResultsPeriod = TPD.tpdResultsPeriod;
+using tpdCombinerType = TPD.tpdCombinerType;
 
 namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs
 {

@@ -4,6 +4,8 @@ using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSide;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
 using TPD;
+using HeatingGroup = CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.HeatingGroup;
+using FanCoilUnit = CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSide.FanCoilUnit;
 using TasConv;
 using UnitType = TasConv.UnitType;
 using CYDAFEN.ReportGenerator.Data.Enums;

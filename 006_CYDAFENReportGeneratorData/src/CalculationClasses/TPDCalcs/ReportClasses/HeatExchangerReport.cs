@@ -3,6 +3,7 @@ using CYDAFEN.ReportGenerator.Data.HelperMethods;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
 using TPD;
+using HeatExchanger = CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.HeatExchanger;
 using UnitType = TasConv.UnitType;
 
 namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses

@@ -2,6 +2,8 @@ using System;
 using System.Collections.Generic;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using TPD;
+using RefrigerantGroup = CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.RefrigerantGroup;
+using PlantGroup = CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.PlantGroup;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
 

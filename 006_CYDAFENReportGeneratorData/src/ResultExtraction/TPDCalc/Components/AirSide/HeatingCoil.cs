@@ -6,6 +6,7 @@ using CYDAFEN.ReportGenerator.Data.Enums;
 using TAS3D;
 using TBD;
 using TPD;
+using PlantGroup = CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.PlantGroup;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
 using CYDAFEN.ReportGenerator.Data.HelperMethods;

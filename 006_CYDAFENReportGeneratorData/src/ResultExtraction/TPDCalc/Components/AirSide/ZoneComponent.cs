@@ -4,6 +4,7 @@ using System.Windows.Forms;
 using TAS3D;
 using TBD;
 using TPD;
+using PlantGroup = CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant.PlantGroup;
 using CYDAFEN.ReportGenerator.Data;
 using CYDAFEN.ReportGenerator.Data.Enums;
 using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc;
