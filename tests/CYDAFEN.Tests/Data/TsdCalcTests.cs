@@ -1,4 +1,9 @@
+using System;
+using System.Collections.Generic;
 using System.Linq;
+using CYDAFEN.ReportGenerator.Data.ArgClasses;
+using CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.TM59;
+using CYDAFEN.ReportGenerator.Data.Reports.ReportGeneration.TSDGens;
 using CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs;
 using CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.ZoneCalcClasses;
 using CYDAFEN.ReportGenerator.Data.Enums;
@@ -29,6 +34,72 @@ namespace CYDAFEN.Tests.Data
             Assert.Equal(0, cool.TM52C1Result);
             Assert.True(cool.HasPassed);
             Assert.Equal("Flat 15", calc.WeatherFileName);
+        }
+    
+        // Occupied all day; 26 C from 23:00 to midnight, 24 C otherwise.
+        static readonly string Bedroom = Zone("Bed", "zonAirTemp=" + Day(h => h == 23 ? 26 : 24), "zonRadTemp=" + Day(h => h == 23 ? 26 : 24), "zonOccPeople=1");
+
+        [Fact]
+        public void TM59_2017_BedroomNightHoursAndMechanicalHoursOver26()
+        {
+            // Bedroom: 9 night hours occupied a day = 3285, limit 1% = 32; one night hour at 26 C a day = 365 -> fails.
+            // Kitchen (mechanical): 8 occupied hours a day = 2920, limit 3% = 87; one at 26 C a day = 365 -> fails;
+            // at 25 C it would pass.
+            var doc = Tsd(15, Bedroom + Zone("Kitchen", "zonAirTemp=" + Day(h => h == 9 ? 26 : 25), "zonRadTemp=" + Day(h => h == 9 ? 26 : 25), Office)
+                + Zone("Study", "zonAirTemp=25", "zonRadTemp=25", Office));
+            var z = Zones(doc).Select(d => new ZoneDataAdapter(d)).ToList();
+            var calc = new TM59Calc_2017(doc, new List<TM59Args> { new TM59Args(z[0], TM59RoomUse.Bedroom, TM59SystemType.NatVent),
+                new TM59Args(z[1], TM59RoomUse.Other, TM59SystemType.MechVent), new TM59Args(z[2], TM59RoomUse.Other, TM59SystemType.MechVent) }, AdaptiveOverheatBuildingCat.CategoryII, false);
+            calc.RunAssessment(true);
+            var r = calc.ZoneResultsDict.Values.Cast<TM59ZoneObj_2017>().ToDictionary(o => o.Name);
+
+            Assert.Equal(new[] { 3285, 32, 365, 0 }, new[] { r["Bed"].TM59NatVentBedroomNightOccHours, r["Bed"].TM59NatVentBedroomMaxExceedableHours, r["Bed"].TM59NatVentBedroomCriteriaResult, r["Bed"].TM52C1Result });
+            Assert.Equal(new[] { 2920, 87, 365 }, new[] { r["Kitchen"].TM59MechVentOccHours, r["Kitchen"].TM59MechVentMaxExceedableHours, r["Kitchen"].TM59MechVentHoursOver26 });
+            Assert.Equal(new[] { false, false, true }, new[] { r["Bed"].HasPassed, r["Kitchen"].HasPassed, r["Study"].HasPassed });
+            Assert.False(r["Bed"].TM59NatVentBedroomSetupIncorrectly);
+        }
+
+        [Fact]
+        public void TM59_2026_FactoryAndModernCalc_PerSystemType()
+        {
+            // Outside 15 C: limit 26.75 C (Category II). Over days 121-273 (153 days):
+            // Bed (natural): nights 23:00-08:00 at 27.2 C, mean above 27 -> criterion B 153 days > 4 -> fails;
+            //   27.2 is 0.45 over 26.75, rounded 0, so criterion A = 0. Cool bed: nights at 26.9 C -> 0 days -> passes.
+            // Kitchen (mechanical): 8 occupied hours, one at 26 C -> 153 hours > 3% of 1224 = 36 -> fails.
+            // Hall (communal, every hour counts): 27 C < 28 C -> 0 of 3672 hours -> passes.
+            string Night(double t) => Day(h => h >= 23 || h < 8 ? t : 24);
+            var doc = Tsd(15, Zone("Bed", "zonAirTemp=" + Night(27.2), "zonRadTemp=" + Night(27.2), "zonOccPeople=1")
+                + Zone("Cool bed", "zonAirTemp=" + Night(26.9), "zonRadTemp=" + Night(26.9), "zonOccPeople=1")
+                + Zone("Kitchen", "zonAirTemp=" + Day(h => h == 9 ? 26 : 25), "zonRadTemp=" + Day(h => h == 9 ? 26 : 25), Office)
+                + Zone("Hall", "zonAirTemp=27", "zonRadTemp=27"));
+            var z = Zones(doc).Select(d => new ZoneDataAdapter(d)).ToList();
+            var args = new[] { (0, TM59RoomUse.Bedroom, TM59SystemType.NatVent), (1, TM59RoomUse.Bedroom, TM59SystemType.NatVent), (2, TM59RoomUse.LivingRoomOrKitchen, TM59SystemType.MechVent), (3, TM59RoomUse.Other, TM59SystemType.Communal) };
+            var contexts = args.Select(a => TM59Factory.Create(new TM59ArgsModern(z[a.Item1], a.Item2, a.Item3, AdaptiveOverheatBuildingCat.CategoryII), TM59Version.V2026, true)).ToList();
+            var calc = new TM59Calc_Modern(new TSDDocAdapter(doc), contexts);
+            calc.RunAssessment(false);
+            var r = calc.ZoneResultsDict.Values.ToDictionary(o => o.Name);
+
+            Assert.Equal(26.75, calc.DailyMaxAcceptTemp[200], 6);
+            Assert.Equal(new[] { 0, 153, 3672 }, new[] { r["Bed"].TM52C1Result, r["Bed"].TM59NightBedroomResult, r["Hall"].TM59MechVentOccHours });
+            Assert.Equal(new[] { 1224, 153, 0 }, new[] { r["Kitchen"].TM59MechVentOccHours, r["Kitchen"].TM59MechVentHoursOverLimit, r["Hall"].TM59MechVentHoursOverLimit });
+            Assert.Equal(new[] { false, true, false, true }, new[] { r["Bed"].HasPassed, r["Cool bed"].HasPassed, r["Kitchen"].HasPassed, r["Hall"].HasPassed });
+            // The result objects agree with the zones.
+            Assert.Equal(new[] { false, true }, new[] { "Bed", "Cool bed" }.Select(n => ((TM59Result2026_NatVent)r[n].ToResultObject()).HasPassed));
+            Assert.True(((TM59Result2026_Communal)r["Hall"].ToResultObject()).HasPassed);
+        }
+
+        [Fact]
+        public void TM59_Rules_RejectPartYearsEmptyListsAndMisplacedArguments()
+        {
+            var part = Tsd(15, Bedroom, 2, 365);
+            var bed = new ZoneDataAdapter(Zones(part)[0]);
+            Assert.Throws<Exception>(() => new TM59Calc_2017(part, new List<TM59Args> { new TM59Args(bed, TM59RoomUse.Bedroom, TM59SystemType.NatVent) }, AdaptiveOverheatBuildingCat.CategoryII, false));
+            Assert.Throws<ArgumentException>(() => new TM59ReportGen_2026(part, new List<TM59ArgsModern> { new TM59ArgsModern(bed, TM59RoomUse.Bedroom, TM59SystemType.NatVent, AdaptiveOverheatBuildingCat.CategoryII) }, "x.tsd"));
+            Assert.Throws<ArgumentNullException>(() => new TM59Calc_2017(part, new List<TM59Args>(), AdaptiveOverheatBuildingCat.CategoryII, false));
+            Assert.Throws<ArgumentNullException>(() => new TM52Calc(part, new List<TSD.ZoneData>(), AdaptiveOverheatBuildingCat.CategoryII, false));
+            // TM59:2026 fixes the wind speed at 0.1 m/s; TM59:2017 has no ceiling fans.
+            Assert.Contains("0.1 m/s", Assert.ThrowsAny<Exception>(() => TM59Factory.Create(new TM59ArgsModern(bed, TM59RoomUse.Bedroom, TM59SystemType.NatVent, AdaptiveOverheatBuildingCat.CategoryII) { WindSpeed = 0.5f }, TM59Version.V2026, false)).Message);
+            Assert.Contains("Ceiling fan", Assert.ThrowsAny<Exception>(() => TM59Factory.Create(new TM59ArgsModern(bed, TM59RoomUse.Bedroom, TM59SystemType.NatVent, AdaptiveOverheatBuildingCat.CategoryII, 0.3f), TM59Version.V2017, false)).Message);
         }
     }
 }

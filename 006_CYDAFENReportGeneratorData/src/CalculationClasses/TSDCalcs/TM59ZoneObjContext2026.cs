@@ -45,9 +45,11 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs
                 return new TM59Result2026_NatVent
                 {
                     ZoneName = this.Name,
-                    TotalSummerOccupiedHours = this.TM59NatVentBedroomNightOccHours,
-                    CriterionA_LimitingHours = TM59BedroomMaxExceedable,
+                    TotalSummerOccupiedHours = this.SummerOccupiedHours,
+                    CriterionA_LimitingHours = TM52C1MaxExceedableHours,
                     CriterionA_ExceededHours = TM52C1Result,
+                    BedroomNightOccupiedHours = this.TM59NatVentBedroomNightOccHours,
+                    CriterionB_LimitingDays = TM59BedroomMaxExceedable,
                     CriterionB_ExceededDays = TM59NightBedroomResult,
                     IsBedroom = this.RoomUse == TM59RoomUse.Bedroom,
                     RoomUse = this.RoomUse.ToString(),
@@ -92,7 +94,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs
         #endregion
 
         /// <summary>
-        /// Fixed limit used as the criterion A limiting hours for naturally ventilated bedrooms.
+        /// Fixed limit of criterion B, the nights a bedroom may exceed its threshold.
         /// </summary>
         public override int TM59BedroomMaxExceedable
         {
