@@ -21,16 +21,23 @@ namespace CYDAFEN.Tests.Data
         public static string Day(Func<int, double> f) =>
             string.Join(" ", Enumerable.Range(0, 24).Select(h => f(h).ToString(CultureInfo.InvariantCulture)));
 
-        /// <summary>A TSD zone of 10 m2; each array is "name=values" (one value: that value every hour).</summary>
+        /// <summary>A TSD zone of 10 m2 and 25 m3; each array is "name=values" (one value: that value every hour), or a surface.</summary>
         public static string Zone(string name, params string[] arrays) =>
-            $"<zone name=\"{name}\" GUID=\"{Guid.NewGuid()}\" floorArea=\"10\" volume=\"25\">" +
-            string.Concat(arrays.Select(a => a.Split('=')).Select(a => $"<result array=\"{a[0]}\" values=\"{(a[1].Contains(' ') ? a[1] : Day(h => double.Parse(a[1], CultureInfo.InvariantCulture)))}\"/>")) + "</zone>";
+            $"<zone name=\"{name}\" GUID=\"{Guid.NewGuid()}\" floorArea=\"10\" volume=\"25\">{Results(arrays)}</zone>";
+
+        /// <summary>A TSD surface of 5 m2 of the named building element.</summary>
+        public static string Surface(string element, int type, params string[] arrays) =>
+            $"<surface area=\"5\" BEName=\"{element}\" BEType=\"{type}\">{Results(arrays)}</surface>";
+
+        static string Results(string[] arrays) => string.Concat(arrays.Select(a => a.StartsWith("<") ? a : $"<result array=\"{a.Split('=')[0]}\" values=\"{Values(a.Split('=')[1])}\"/>"));
+
+        static string Values(string v) => v.Contains(' ') ? v : Day(h => double.Parse(v, CultureInfo.InvariantCulture));
 
         /// <summary>
         /// Writes model.tbd (outside dry bulb `outside` every hour) and results.tsd (days firstDay-lastDay,
-        /// building array 2 the same outside temperature, the given zones) in a new folder; opens the TSD.
+        /// building array 2 the same outside temperature plus `building`, the given zones) in a new folder; opens the TSD.
         /// </summary>
-        public static TSDDocument Tsd(double outside, string zones, int firstDay = 1, int lastDay = 365)
+        public static TSDDocument Tsd(double outside, string zones, int firstDay = 1, int lastDay = 365, string building = "")
         {
             var dir = Dir();
             var t = Day(h => outside);
@@ -38,7 +45,7 @@ namespace CYDAFEN.Tests.Data
                 $"<tbd><building name=\"B\"><weatherYear name=\"Flat {outside}\"><day dryBulb=\"{t}\" humidity=\"{Day(h => 50)}\"/></weatherYear></building></tbd>");
             var path = Path.Combine(dir, "results.tsd");
             File.WriteAllText(path, $"<tsd buildingPath=\"model.tbd\" firstDay=\"{firstDay}\" lastDay=\"{lastDay}\">" +
-                $"<building><result array=\"2\" values=\"{t}\"/></building>{zones}</tsd>");
+                $"<building><result array=\"2\" values=\"{t}\"/>{Results(new[] { building }.Where(b => b != "").ToArray())}</building>{zones}</tsd>");
             var doc = new TSDDocument();
             doc.openReadOnly(path);
             return doc;
