@@ -1,0 +1,62 @@
+using System.IO;
+using System.Linq;
+using CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs;
+using CYDAFEN.ReportGenerator.Data.Enums;
+using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc;
+using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSide;
+using CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.Plant;
+using tpdResultsPeriod = TPD.tpdResultsPeriod;
+using tpdCombinerType = TPD.tpdCombinerType;
+using Xunit;
+using TPDDoc = CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.TPDDoc;
+
+namespace CYDAFEN.Tests.Data
+{
+    public class SystemsTests
+    {
+        /// <summary>
+        /// A plant room with a heating group and a boiler (efficiency 0.9, heating demand 10000 W from 0:00 to 8:00),
+        /// and an air system with a heating coil on that group and a zone with a radiator.
+        /// </summary>
+        public static string Write()
+        {
+            var path = Path.Combine(TasFiles.Dir(), "systems.tpd");
+            var demand = TasFiles.Day(h => h < 8 ? 10000 : 0);
+            File.WriteAllText(path, "<TPD><EnergyCentre Name=\"Centre\" FloorArea=\"100\" GUID=\"{E}\"><PlantRoom Name=\"Plant\">" +
+                "<HeatingGroup GUID=\"{H}\" Name=\"LTHW\"/>" +
+                $"<BoilerPlant GUID=\"{{B}}\" Name=\"Boiler\"><ProfileData of=\"Efficiency\" Value=\"0.9\"/><ProfileData of=\"Setpoint\" Value=\"70\"/>" +
+                $"<ProfileData of=\"AncillaryLoad\" Value=\"0\"/><SizedVariable of=\"Duty\" Value=\"12000\" Type=\"2\"/><Results Column=\"4\">{demand}</Results></BoilerPlant>" +
+                "<System Name=\"AHU\"><HeatingCoil Name=\"Coil\" HeatingGroup=\"{H}\"/><SystemZone Name=\"Room\"><Radiator Name=\"Rad\" HeatingGroup=\"{H}\"><ProfileData of=\"Efficiency\" Value=\"1\"/><SizedVariable of=\"Duty\" Value=\"1500\" Type=\"2\"/></Radiator></SystemZone></System>" +
+                "</PlantRoom></EnergyCentre></TPD>");
+            return path;
+        }
+
+        [Fact]
+        public void TPDDoc_WalksToComponentsAndTheirResults()
+        {
+            using (var doc = new TPDDoc())
+            {
+                Assert.True(doc.OpenReadOnly(Write()));
+                var plant = doc.EnergyCentre.GetPlantRoom(1);
+                var boiler = Assert.IsType<Boiler>(plant.GetComponent(2));
+                var system = plant.GetSystem(1);
+                Assert.IsType<HeatingCoil>(system.GetComponent(1));
+                var zone = Assert.IsType<SystemZone>(system.GetComponent(2));
+                Assert.Equal("Rad", zone.GetZoneComponent(1).Name);
+
+                // 8 hours x 10000 W a day: 29.2 MWh a year, 2.48 MWh in January, daily peak 10000 W.
+                double Result(tpdResultsPeriod period, tpdCombinerType combiner, int i) => boiler.GetResultsData(SystemsResultType.HeatingDemand, period, combiner)[i];
+                Assert.Equal(new[] { 29.2e6, 2.48e6, 10000 }, new[] { Result(tpdResultsPeriod.tpdResultsPeriodAnnual, tpdCombinerType.tpdCombinerTypeSum, 0),
+                    Result(tpdResultsPeriod.tpdResultsPeriodMonthly, tpdCombinerType.tpdCombinerTypeSum, 0), Result(tpdResultsPeriod.tpdResultsPeriodDaily, tpdCombinerType.tpdCombinerTypeMax, 100) });
+
+                var report = TPDSummary.FindComponentType(boiler);
+                var properties = report.GetPropertySummary();
+                Assert.Equal(("0.9", "70 °C", "None"), (properties["Efficiency"], properties["Setpoint"], properties["Fuel Source"]));
+                var results = report.GetResultsSummary();
+                Assert.Equal(("29.2 MWh", "No Set Points Required"), (results["Heating Demand"], results["Total Consumption"]));
+                var radiator = TPDSummary.FindComponentType(zone.GetZoneComponent(1)).GetPropertySummary();
+                Assert.Equal("LTHW", radiator["Heating Collection"]);
+            }
+        }
+    }
+}
