@@ -137,8 +137,11 @@ namespace CYDAFEN.ReportGenerator.Data.HelperMethods
                 array = list.ToArray();
             }
 
-            // If every value was zero and got filtered out, the array is empty here, and the read
-            // below throws IndexOutOfRangeException.
+            // If every value was zero and got filtered out, there is no value to rank: 0.
+            if (array.Length == 0)
+            {
+                return 0;
+            }
             System.Array.Sort(array);
 
             // This uses nearest rank, with Math.Round's default banker's rounding. For 10 values

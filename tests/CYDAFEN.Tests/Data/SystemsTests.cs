@@ -23,10 +23,10 @@ namespace CYDAFEN.Tests.Data
             var path = Path.Combine(TasFiles.Dir(), "systems.tpd");
             var demand = TasFiles.Day(h => h < 8 ? 10000 : 0);
             File.WriteAllText(path, "<TPD><EnergyCentre Name=\"Centre\" FloorArea=\"100\" GUID=\"{E}\"><PlantRoom Name=\"Plant\">" +
-                "<HeatingGroup GUID=\"{H}\" Name=\"LTHW\"/>" +
+                "<HeatingGroup GUID=\"{H}\" Name=\"LTHW\" VariableFlowCapacity=\"0\"><ProfileData of=\"DistributionEfficiency\" Value=\"0.95\"/></HeatingGroup>" +
                 $"<BoilerPlant GUID=\"{{B}}\" Name=\"Boiler\"><ProfileData of=\"Efficiency\" Value=\"0.9\"/><ProfileData of=\"Setpoint\" Value=\"70\"/>" +
                 $"<ProfileData of=\"AncillaryLoad\" Value=\"0\"/><SizedVariable of=\"Duty\" Value=\"12000\" Type=\"2\"/><Results Column=\"4\">{demand}</Results></BoilerPlant>" +
-                "<System Name=\"AHU\"><HeatingCoil Name=\"Coil\" HeatingGroup=\"{H}\"/><SystemZone Name=\"Room\"><Radiator Name=\"Rad\" HeatingGroup=\"{H}\"><ProfileData of=\"Efficiency\" Value=\"1\"/><SizedVariable of=\"Duty\" Value=\"1500\" Type=\"2\"/></Radiator></SystemZone></System>" +
+                "<System Name=\"AHU\"><HeatingCoil Name=\"Coil\" HeatingGroup=\"{H}\"><ProfileData of=\"Setpoint\" Value=\"20\"/><ProfileData of=\"MaximumOffcoil\" Value=\"35\"/><SizedVariable of=\"Duty\" Value=\"2000\" Type=\"2\"/></HeatingCoil><SystemZone Name=\"Room\"><Radiator Name=\"Rad\" HeatingGroup=\"{H}\"><ProfileData of=\"Efficiency\" Value=\"1\"/><SizedVariable of=\"Duty\" Value=\"1500\" Type=\"2\"/></Radiator></SystemZone></System>" +
                 "</PlantRoom></EnergyCentre></TPD>");
             return path;
         }
