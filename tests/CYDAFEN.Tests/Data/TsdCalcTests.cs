@@ -66,12 +66,12 @@ namespace CYDAFEN.Tests.Data
             // Bed (natural): nights 23:00-08:00 at 27.2 C, mean above 27 -> criterion B 153 days > 4 -> fails;
             //   27.2 is 0.45 over 26.75, rounded 0, so criterion A = 0. Cool bed: nights at 26.9 C -> 0 days -> passes.
             // Kitchen (mechanical): 8 occupied hours, one at 26 C -> 153 hours > 3% of 1224 = 36 -> fails.
-            // Hall (communal, every hour counts): 27 C < 28 C -> 0 of 3672 hours -> passes.
+            // Hall (communal, every hour counts): 29 C >= 28 C -> all 3672 hours > 110 -> fails.
             string Night(double t) => Day(h => h >= 23 || h < 8 ? t : 24);
             var doc = Tsd(15, Zone("Bed", "zonAirTemp=" + Night(27.2), "zonRadTemp=" + Night(27.2), "zonOccPeople=1")
                 + Zone("Cool bed", "zonAirTemp=" + Night(26.9), "zonRadTemp=" + Night(26.9), "zonOccPeople=1")
                 + Zone("Kitchen", "zonAirTemp=" + Day(h => h == 9 ? 26 : 25), "zonRadTemp=" + Day(h => h == 9 ? 26 : 25), Office)
-                + Zone("Hall", "zonAirTemp=27", "zonRadTemp=27"));
+                + Zone("Hall", "zonAirTemp=29", "zonRadTemp=29"));
             var z = Zones(doc).Select(d => new ZoneDataAdapter(d)).ToList();
             var args = new[] { (0, TM59RoomUse.Bedroom, TM59SystemType.NatVent), (1, TM59RoomUse.Bedroom, TM59SystemType.NatVent), (2, TM59RoomUse.LivingRoomOrKitchen, TM59SystemType.MechVent), (3, TM59RoomUse.Other, TM59SystemType.Communal) };
             var contexts = args.Select(a => TM59Factory.Create(new TM59ArgsModern(z[a.Item1], a.Item2, a.Item3, AdaptiveOverheatBuildingCat.CategoryII), TM59Version.V2026, true)).ToList();
@@ -81,11 +81,11 @@ namespace CYDAFEN.Tests.Data
 
             Assert.Equal(26.75, calc.DailyMaxAcceptTemp[200], 6);
             Assert.Equal(new[] { 0, 153, 3672 }, new[] { r["Bed"].TM52C1Result, r["Bed"].TM59NightBedroomResult, r["Hall"].TM59MechVentOccHours });
-            Assert.Equal(new[] { 1224, 153, 0 }, new[] { r["Kitchen"].TM59MechVentOccHours, r["Kitchen"].TM59MechVentHoursOverLimit, r["Hall"].TM59MechVentHoursOverLimit });
-            Assert.Equal(new[] { false, true, false, true }, new[] { r["Bed"].HasPassed, r["Cool bed"].HasPassed, r["Kitchen"].HasPassed, r["Hall"].HasPassed });
+            Assert.Equal(new[] { 1224, 153, 3672 }, new[] { r["Kitchen"].TM59MechVentOccHours, r["Kitchen"].TM59MechVentHoursOverLimit, r["Hall"].TM59MechVentHoursOverLimit });
+            Assert.Equal(new[] { false, true, false, false }, new[] { r["Bed"].HasPassed, r["Cool bed"].HasPassed, r["Kitchen"].HasPassed, r["Hall"].HasPassed });
             // The result objects agree with the zones.
             Assert.Equal(new[] { false, true }, new[] { "Bed", "Cool bed" }.Select(n => ((TM59Result2026_NatVent)r[n].ToResultObject()).HasPassed));
-            Assert.True(((TM59Result2026_Communal)r["Hall"].ToResultObject()).HasPassed);
+            Assert.False(((TM59Result2026_Communal)r["Hall"].ToResultObject()).HasPassed);
         }
 
         [Fact]

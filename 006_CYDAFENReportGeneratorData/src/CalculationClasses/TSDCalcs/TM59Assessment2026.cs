@@ -87,9 +87,8 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs
 
                 // Communal spaces are assessed against a fixed 28C limit.
                 case TM59SystemType.Communal:
-                    // Communal spaces get no fan uplift; the identity lambda is passed through
-                    // unchanged.
-                    CalculateTM59MechVentOverheatCriteria(context, 28, false, 121, 273, (double opTemp) => opTemp);
+                    // Communal spaces get no fan uplift.
+                    CalculateTM59MechVentOverheatCriteria(context, 28, false, 121, 273, (double opTemp) => 0);
 
                     break;
 
