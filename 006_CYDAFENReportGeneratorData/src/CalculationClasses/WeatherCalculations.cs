@@ -39,13 +39,13 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses
             if (useLast8DaysMethod)
             {
                 // These weights sum to 3.8. They seed the running mean from days 112 to 118, with
-                // index 112 taking weight 1.0.
+                // index 118, the day before, taking weight 1.0.
                 double[] betaWeights = { 1.0, 0.8, 0.6, 0.5, 0.4, 0.3, 0.2 };
                 double totalWeight = betaWeights.Sum();
                 double last7DayAvg = 0;
                 for (int i = 0; i < 7; i++)
                 {
-                    last7DayAvg += betaWeights[i] * avgDryBulb[112 + i];
+                    last7DayAvg += betaWeights[i] * avgDryBulb[118 - i];
                 }
 
                 last7DayAvg /= totalWeight;

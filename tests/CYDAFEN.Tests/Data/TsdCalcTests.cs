@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using CYDAFEN.ReportGenerator.Data.ArgClasses;
+using CYDAFEN.ReportGenerator.Data.CalculationClasses;
 using CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.TM59;
 using CYDAFEN.ReportGenerator.Data.Reports.ReportGeneration.TSDGens;
 using CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs;
@@ -89,7 +90,7 @@ namespace CYDAFEN.Tests.Data
         }
 
         [Fact]
-        public void TM59_Rules_RejectPartYearsEmptyListsAndMisplacedArguments()
+        public void TM59_Rules_PartYearsEmptyListsArgumentsAndRunningMeanSeed()
         {
             var part = Tsd(15, Bedroom, 2, 365);
             var bed = new ZoneDataAdapter(Zones(part)[0]);
@@ -100,6 +101,10 @@ namespace CYDAFEN.Tests.Data
             // TM59:2026 fixes the wind speed at 0.1 m/s; TM59:2017 has no ceiling fans.
             Assert.Contains("0.1 m/s", Assert.ThrowsAny<Exception>(() => TM59Factory.Create(new TM59ArgsModern(bed, TM59RoomUse.Bedroom, TM59SystemType.NatVent, AdaptiveOverheatBuildingCat.CategoryII) { WindSpeed = 0.5f }, TM59Version.V2026, false)).Message);
             Assert.Contains("Ceiling fan", Assert.ThrowsAny<Exception>(() => TM59Factory.Create(new TM59ArgsModern(bed, TM59RoomUse.Bedroom, TM59SystemType.NatVent, AdaptiveOverheatBuildingCat.CategoryII, 0.3f), TM59Version.V2017, false)).Message);
+            // The 2026 running mean starts on day 120 from the 7 days before, the latest weighted 1, the earliest 0.2:
+            // day 119 at 20 C, days 113-118 at 10 C -> (20 + 10 x 2.8) / 3.8 = 12.63.
+            var hourly = Enumerable.Range(0, 8760).Select(i => i / 24 == 118 ? 20.0 : 10).ToArray();
+            Assert.Equal(48 / 3.8, WeatherCalculations.CalculateAdaptiveWeatherDataFromDryBulb(hourly, true, true).RunningMeanTemp[119], 6);
         }
     }
 }
