@@ -11,7 +11,8 @@ namespace TasConv
 
     public class TasUnit
     {
-        // display = SI * Factor + Offset
+        // display = SI * Factor + Offset. Energies are held in kWh; a large power in kW, as the
+        // callers hand duties over in kW.
         internal struct Unit
         {
             public string Text; public double Factor; public double Offset;
@@ -31,9 +32,9 @@ namespace TasConv
             { (int)UnitType.typeMass, new Unit("kg") },
             { (int)UnitType.typeMassSmall, new Unit("g", 1000) },
             { (int)UnitType.typeElectricalPower, new Unit("W") },
-            { (int)UnitType.typeElectricalPowerLarge, new Unit("kW", 0.001) },
+            { (int)UnitType.typeElectricalPowerLarge, new Unit("kW") },
             { (int)UnitType.typeThermalPower, new Unit("W") },
-            { (int)UnitType.typeThermalPowerLarge, new Unit("kW", 0.001) },
+            { (int)UnitType.typeThermalPowerLarge, new Unit("kW") },
             { (int)UnitType.typeElectricalEnergy, new Unit("kWh") },
             { (int)UnitType.typeThermalEnergy, new Unit("kWh") },
             { (int)UnitType.typeElectricalEnergyLarge, new Unit("MWh", 0.001) },

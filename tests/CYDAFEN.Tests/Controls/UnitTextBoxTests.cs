@@ -10,13 +10,13 @@ namespace CYDAFEN.Tests.Controls
         public void ShowsDisplayValueAndConvertsEntryToSI()
         {
             var box = new UnitTextBox();
-            box.Init(2500, UnitType.typeThermalPowerLarge);
-            Assert.Equal("2.5", box.Text);
-            Assert.Equal("kW", box.GetTasUnit().GetUnitString());
+            box.Init(0.25, UnitType.typeDistanceSmall);
+            Assert.Equal("250", box.Text);
+            Assert.Equal("mm", box.GetTasUnit().GetUnitString());
 
-            box.Text = "4";
+            box.Text = "400";
             Assert.True(box.Parse() >= 0);
-            Assert.Equal(4000, box.GetTasUnit().GetSIVal(), 6);
+            Assert.Equal(0.4, box.GetTasUnit().GetSIVal(), 6);
         }
 
         [Fact]
