@@ -69,7 +69,7 @@ Module DaylightingMod
 
         dfrArgs = New DaylightFactorRangesArgs With {
             .Calculations = dfrCalcs,
-            .GroupBy = If((panel.radGroupBandMargin.Checked), DaylightFactorRangesArgs.DFRGroupType.Margin, DaylightFactorRangesArgs.DFRGroupType.Cardinality)
+            .GroupBy = If((panel.radGroupBandMargin.Checked), DaylightFactorRangesArgs.DFRGroupType.BandMargin, DaylightFactorRangesArgs.DFRGroupType.PerZone)
         }
 
         dfrResult = CalculateDaylightFactorRanges(doc, dfrArgs)
@@ -112,7 +112,7 @@ Module DaylightingMod
         ' and the shared reference is cleared at the same time.
         If ReportGlobals.ClientField <> reportEnums.LaunchClient.Tas3D AndAlso doc IsNot Nothing Then
             doc.Close()
-            Runtime.InteropServices.Marshal.ReleaseComObject(doc)
+            ClearCOMObject(doc)
             'doc = Nothing messes with write back to file in Tas3D..
             ReportGlobals.t3dDoc = Nothing
         End If
@@ -352,7 +352,7 @@ Module DaylightingMod
         ' The same rule applies here: a document launched from Tas3D stays open.
         If Not ReportGlobals.ClientField = reportEnums.LaunchClient.Tas3D AndAlso Not doc Is Nothing Then
             doc.Close()
-            Runtime.InteropServices.Marshal.ReleaseComObject(doc)
+            ClearCOMObject(doc)
             doc = Nothing
         End If
 

@@ -199,3 +199,22 @@ End Enum
 Public Enum resObjectIRadiator As Integer
     LossGainIdx = 1
 End Enum
+
+Public Enum resObjectSystemZone As Integer
+    OccupantLossGainIdx = 10
+    LightsLossGainIdx = 11
+End Enum
+
+''' <summary>
+''' Kinds of plant circuit of a plant data row, for its picture and label.
+''' </summary>
+Public Enum TPDsysID As Integer
+    HcOneboiler = 0
+    HcOneChiller = 1
+    DHWBoilerNoTank = 2
+    HDCircuitBoilerTank = 3
+    HDCircuitBoilerTankShwTank = 4
+    HDCircuitBoilerTankSHW = 5
+    HDCircuitCHP = 6
+    TriGeneration = 7
+End Enum

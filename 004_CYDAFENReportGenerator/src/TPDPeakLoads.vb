@@ -188,8 +188,8 @@ Public Module TPDPeakLoads
         Dim resultLoad As New List(Of PeakLoad)
 
         'peak cooling sensible
-        If component.AvailableResults.Contains(Data.Enums.SystemsResultType.Cooling_Sensible) Then
-            Dim coolingSensible As Double() = component.GetResultsData(Data.Enums.SystemsResultType.Cooling_Sensible, CType(0, TPD.tpdResultsPeriod), TPD.tpdCombinerType.tpdCombinerTypeMax)
+        If component.AvailableResults.Contains(Data.Enums.SystemsResultType.SensibleCoolingLoad) Then
+            Dim coolingSensible As Double() = component.GetResultsData(Data.Enums.SystemsResultType.SensibleCoolingLoad, CType(0, TPD.tpdResultsPeriod), TPD.tpdCombinerType.tpdCombinerTypeMax)
             If coolingSensible IsNot Nothing Then
                 resultLoad.Add(New PeakLoad(HeatingOrCooling.Cooling, PeakLoadType.Sensible, coolingSensible))
             Else
@@ -197,8 +197,8 @@ Public Module TPDPeakLoads
             End If
         End If
 
-        If component.AvailableResults.Contains(Data.Enums.SystemsResultType.Cooling_Latent) Then
-            Dim coolingLatent As Double() = component.GetResultsData(Data.Enums.SystemsResultType.Cooling_Latent, CType(0, TPD.tpdResultsPeriod), TPD.tpdCombinerType.tpdCombinerTypeMax)
+        If component.AvailableResults.Contains(Data.Enums.SystemsResultType.LatentCoolingLoad) Then
+            Dim coolingLatent As Double() = component.GetResultsData(Data.Enums.SystemsResultType.LatentCoolingLoad, CType(0, TPD.tpdResultsPeriod), TPD.tpdCombinerType.tpdCombinerTypeMax)
             If coolingLatent IsNot Nothing Then
                 resultLoad.Add(New PeakLoad(HeatingOrCooling.Cooling, PeakLoadType.Latent, coolingLatent))
             Else
@@ -206,8 +206,8 @@ Public Module TPDPeakLoads
             End If
         End If
 
-        If component.AvailableResults.Contains(Data.Enums.SystemsResultType.Heating) Then
-            Dim heatingResults As Double() = component.GetResultsData(Data.Enums.SystemsResultType.Heating, CType(0, TPD.tpdResultsPeriod), TPD.tpdCombinerType.tpdCombinerTypeMax)
+        If component.AvailableResults.Contains(Data.Enums.SystemsResultType.SensibleHeatingLoad) Then
+            Dim heatingResults As Double() = component.GetResultsData(Data.Enums.SystemsResultType.SensibleHeatingLoad, CType(0, TPD.tpdResultsPeriod), TPD.tpdCombinerType.tpdCombinerTypeMax)
             If heatingResults IsNot Nothing Then
                 ' Heating is always tagged Sensible, so no latent heating load is produced here.
                 resultLoad.Add(New PeakLoad(HeatingOrCooling.Heating, PeakLoadType.Sensible, heatingResults))

@@ -203,7 +203,7 @@ Public Module TSDDetailedZoneLoadBreakdown
 		' file at TBDPath is never changed.
 		Using tempTBDFile As New TemporaryFileCopy(TBDPath)
 
-			Using tbdFile = TBDDoc.Open(tempTBDFile.FilePath, False)
+			Using tbdFile = CYDAFEN.ReportGenerator.Data.TasDocWrappers.TBDDoc.Open(tempTBDFile.FilePath, False)
 				data.BuildingName = tbdFile.Instance.Building.name
 				' A single shared spec with conduction on is assigned to every element below, so
 				' the results include conduction for each element.
@@ -298,7 +298,7 @@ Public Module TSDDetailedZoneLoadBreakdown
 					End While
 
 
-					Using tsd = TSDDoc.Open(tempTSDFile.FilePath, False)
+					Using tsd = CYDAFEN.ReportGenerator.Data.TasDocWrappers.TSDDoc.Open(tempTSDFile.FilePath, False)
 
 						Dim zData = tsd.Instance.SimulationData.GetBuildingData.GetZoneDatas.ToList
 

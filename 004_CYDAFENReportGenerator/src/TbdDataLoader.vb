@@ -81,7 +81,7 @@ Public Class TBDDataLoader
         tbdDocument.Close()
 
         ' Releases the COM object now instead of waiting for finalization.
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(tbdDocument)
+        ClearCOMObject(tbdDocument)
 
         ' IsFinished is set before the event so handlers already see it as True.
         Me.IsFinished = True

@@ -101,7 +101,7 @@ Public Class ctrlEditSchedules
                                                                 If tbdField IsNot Nothing Then
                                                                     tbdField.save()
                                                                     tbdField.close()
-                                                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(tbdField)
+                                                                    ClearCOMObject(tbdField)
                                                                 End If
                                                             End Sub
         tbdField = New TBD.TBDDocument

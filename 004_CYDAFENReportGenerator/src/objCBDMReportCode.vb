@@ -102,7 +102,7 @@ Partial Public Class objCBDMReportCode
             Dim t3dDocument = objCBDMSettings.GetSettings().t3dDoc
             t3dDocument.Close()
             If t3dDocument IsNot Nothing Then
-                Marshal.ReleaseComObject(t3dDocument)
+                ClearCOMObject(t3dDocument)
             End If
         End If
         ' The exported TBD is deleted only when every step above completed without throwing.
@@ -140,7 +140,7 @@ Partial Public Class objCBDMReportCode
         If settings.IsRunningStandalone Then
             Dim t3dDocument = objCBDMSettings.GetSettings().t3dDoc
             t3dDocument.Close()
-            Controls.FileAccess.ClearCOMObject(t3dDocument)
+            ClearCOMObject(t3dDocument)
         End If
         objCBDMSettings.GetSettings().tbdGen.DeleteTBD()
     End Sub

@@ -100,7 +100,7 @@ Public Class objTBDGen
     Public Sub DeleteTBD()
         If tbddoc IsNot Nothing Then
             tbddoc.close()
-            Marshal.ReleaseComObject(tbddoc)
+            ClearCOMObject(tbddoc)
         End If
         Try
             IO.File.Delete(tbdPath)

@@ -103,7 +103,7 @@ Public Class objZoneLoadResult
         Dim supplyTemp = inductDuct.GetTemp(hourInYear)
 
         ' The results array is zero-based, so hour 31 is element 30.
-        Dim zoneTemp = zone.GetResultsData(Enums.SystemsResultType.ZoneTemp, TPD.tpdResultsPeriod.tpdResultsPeriodHourly, TPD.tpdCombinerType.tpdCombinerTypeSum)(hourInYear - 1)
+        Dim zoneTemp = zone.GetResultsData(Enums.SystemsResultType.ZoneTemperature, TPD.tpdResultsPeriod.tpdResultsPeriodHourly, TPD.tpdCombinerType.tpdCombinerTypeSum)(hourInYear - 1)
 
         Return New UpstreamInfo With {.FlowRate = flowRate, .SupplyTemperature = supplyTemp, .ZoneTemperature = zoneTemp}
 

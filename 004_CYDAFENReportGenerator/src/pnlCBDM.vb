@@ -661,7 +661,7 @@ Public Class pnlCBDM
     Private Sub ReleaseT3D()
         If Not curT3D Is Nothing Then
             ' curT3D keeps its reference after the release.
-            Runtime.InteropServices.Marshal.ReleaseComObject(curT3D)
+            ClearCOMObject(curT3D)
         End If
     End Sub
 End Class

@@ -27,7 +27,7 @@ Partial Class pnlDaylightFactorRanges
         Me.colBaseDF = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colMargin = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.radGroupBandMargin = New System.Windows.Forms.RadioButton()
-        Me.radGroupBandCardinality = New System.Windows.Forms.RadioButton()
+        Me.radGroupByZone = New System.Windows.Forms.RadioButton()
         CType(Me.grdZones, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -87,20 +87,20 @@ Partial Class pnlDaylightFactorRanges
         Me.radGroupBandMargin.TabStop = True
         Me.radGroupBandMargin.Text = "Group by margin"
         '
-        'radGroupBandCardinality
+        'radGroupByZone
         '
-        Me.radGroupBandCardinality.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.radGroupBandCardinality.AutoSize = True
-        Me.radGroupBandCardinality.Location = New System.Drawing.Point(180, 340)
-        Me.radGroupBandCardinality.Name = "radGroupBandCardinality"
-        Me.radGroupBandCardinality.TabIndex = 2
-        Me.radGroupBandCardinality.Text = "Group by cardinality"
+        Me.radGroupByZone.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.radGroupByZone.AutoSize = True
+        Me.radGroupByZone.Location = New System.Drawing.Point(180, 340)
+        Me.radGroupByZone.Name = "radGroupByZone"
+        Me.radGroupByZone.TabIndex = 2
+        Me.radGroupByZone.Text = "Group per zone"
         '
         'pnlDaylightFactorRanges
         '
         Me.Controls.Add(Me.grdZones)
         Me.Controls.Add(Me.radGroupBandMargin)
-        Me.Controls.Add(Me.radGroupBandCardinality)
+        Me.Controls.Add(Me.radGroupByZone)
         Me.Name = "pnlDaylightFactorRanges"
         Me.Size = New System.Drawing.Size(600, 370)
         CType(Me.grdZones, System.ComponentModel.ISupportInitialize).EndInit()
@@ -117,5 +117,5 @@ Partial Class pnlDaylightFactorRanges
     Friend WithEvents colBaseDF As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents colMargin As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents radGroupBandMargin As System.Windows.Forms.RadioButton
-    Friend WithEvents radGroupBandCardinality As System.Windows.Forms.RadioButton
+    Friend WithEvents radGroupByZone As System.Windows.Forms.RadioButton
 End Class

@@ -110,7 +110,7 @@ Public Class pnlDaylightFactorRanges
     ''' <summary>Saves the zone rows and the grouping beside the 3D model (Report XMLs\name DFR.xml).</summary>
     Public Sub SaveReportInputs()
         Dim zones = model.SelectMany(Function(t) t.calculations).SelectMany(Function(c) c.groups).SelectMany(Function(g) g.zones).ToList()
-        reportGlobals.CreateXML(New DaylightFactorRangesXMLItem With {.groupByZones = radGroupBandCardinality.Checked, .DFZoneItemList = zones},
+        reportGlobals.CreateXML(New DaylightFactorRangesXMLItem With {.groupByZones = radGroupByZone.Checked, .DFZoneItemList = zones},
                                 GetType(DaylightFactorRangesXMLItem), "DaylightFactorRangesXMLItem", t3dPath, "DFR.xml", ".t3d")
     End Sub
 

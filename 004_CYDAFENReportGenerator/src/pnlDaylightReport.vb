@@ -349,7 +349,7 @@ Public Class pnlDaylightReport
             If reportGlobals.ClientField <> reportEnums.LaunchClient.Tas3D Then
                 If doc IsNot Nothing Then
                     doc.Close()
-                    System.Runtime.InteropServices.Marshal.ReleaseComObject(doc)
+                    ClearCOMObject(doc)
                     reportGlobals.t3dDoc = Nothing
                 End If
             End If

@@ -560,7 +560,7 @@ Public Class pnlTSDFrequency
         tsdDoc.SimulationData.buildingPath = ofd.FileName
         tsdDoc.save()
         tsdDoc.close()
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(tsdDoc)
+        ClearCOMObject(tsdDoc)
         Return ofd.FileName
 
     End Function

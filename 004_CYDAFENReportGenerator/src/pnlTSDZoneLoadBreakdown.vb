@@ -424,7 +424,7 @@ Public Class pnlTSDZoneLoadBreakdown
         _filepath = tsdPath
         ' The document is disposed once the scan ends. Everything the panel needs has been copied
         ' into AllZones by then.
-        Using tsddoc = TasDocWrappers.TSDDoc.Open(tsdPath, True)
+        Using tsddoc = Data.TasDocWrappers.TSDDoc.Open(tsdPath, True)
             LoadTSDData(tsddoc.Instance)
         End Using
         Return Nothing

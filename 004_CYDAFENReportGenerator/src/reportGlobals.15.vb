@@ -47,12 +47,12 @@ Partial Public Module reportGlobals
 
         Dim options As rptTPDPeakLoadOptions = optionsObject
 
-        Dim SystemZones As List(Of SystemZone) = TPDPeakLoads.GetSystemZones(tpdDoc)
+        Dim SystemZones As List(Of Data.ResultExtraction.TPDCalc.Components.AirSide.SystemZone) = TPDPeakLoads.GetSystemZones(tpdDoc)
 
         If options.IncludedSystemZones IsNot Nothing Then
             ' Removals are collected first because removing from SystemZones inside its own For
             ' Each would throw.
-            Dim ExcludedZones As New List(Of SystemZone)
+            Dim ExcludedZones As New List(Of Data.ResultExtraction.TPDCalc.Components.AirSide.SystemZone)
             For Each zone In SystemZones
                 ' Zones are kept only if their Name appears in IncludedSystemZones. An empty list
                 ' removes every zone, while Nothing keeps them all.

@@ -111,6 +111,7 @@ namespace TSD
         readonly XElement E; readonly SimulationData data;
         internal ZoneDataGroup(XElement e, SimulationData d) { E = e; data = d; }
         public string name => E.S("name");
+        public int zoneCount => E.S("zones").Split((char[])null, StringSplitOptions.RemoveEmptyEntries).Length;
         /// <summary>The index-th (from 1) of the zones whose numbers attribute zones lists.</summary>
         public ZoneData GetZoneData(int index)
         {
