@@ -15,10 +15,10 @@ Module SampleReports
         Return Path.Combine(dir, "house.tsd").Replace("/", "\")
     End Function
 
-    ''' <summary>The text of the PDF the report of the given type writes beside the results file.</summary>
-    Function Generate(host As frmHost, type As ReportType, tsdPath As String) As String
+    ''' <summary>The text of the PDF the report of the given type (of the results file and any others) writes beside the results file.</summary>
+    Function Generate(host As frmHost, type As ReportType, tsdPath As String, ParamArray otherFiles As String()) As String
         Dim pdfPath = Path.Combine(Path.GetDirectoryName(tsdPath.Replace("\", "/")), "report.pdf")
-        host.SetFilesList(New List(Of String) From {tsdPath})
+        host.SetFilesList({tsdPath}.Concat(otherFiles).ToList())
         host.ForceGenerate(type, pdfPath, OutputType.PDF)
         Dim waited = Stopwatch.StartNew()
         While waited.Elapsed.TotalSeconds < 120
