@@ -179,7 +179,7 @@ Public Class TBDDataCache
         If sched Is Nothing Then
             Return False
         End If
-        Dim hr = hourInYear Mod 24
+        Dim hr = (hourInYear - 1) Mod 24
         Return sched.Values(hr)
 
     End Function
