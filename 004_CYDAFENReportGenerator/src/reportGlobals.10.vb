@@ -207,6 +207,7 @@ Partial Public Module reportGlobals
         While Not sr.EndOfStream
             lines.Add(sr.ReadLine())
         End While
+        sr.Close()
 
         For Each line As String In lines
             ' Fields are split on tabs, not commas. A line with fewer than six fields throws.
