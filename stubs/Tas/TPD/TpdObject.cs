@@ -337,6 +337,8 @@ namespace TPD
             result = null; return false;
         }
         public override string ToString() => s;
+        // Visual Basic's late binder passes a value to a parameter of type Double only through a conversion operator.
+        public static implicit operator double(Value v) => v.D;
         double D => (double)TpdObject.ConvertTo(s, typeof(double));
         public TypeCode GetTypeCode() => double.TryParse(s, NumberStyles.Float, CultureInfo.InvariantCulture, out _) ? TypeCode.Double : TypeCode.String;
         public bool ToBoolean(IFormatProvider p) => (bool)TpdObject.ConvertTo(s, typeof(bool));
