@@ -479,7 +479,11 @@ Partial Public Module reportGlobals
                             Throw New Exception(RM.GetString("CouldNotOpenFile") & " " & OutputPath)
                         End If
 
-                        Process.Start(OutputPath)
+                        ' Opened with the system's viewer where there is one; without, the file stays written.
+                        Try
+                            Process.Start(OutputPath)
+                        Catch ex As System.ComponentModel.Win32Exception
+                        End Try
 
                     ' For View, the host form's controls are replaced by the main panel filled
                     ' with the report.

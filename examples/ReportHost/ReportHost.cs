@@ -20,7 +20,7 @@ static class ReportHost
         var host = new frmHost();
         if (args[0] == "tpdfrequency")
         {
-            string path = Path.GetFullPath(args[1]);
+            string path = HostPath(args[1]);
             var doc = new TPD.TPDDoc();
             doc.OpenReadOnly(path);
             host.LaunchTPDFrequency(doc, path, Components(doc.EnergyCentre));
@@ -28,17 +28,34 @@ static class ReportHost
         }
         if (args[0] == "generate")
         {
-            host.ExportComplete += Application.ExitThread;
-            host.SetFilesList(args.Skip(4).Select(Path.GetFullPath).ToList());
-            host.ForceGenerate((ReportType)Enum.Parse(typeof(ReportType), args[1]), Path.GetFullPath(args[2]),
-                args[3] == "xls" ? OutputType.XLS : OutputType.PDF);
+            var type = (ReportType)Enum.Parse(typeof(ReportType), args[1]);
+            List<string> files = args.Skip(4).Select(HostPath).ToList();
+            bool written = false;
+            host.ExportComplete += () => { written = true; Application.ExitThread(); };
+            host.Disposed += (s, e) => Application.ExitThread();
+            // ForceGenerate reads the options the wizard's options page leaves behind; for annual loads
+            // those are the zones taken into the report: here every zone of the files.
+            if (type == ReportType.AnnualLoads || type == ReportType.AnnualLoadsComparison)
+            {
+                var options = new pnlTSDAnnualLoads(type);
+                options.Populate(files.ToList());
+                foreach (var zone in options.model.SelectMany(m => m.zones.Values))
+                    zone.export = true;
+                reportGlobals.optionsPanel = options;
+            }
+            host.SetFilesList(files);
+            host.ForceGenerate(type, HostPath(args[2]), args[3] == "xls" ? OutputType.XLS : OutputType.PDF);
             Application.Run();
-            return 0;
+            return written ? 0 : 1;
         }
-        foreach (string file in args.Skip(1).Select(Path.GetFullPath))
+        foreach (string file in args.Skip(1).Select(HostPath))
             Open(host, file);
         return host.Launch((LaunchClient)Enum.Parse(typeof(LaunchClient), args[0])) ? 0 : 1;
     }
+
+    // The host hands over full Windows paths, which the report generator takes apart at backslashes;
+    // Mono maps them back to files (MONO_IOMAP=all).
+    static string HostPath(string file) => Path.GetFullPath(file).Replace('/', '\\');
 
     static void Open(frmHost host, string path)
     {
