@@ -1284,8 +1284,9 @@ Public Class frmHost
             dlgOpen.Multiselect = False
         End If
         ' Returns Nothing on cancel, which callers treat as no change.
+        ' The paths are taken apart at backslashes further on; under Mono the dialog gives slashes.
         If dlgOpen.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Return dlgOpen.FileNames
+            Return dlgOpen.FileNames.Select(Function(f) f.Replace("/", "\")).ToArray()
         End If
         Return Nothing
     End Function
