@@ -504,11 +504,11 @@ Partial Public Module reportGlobals
                 End If
             End If
 
-            ' For exports, the host form is completed and closed with OK (Launch returns True), while View keeps it open.
+            ' For exports, the host form is completed and closed, with OK when the report was written (Launch returns True), while View keeps it open.
             If frm IsNot Nothing AndAlso OutputField <> OutputType.View Then
                 frm.CompleteEvent()
                 If frm IsNot Nothing Then
-                    frm.DialogResult = DialogResult.OK
+                    frm.DialogResult = If(e.Cancelled, DialogResult.Cancel, DialogResult.OK)
                     frm.Close()
                 End If
             End If
