@@ -20,6 +20,15 @@ namespace TM59Wizard.Panels
         public event ButtonRequestChangeEventHandler ButtonChangeRequestEvent;
 
         /// <summary>
+        /// Asks frmHost for another button set or lock state; lock requests must come from the UI
+        /// thread.
+        /// </summary>
+        protected void RequestButtonChange(ButtonChangeRequestEventArgs e)
+        {
+            ButtonChangeRequestEvent?.Invoke(this, e);
+        }
+
+        /// <summary>
         /// Prepares the panel when frmHost shows its page.
         /// </summary>
         public virtual bool Initialise()

@@ -98,6 +98,20 @@ namespace TM59Wizard.Panels
         }
 
         /// <summary>
+        /// As createReport_2017, with the 2026 version set on the arguments: 004's createTM59Report
+        /// then makes the 2026 report and sets its report type.
+        /// </summary>
+        private bool createReport_2026(string filepath, ref BackgroundWorker bWorker)
+        {
+            if (_args == null)
+            {
+                createArgs();
+            }
+            _args.Version = "2026";
+            return createReport_2017(filepath, ref bWorker);
+        }
+
+        /// <summary>
         /// Builds one ZoneItem per entry in MainTBD.ZoneDataDict, keyed by the same zone key. A
         /// criteria value outside the four handled ones throws, and the exception surfaces as
         /// e.Error in RunWorkerCompleted.
@@ -267,12 +281,8 @@ namespace TM59Wizard.Panels
         {
             if (e.Error == null)
             {
-                // Only the 2017 draft path fills pnlMain1, so only that path is shown here.
-                if (TM59Config.Version == CYDAFEN.ReportGenerator.Data.Enums.TM59Version.V2017)
-                {
-                    pnlMain1.ShowReport();
-                    pnlMain1.refreshReportView();
-                }
+                pnlMain1.ShowReport();
+                pnlMain1.refreshReportView();
                 UIChanging(resizeOptions.displayReport);
             }
             else

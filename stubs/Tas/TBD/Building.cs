@@ -190,6 +190,8 @@ namespace TBD
         public Array GetGlazingValues => XmlStore.OneBased(E.Hours("glazingValues"));
         /// <summary>The index-th (from 1) material.</summary>
         public material materials(int index) => E.Nth("material", index, 1).Wrap(x => new material(x));
+        /// <summary>Removes the index-th (from 1) material.</summary>
+        public void RemoveMaterial(int index) => E.Nth("material", index, 1)?.Remove();
     }
 
     public class material
@@ -252,8 +254,24 @@ namespace TBD
     {
         readonly XElement E; readonly Building building;
         internal InternalGain(XElement e, Building b) { E = e; building = b; }
-        public profile GetProfile(int kind) =>
-            E.Elements("profile").FirstOrDefault(x => x.S("kind") == ((Profiles)kind).ToString()).Wrap(x => new profile(x, building));
+        /// <summary>
+        /// The gain's profile of that kind (a TBD.Profiles value). The host's gain holds one of every
+        /// kind: one the file does not list is added as a value profile of 0.
+        /// </summary>
+        public profile GetProfile(int kind)
+        {
+            if (Element((Profiles)kind) == null) E.Add(new XElement("profile", new XAttribute("kind", (Profiles)kind)));
+            return Element((Profiles)kind).Wrap(x => new profile(x, building));
+        }
+
+        /// <summary>
+        /// The profile of that kind the file lists or that has been given a value, else null (the
+        /// engine's rule reads these).
+        /// </summary>
+        internal profile Find(Profiles kind) =>
+            Element(kind)?.Attributes().Count() > 1 ? Element(kind).Wrap(x => new profile(x, building)) : null;
+
+        XElement Element(Profiles kind) => E.Elements("profile").FirstOrDefault(x => x.S("kind") == kind.ToString());
     }
 
     /// <summary>

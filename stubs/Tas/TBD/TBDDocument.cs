@@ -5,12 +5,14 @@
 //     Tout   = outside dry bulb of that hour (the model's weather year)
 //     gains  = (InternalGain_Sensible + OtherEquipmentGain_Sensible)(hour) x floor area   [W]
 //              from the first internal condition whose day types hold that day's calendar day type
-//     T      = Tout + gains / (G x floor area),   G = 2 W/m2K fixed conductance per floor area
-//     T is held at or above the LowerLimit profile (heating load = shortfall x G x area) and
+//     H      = G x floor area + 0.33 x volume x Ventilation(hour)   [W/K],
+//              G = 2 W/m2K fixed conductance per floor area, Ventilation in air changes an hour
+//     T      = Tout + gains / H
+//     T is held at or above the LowerLimit profile (heating load = shortfall x H) and
 //     at or below the UpperLimit profile (cooling load likewise) where the condition has them.
 //   Zone air, mean radiant and resultant temperature are all T; the zone's relative humidity is
 //   the outside one; people present = occupant sensible gain / 75 W a person. Building arrays: 1 outside relative humidity, 2 outside dry bulb,
-//   bldHeatLoss = sum over zones of G x area x (T - Tout).
+//   bldHeatLoss = sum over zones of H x (T - Tout).
 //
 // Progress goes to the window hwnd as message 1025 (TBD simulation) with WParam 0 at the start,
 // 2 for each preconditioning day, 3 for each simulated day and 5 when done (LParam the day).
@@ -24,7 +26,7 @@ namespace TBD
 {
     public class TBDDocument
     {
-        const float G = 2f, WattsPerPerson = 75f;
+        const float G = 2f, WattsPerPerson = 75f, AirHeatPerAch = 0.33f;
         const int TBDSimulationMessage = 1025;
         const int MsgStart = 0, MsgPrecondition = 2, MsgDay = 3, MsgDone = 5;
 
@@ -94,19 +96,20 @@ namespace TBD
                     for (int h = 0; h < 24; h++)
                     {
                         int k = (d - firstDay) * 24 + h;
-                        float occupants = (gain?.GetProfile((int)Profiles.InternalGain_Sensible)?.At(h) ?? 0) * area;
-                        float equipment = (gain?.GetProfile((int)Profiles.OtherEquipmentGain_Sensible)?.At(h) ?? 0) * area;
-                        float t = outside[k] + (occupants + equipment) / (G * area);
-                        var lower = gain?.GetProfile((int)Profiles.LowerLimit);
-                        var upper = gain?.GetProfile((int)Profiles.UpperLimit);
-                        if (lower != null && t < lower.At(h)) { arrays["heatingLoad"][k] = (lower.At(h) - t) * G * area; t = lower.At(h); }
-                        if (upper != null && t > upper.At(h)) { arrays["coolingLoad"][k] = (t - upper.At(h)) * G * area; t = upper.At(h); }
+                        float occupants = (gain?.Find(Profiles.InternalGain_Sensible)?.At(h) ?? 0) * area;
+                        float equipment = (gain?.Find(Profiles.OtherEquipmentGain_Sensible)?.At(h) ?? 0) * area;
+                        float conductance = G * area + AirHeatPerAch * z.volume * (gain?.Find(Profiles.Ventilation)?.At(h) ?? 0);
+                        float t = outside[k] + (occupants + equipment) / conductance;
+                        var lower = gain?.Find(Profiles.LowerLimit);
+                        var upper = gain?.Find(Profiles.UpperLimit);
+                        if (lower != null && t < lower.At(h)) { arrays["heatingLoad"][k] = (lower.At(h) - t) * conductance; t = lower.At(h); }
+                        if (upper != null && t > upper.At(h)) { arrays["coolingLoad"][k] = (t - upper.At(h)) * conductance; t = upper.At(h); }
                         arrays["dryBulbTemp"][k] = arrays["MRTTemp"][k] = arrays["resultantTemp"][k] = t;
                         arrays["occupantSensibleGain"][k] = occupants;
                         arrays["zonOccPeople"][k] = occupants / WattsPerPerson;
                         arrays["equipmentSensibleGain"][k] = equipment;
                         arrays["relativeHumidity"][k] = humidity[k];
-                        heatLoss[k] += G * area * (t - outside[k]);
+                        heatLoss[k] += conductance * (t - outside[k]);
                     }
                 }
                 HostMessages.Post(hwnd, TBDSimulationMessage, MsgDay, d);
