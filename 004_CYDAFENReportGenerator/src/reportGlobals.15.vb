@@ -47,12 +47,12 @@ Partial Public Module reportGlobals
 
         Dim options As rptTPDPeakLoadOptions = optionsObject
 
-        Dim SystemZones As List(Of SystemZone) = TPDPeakLoads.GetSystemZones(tpdDoc)
+        Dim SystemZones As List(Of Data.ResultExtraction.TPDCalc.Components.AirSide.SystemZone) = TPDPeakLoads.GetSystemZones(tpdDoc)
 
         If options.IncludedSystemZones IsNot Nothing Then
             ' Removals are collected first because removing from SystemZones inside its own For
             ' Each would throw.
-            Dim ExcludedZones As New List(Of SystemZone)
+            Dim ExcludedZones As New List(Of Data.ResultExtraction.TPDCalc.Components.AirSide.SystemZone)
             For Each zone In SystemZones
                 ' Zones are kept only if their Name appears in IncludedSystemZones. An empty list
                 ' removes every zone, while Nothing keeps them all.
@@ -283,7 +283,7 @@ Partial Public Module reportGlobals
 
         Dim str As String = Nothing
 
-        If opts.FrequencyType = TPDFrequencyTypes.Frequency Then
+        If opts.FrequencyType = TPDFrequencyReportType.FrequencyHours Then
             ' The band just under StartValue is the catch-all low bucket and the band at EndValue
             ' is the catch-all high bucket. With Start 0, End 30, Band 10 and GreaterThan, v = -10
             ' gives "x ≤ 0", v = 10 gives "10 < x ≤ 20" and v = 30 gives "30 < x". These are exact
