@@ -110,7 +110,8 @@ namespace TM59Wizard.Panels
         {
             Thread.CurrentThread.CurrentUICulture = CultureInfo.GetCultureInfo(RM.OurLanguage());
             var runs = (List<KeyValuePair<string, bool>>)e.Argument;
-            string runsFolder = Path.Combine(Path.GetDirectoryName(MainTBD.MainTBDFilePath), "TM59Runs");
+            // Backslash paths, as the wizard and the report generator read them (ReportNode, CreateXML).
+            string runsFolder = String.Format(@"{0}\TM59Runs", Path.GetDirectoryName(MainTBD.MainTBDFilePath));
             Directory.CreateDirectory(runsFolder);
 
             foreach (KeyValuePair<string, bool> run in runs)
@@ -119,7 +120,7 @@ namespace TM59Wizard.Panels
                 simWorker.ReportProgress(0, RM.FmtStr("pnlCAndS_Simulating", new[] { (DataStorage.simulationsComplete + 1).ToString(), runs.Count.ToString(), runName }));
 
                 string weatherName = string.Concat(run.Key.Select(c => Path.GetInvalidFileNameChars().Contains(c) ? '_' : c));
-                string copyPath = Path.Combine(runsFolder, string.Format("{0}_{1}{2}.tbd", Path.GetFileNameWithoutExtension(MainTBD.MainTBDFilePath), weatherName, run.Value ? "_NoBlinds" : ""));
+                string copyPath = String.Format(@"{0}\{1}_{2}{3}.tbd", runsFolder, Path.GetFileNameWithoutExtension(MainTBD.MainTBDFilePath), weatherName, run.Value ? "_NoBlinds" : "");
                 TBD.TBDDocument copy = null;
                 try
                 {
