@@ -30,9 +30,7 @@ static class ReportHost
         {
             var type = (ReportType)Enum.Parse(typeof(ReportType), args[1]);
             List<string> files = args.Skip(4).Select(HostPath).ToList();
-            bool written = false;
-            host.ExportComplete += () => { written = true; Application.ExitThread(); };
-            host.Disposed += (s, e) => Application.ExitThread();
+            host.ExportComplete += Application.ExitThread;
             // ForceGenerate reads the options the wizard's options page leaves behind; for annual loads
             // those are the zones taken into the report: here every zone of the files.
             if (type == ReportType.AnnualLoads || type == ReportType.AnnualLoadsComparison)
@@ -46,7 +44,7 @@ static class ReportHost
             host.SetFilesList(files);
             host.ForceGenerate(type, HostPath(args[2]), args[3] == "xls" ? OutputType.XLS : OutputType.PDF);
             Application.Run();
-            return written ? 0 : 1;
+            return host.DialogResult == DialogResult.OK ? 0 : 1;
         }
         foreach (string file in args.Skip(1).Select(HostPath))
             Open(host, file);
