@@ -52,6 +52,9 @@ Public Class pnlTPDPeakLoads
         cbAirsideDiagrams.Enabled = True
         cbCompCooling.Enabled = True
         cbCompHeating.Enabled = True
+        ' The options start as the boxes the designer checks; the handlers follow later changes.
+        cbCompCooling_CheckedChanged(Nothing, Nothing) : cbCompHeating_CheckedChanged(Nothing, Nothing) : cbAirsideComps_CheckedChanged(Nothing, Nothing)
+        cbAirsideDiagrams_CheckedChanged(Nothing, Nothing) : cbStoreyNames_CheckedChanged(Nothing, Nothing)
         rbAllComps.Checked = True    ' check the first radiobutton to trigger the event handler
         ' Called directly because the CheckedChanged handler is not attached yet, and rbAllComps
         ' starts checked, so setting it raises no change.
@@ -260,8 +263,8 @@ Public Class pnlTPDPeakLoads
                 opts.IncludedSystemZones.Add(n._systemZone.GetZoneLoad(1).Name)
             Next
         Else
-            ' Nothing means all zones; RefreshUIFromReportObject reads Nothing back as the All
-            ' radio button.
+            ' Nothing means all zones; the saved file gives it back as an empty list, so
+            ' RefreshUIFromReportObject reads AllComponents for the All radio button.
             opts.IncludedSystemZones = Nothing
         End If
 
@@ -336,7 +339,7 @@ Public Class pnlTPDPeakLoads
         cbStoreyNames.Checked = opts.StoreyNames
         cbAirsideComps.Checked = opts.AirsideComponents
 
-        If (opts.IncludedSystemZones Is Nothing) Then
+        If (opts.IncludedSystemZones Is Nothing OrElse opts.AllComponents) Then
             rbAllComps.Checked = True
         Else
 
