@@ -70,10 +70,10 @@ Partial Public Module reportGlobals
 
             ' Double.MinValue marks a set with no recorded peak, so those three rows are skipped.
             If ops.OutputPeakData AndAlso set1.Value.PeakValue <> Double.MinValue Then
-                ' PeakHour counts from zero across the period. For example, 50 gives hour 2 of day
+                ' PeakHour counts from one across the year. For example, 51 gives hour 2 of day
                 ' 3, with hours 0 to 23 and days from 1.
-                Dim hour = set1.Value.PeakHour Mod 24
-                Dim day = CInt(Math.Floor((set1.Value.PeakHour / 24) + 1))
+                Dim hour = (set1.Value.PeakHour - 1) Mod 24
+                Dim day = CInt(Math.Floor(((set1.Value.PeakHour - 1) / 24) + 1))
                 ' Negative indexes keep the peak, day and hour rows apart from the bin rows, which
                 ' start at 1.
                 Dim peakResults = New objTPDFrequencyResult("Peak", set1.Value.PeakValue, componentHeading, -3)
