@@ -1166,11 +1166,11 @@ Public Class frmHost
             'Patch for TSD-specific report types
             Dim thisFile As String = item.SubItems(0).Text
 
-            ' The clicked row and the first remaining placeholder are replaced by one row per
-            ' chosen file, all carrying the clicked row's label. files.Count is at least 1 here,
-            ' because files.First above would already have thrown on an empty array.
+            ' The clicked row, and with several files chosen the first remaining placeholder, are
+            ' replaced by one row per chosen file, all carrying the clicked row's label; a single
+            ' file leaves the other rows (a comparison's or the baselines' files) to be chosen.
             lvwFiles.Items.Remove(item)
-            If files.Count >= 1 Then
+            If files.Count > 1 Then
                 For Each l As ListViewItem In lvwFiles.Items
                     If l.SubItems(1).Text = reportGlobals.RM.GetString("Misc_Unspecified") Then
                         lvwFiles.Items.Remove(l)
