@@ -344,9 +344,9 @@ Public Module TSDDetailedZoneLoadBreakdown
 							Console.WriteLine($"Sensible Load: {zoneResult.SensibleLoad} (W)")
 
 
-							' Hours are 1-based and the building result array is 0-based, so hour
-							' 13 reads index 12.
-							data.BEData.AddRange(objZoneLoadBreakdown.Create(zCalc, zoneResult, zone.SelectedDay, zone.SelectedHour, bData.GetResultsForDay(zone.SelectedDay, TSDBuildingArray.bldHeatLoss)(zone.SelectedHour - 1)))
+							' The external dry bulb of the hour is building array 2 (outside dry
+							' bulb), whose daily array is 1-based like the hour.
+							data.BEData.AddRange(objZoneLoadBreakdown.Create(zCalc, zoneResult, zone.SelectedDay, zone.SelectedHour, tsd.Instance.SimulationData.GetBuildingData.GetDailyBuildingResult(zone.SelectedDay, 2)(zone.SelectedHour)))
 
 						Next
 

@@ -10,7 +10,9 @@
 //     at or below the UpperLimit profile (cooling load likewise) where the condition has them.
 //   Zone air, mean radiant and resultant temperature are all T; the zone's relative humidity is
 //   the outside one; people present = occupant sensible gain / 75 W a person. Building arrays: 1 outside relative humidity, 2 outside dry bulb,
-//   bldHeatLoss = sum over zones of G x area x (T - Tout).
+//   bldHeatLoss = sum over zones of G x area x (T - Tout). Sensible load = heating load - cooling load.
+//   Each zone's surfaces are written (area, element name and type); an exposed surface's IntFlux is
+//   minus its share, by area among the zone's exposed surfaces, of G x area x (T - Tout).
 //
 // Progress goes to the window hwnd as message 1025 (TBD simulation) with WParam 0 at the start,
 // 2 for each preconditioning day, 3 for each simulated day and 5 when done (LParam the day).
@@ -79,7 +81,7 @@ namespace TBD
             {
                 var z = building.GetZone(i);
                 if (z.external != 0 || z.output == 0) continue;
-                zones.Add((z, new[] { "dryBulbTemp", "MRTTemp", "resultantTemp", "heatingLoad", "coolingLoad", "occupantSensibleGain", "equipmentSensibleGain", "relativeHumidity", "zonOccPeople" }
+                zones.Add((z, new[] { "dryBulbTemp", "MRTTemp", "resultantTemp", "heatingLoad", "coolingLoad", "occupantSensibleGain", "equipmentSensibleGain", "relativeHumidity", "zonOccPeople", "SensibleLoad" }
                     .ToDictionary(a => a, a => new float[hours])));
             }
 
@@ -106,6 +108,7 @@ namespace TBD
                         arrays["zonOccPeople"][k] = occupants / WattsPerPerson;
                         arrays["equipmentSensibleGain"][k] = equipment;
                         arrays["relativeHumidity"][k] = humidity[k];
+                        arrays["SensibleLoad"][k] = arrays["heatingLoad"][k] - arrays["coolingLoad"][k];
                         heatLoss[k] += G * area * (t - outside[k]);
                     }
                 }
@@ -118,10 +121,20 @@ namespace TBD
             foreach (var (z, arrays) in zones)
                 tsd.Add(new XElement("zone", new XAttribute("name", z.name), new XAttribute("GUID", z.GUID),
                     new XAttribute("floorArea", z.floorArea), new XAttribute("volume", z.volume),
-                    arrays.Select(a => Result(a.Key, a.Value))));
+                    arrays.Select(a => Result(a.Key, a.Value)), Surfaces(z, arrays["dryBulbTemp"], outside)));
             new XDocument(tsd).Save(tsdPath);
             HostMessages.Post(hwnd, TBDSimulationMessage, MsgDone, lastDay);
             return -1;
+        }
+
+        static IEnumerable<XElement> Surfaces(zone z, float[] t, float[] outside)
+        {
+            var surfaces = new List<zoneSurface>();
+            for (int i = 0; z.GetSurface(i) != null; i++) surfaces.Add(z.GetSurface(i));
+            float exposed = surfaces.Where(s => s.type == SurfaceType.tbdExposed).Sum(s => s.area);
+            return surfaces.Select(s => new XElement("surface", new XAttribute("area", s.area),
+                new XAttribute("BEName", s.buildingElement?.name ?? ""), new XAttribute("BEType", s.buildingElement?.BEType ?? 0),
+                s.type == SurfaceType.tbdExposed ? Result("IntFlux", t.Select((tz, k) => -G * z.floorArea * (tz - outside[k]) * s.area / exposed).ToArray()) : null));
         }
 
         static XElement Result(string array, float[] values) =>
