@@ -699,7 +699,7 @@ Partial Public Module reportGlobals
         ' dir\run.tsd gives run.tsd.
         AddParameter("FileName", FilePath.Replace("\", "/").Split("/"c).Last)
         AddParameter("TempUnit", "degC")
-        AddParameter("LoadUnit", "W")
+        AddParameter("LoadUnit", "kW")
         AddParameter("LoadAreaUnit", "W/sqm")
         AddParameter("ReportName", RM.GetString("PLC_ReportName"))
         AddParameter("ReportPeakHeating", RM.GetString("PLC_ReportPeakHeating"))

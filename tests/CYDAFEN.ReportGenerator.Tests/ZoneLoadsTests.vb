@@ -38,6 +38,9 @@ Public Class ZoneLoadsTests
         End Using
     End Sub
 
+    ''' <summary>The whole text of the last report (its parameters, "name = value", then its data sets).</summary>
+    Private Shared reportText As String
+
     ''' <summary>The rows (tab-separated values) of the report's data set, from the file written or the viewer's text.</summary>
     Private Shared Function Rows(type As ReportType, outType As OutputType, dataSet As String, ParamArray files As String()) As List(Of String())
         Dim output = Path.Combine(Path.GetDirectoryName(files(0).Replace("\", "/")), If(outType = OutputType.XLS, "report.xlsx", "report.pdf"))
@@ -63,8 +66,14 @@ Public Class ZoneLoadsTests
             Catch ex As IOException
             End Try
         End While
-        If outType = OutputType.View Then host.Close()
+        If outType = OutputType.View Then
+            ' Later reports get a viewer not yet shown, as each Launch of the wizard does.
+            host.Close()
+            reportGlobals.main = New pnlMain()
+            Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
+        End If
         Assert.NotNull(text)
+        reportText = text
         Dim lines = text.Replace(vbCr, "").Split(vbLf).ToList()
         Return lines.Skip(lines.IndexOf("[" & dataSet & "]") + 1).TakeWhile(Function(l) l <> "" AndAlso Not l.StartsWith("[")).Select(Function(l) l.Split(vbTab)).ToList()
     End Function
@@ -136,6 +145,7 @@ Public Class ZoneLoadsTests
 
         Dim peaks = Rows(ReportType.PeakLoadsComparison, OutputType.PDF, "CYDAFEN_ReportGenerator_objPeakLoadCompare", a, b)
 
+        Assert.Contains("LoadUnit = kW" & vbLf, reportText)
         ' TSD, heating peak, area, day, hour, margin, cooling peak, area, day, hour
         Assert.Equal({"a.tsd 1.1 1 6 2 1 13", "b.tsd 2.2 1 6 4 1 13"},
                      peaks.Select(Function(r) String.Join(" ", {r(0), Math.Round(CDbl(r(1)), 6), r(3), r(4), r(6), r(8), r(9)})))
