@@ -1,6 +1,3 @@
-' The reports share the generator's module state (reportGlobals), so no two tests run at once.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 ''' <summary>
 ''' Generates a report of the stand-in's sample files through the report generator's own code,
 ''' without the wizard (frmHost.SetFilesList + ForceGenerate), and reads the PDF written.
