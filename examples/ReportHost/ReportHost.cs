@@ -31,14 +31,37 @@ static class ReportHost
             var type = (ReportType)Enum.Parse(typeof(ReportType), args[1]);
             List<string> files = args.Skip(4).Select(HostPath).ToList();
             host.ExportComplete += Application.ExitThread;
-            // ForceGenerate reads the options the wizard's options page leaves behind; for annual loads
-            // those are the zones taken into the report: here every zone of the files.
+            // ForceGenerate reads the options the wizard's options page leaves behind; for annual and
+            // peak loads those are the zones taken into the report: here every zone of the files. The
+            // percentile and frequency panels take their choices from the settings an earlier run of
+            // the report saved beside the results, and their own check hands them over.
+            reportGlobals.TypeField = type;
             if (type == ReportType.AnnualLoads || type == ReportType.AnnualLoadsComparison)
             {
                 var options = new pnlTSDAnnualLoads(type);
                 options.Populate(files.ToList());
                 foreach (var zone in options.model.SelectMany(m => m.zones.Values))
                     zone.export = true;
+                reportGlobals.optionsPanel = options;
+            }
+            else if (type == ReportType.PeakLoads || type == ReportType.PeakLoadsComparison)
+            {
+                var options = new pnlTSDPeakLoads();
+                options.Populate(files.ToList());
+                foreach (var zone in options.model.SelectMany(m => m.zones.Values))
+                    zone.export = true;
+                reportGlobals.optionsPanel = options;
+            }
+            else if (type == ReportType.PercentileLoads)
+            {
+                var options = new pnlPercentileLoads();
+                if (!options.Populate(files.ToList()) || !options.isValid()) return 1;
+                reportGlobals.optionsPanel = options;
+            }
+            else if (type == ReportType.Frequency)
+            {
+                var options = new pnlTSDFrequency();
+                if (!options.Populate(files.ToList()) || !options.IsValid()) return 1;
                 reportGlobals.optionsPanel = options;
             }
             host.SetFilesList(files);

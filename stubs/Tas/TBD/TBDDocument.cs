@@ -13,6 +13,7 @@
 //   Zone air, mean radiant and resultant temperature are all T; the zone's relative humidity is
 //   the outside one; people present = occupant sensible gain / 75 W a person. Building arrays: 1 outside relative humidity, 2 outside dry bulb,
 //   bldHeatLoss = sum over zones of H x (T - Tout). Sensible load = heating load - cooling load.
+//   The model's zone groups are written with the numbers of their zones in the results.
 //   Each zone's surfaces are written (area, element name and type); an exposed surface's IntFlux is
 //   minus its share, by area among the zone's exposed surfaces, of G x floor area x (T - Tout).
 //
@@ -121,6 +122,17 @@ namespace TBD
             var buildingResults = new XElement("building",
                 Result("1", humidity), Result("2", outside), Result("bldHeatLoss", heatLoss));
             tsd.Add(buildingResults);
+            for (int i = 0; building.GetZoneGroup(i) != null; i++)
+            {
+                var group = building.GetZoneGroup(i);
+                var numbers = new List<int>();
+                for (int j = 0; group.GetZone(j) != null; j++)
+                {
+                    int n = zones.FindIndex(x => x.zone.GUID == group.GetZone(j).GUID) + 1;
+                    if (n > 0) numbers.Add(n);
+                }
+                tsd.Add(new XElement("zoneGroup", new XAttribute("name", group.name), new XAttribute("zones", string.Join(" ", numbers))));
+            }
             foreach (var (z, arrays) in zones)
                 tsd.Add(new XElement("zone", new XAttribute("name", z.name), new XAttribute("GUID", z.GUID),
                     new XAttribute("floorArea", z.floorArea), new XAttribute("volume", z.volume),
