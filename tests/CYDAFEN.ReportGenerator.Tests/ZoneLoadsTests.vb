@@ -211,4 +211,23 @@ Public Class ZoneLoadsTests
                      elements.Select(Function(r) String.Join(" ", {r(0), r(3), r(4), r(5), Math.Round(CDbl(r(6)), 2), Math.Round(CDbl(r(7)), 2), Math.Round(CDbl(r(16)), 2), Math.Round(CDbl(r(21)), 2), Math.Round(CDbl(r(22)), 2)})))
     End Sub
 
+    ''' <summary>
+    ''' The peak loads panel's design margin is a unit text box: text that is no number is refused
+    ''' (the box shows its value again, which stays), a number is taken. Every other check of these
+    ''' panels shows a message box first, which a test must not open.
+    ''' </summary>
+    <Fact>
+    Public Sub PeakLoadsMarginBoxRefusesTextThatIsNoNumber()
+        reportGlobals.TypeField = ReportType.PeakLoads
+        Dim panel As New pnlTSDPeakLoads()
+        Assert.True(panel.Populate(New List(Of String) From {WriteResults("a.tsd")}))
+        Dim margin As CYDAFEN.Controls.UnitTextBox.UnitTextBox = panel.GetType().GetProperty("txtBoiler", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(panel)
+
+        margin.Text = "ten"
+        Assert.Equal({0, 0}, {margin.Parse(), margin.GetTasUnit().GetSIVal()})
+        Assert.Equal("0", margin.Text)
+        margin.Text = "12.5"
+        Assert.Equal({1, 12.5}, {margin.Parse(), margin.GetTasUnit().GetSIVal()})
+    End Sub
+
 End Class
