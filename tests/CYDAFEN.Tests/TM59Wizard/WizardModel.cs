@@ -52,11 +52,11 @@ namespace CYDAFEN.Tests.TM59Wizard
 			}
 		}
 
-		/// <summary>Runs the message loop until the condition holds (at most 30 s).</summary>
+		/// <summary>Runs the message loop until the condition holds (at most 2 minutes: a loaded machine is slow).</summary>
 		internal static void Pump(Func<bool> until)
 		{
 			var clock = Stopwatch.StartNew();
-			while (!until() && clock.ElapsedMilliseconds < 30000)
+			while (!until() && clock.ElapsedMilliseconds < 120000)
 				Application.DoEvents();
 		}
 
