@@ -1204,7 +1204,7 @@ namespace CYDAFEN.Controls.TasDrawZones
                 doPaint(graphics, width, height);
 
                 Bitmap bmp = new Bitmap(b.Width, b.Height);
-                bmp.SetResolution(b.HorizontalResolution, b.VerticalResolution);
+                if (b.HorizontalResolution > 0) bmp.SetResolution(b.HorizontalResolution, b.VerticalResolution);
                 using (var graph = Graphics.FromImage(bmp))
                 {
                     graph.Clear(Color.White);

@@ -60,28 +60,36 @@ namespace TAS3D
         public bool DaylightInitCalculation(int a, int b, int c, int d) => doc != null;
 
         /// <summary>
-        /// Reflectances and transmittances of a building element, window or shade, side 0 or 1:
-        /// its attribute spec0 / spec1 holds the four values; false if it has none.
+        /// Outer reflectance and transmittance, inner reflectance and transmittance of a building
+        /// element, window or shade, side 0 or 1: its attribute spec0 / spec1 holds the four values;
+        /// false if it has none. A building element type (a number) takes them from the building's
+        /// elementType of that type, zeros if the file lists none.
         /// </summary>
-        public bool DaylightGetMaterialSpec(DaylightMaterialType type, object item, int side, ref float reflectance, ref float reflectance2, ref float transmittance, ref float transmittance2)
+        public bool DaylightGetMaterialSpec(DaylightMaterialType type, object item, int side, ref float reflectanceOuter, ref float transmittanceOuter, ref float reflectanceInner, ref float transmittanceInner)
         {
             var e = (item as Element)?.E ?? (item as window)?.E ?? (item as shade)?.E;
+            if (type == DaylightMaterialType.tBuildEleType)
+                e = doc.Root.Element("building").Elements("elementType").FirstOrDefault(x => x.I("type") == Convert.ToInt32(item)) ?? new XElement("elementType", new XAttribute("spec" + side, "0 0 0 0"));
             var v = e?.Hours("spec" + side);
             if (v == null || v.Length < 4) return false;
-            reflectance = v[0]; reflectance2 = v[1]; transmittance = v[2]; transmittance2 = v[3];
+            reflectanceOuter = v[0]; transmittanceOuter = v[1]; reflectanceInner = v[2]; transmittanceInner = v[3];
             return true;
         }
 
-        /// <summary>Writes a building model (TBD) holding the model's zones; posts export-complete to hwnd.</summary>
+        /// <summary>
+        /// Writes a building model (TBD) holding the model's zones with their surfaces and the
+        /// building elements (zone surface and buildingElement elements, in the building model's
+        /// form); posts export-complete to hwnd.
+        /// </summary>
         public bool ExportNew(ExportFormat format, int a, int b, ExportSurfaceMethod method, bool c, bool d, string path, int e, int f, int hwnd)
         {
             if (doc == null || format != ExportFormat.tTBD) return false;
             var building = doc.Root.Element("building");
             var zones = building.Descendants("zone").Select((z, i) => new XElement("zone",
                 new XAttribute("name", z.S("name")), new XAttribute("GUID", z.S("GUID")), new XAttribute("number", i + 1),
-                new XAttribute("floorArea", z.S("floorArea")), new XAttribute("volume", z.S("volume"))));
+                new XAttribute("floorArea", z.S("floorArea")), new XAttribute("volume", z.S("volume")), z.Elements("surface")));
             new XDocument(new XElement("tbd", new XElement("building",
-                new XAttribute("name", building.S("name")), new XAttribute("path3DFile", Path.GetFullPath(filePath)), zones))).Save(path);
+                new XAttribute("name", building.S("name")), new XAttribute("path3DFile", Path.GetFullPath(filePath)), building.Elements("buildingElement"), zones))).Save(path);
             HostMessages.Post(hwnd, T3DExportComplete, 0, 0);
             return true;
         }

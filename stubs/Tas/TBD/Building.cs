@@ -67,11 +67,11 @@ namespace TBD
             return a;
         }
 
-        /// <summary>The sunlit proportions of a zone surface at an hour (a shade element), or null.</summary>
-        public Array GetShadeProportion(int zoneNumber, int surfaceNumber, int hour)
+        /// <summary>The 24 hourly sunlit proportions of a zone surface on a shading day (a shade element); zeros if the file holds none.</summary>
+        public Array GetShadeProportion(int zoneNumber, int surfaceNumber, int day)
         {
-            var x = E.Elements("shade").FirstOrDefault(s => s.I("zone") == zoneNumber && s.I("surface") == surfaceNumber && s.I("hour") == hour);
-            return x == null ? null : XmlStore.OneBased(x.Hours("values"));
+            var x = E.Elements("shade").FirstOrDefault(s => s.I("zone") == zoneNumber && s.I("surface") == surfaceNumber && s.I("day") == day);
+            return XmlStore.OneBased(x == null ? new float[24] : x.Hours("values"));
         }
 
         public SurfaceOutputSpec AddSurfaceOutputSpec()
