@@ -319,7 +319,7 @@ Public MustInherit Class objCBDMResult
         Dim destImage = New Bitmap(width, height)
         ' The source DPI is carried over so that the resized image keeps the same resolution
         ' metadata as the original.
-        destImage.SetResolution(image.HorizontalResolution, image.VerticalResolution)
+        If image.HorizontalResolution > 0 Then destImage.SetResolution(image.HorizontalResolution, image.VerticalResolution)
 
         Using graph = Graphics.FromImage(destImage)
             ' SourceCopy overwrites destination pixels, including alpha, instead of blending

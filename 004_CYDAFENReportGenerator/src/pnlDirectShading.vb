@@ -232,7 +232,7 @@ Public Class pnlDirectShading
             nogroup.name = "<No Zone Group>"
             nogroup.tbd = fileItem
 
-            zonecount = 1
+            zonecount = 0
             Dim bz As TBD.zone
             bz = tbdDoc_temp.building.GetZone(zonecount)
             While bz IsNot Nothing
