@@ -194,8 +194,7 @@ Public Class pnlDaylightReport
     Private filteredZonesModel As TreeModel = New TreeModel()
     Private filteredReportModel As TreeModel = New TreeModel()
     ''' <summary>
-    ''' Set only when this panel opens the file itself. If reportGlobals.t3dDoc is already open, it
-    ''' keeps whatever value it had. The saved XML path is derived from it.
+    ''' The file Populate was given. The saved XML path is derived from it.
     ''' </summary>
     Private Property LastT3DPath As String
     ' Method to populate the form with items from the model
@@ -233,8 +232,8 @@ Public Class pnlDaylightReport
             Dim t3d As String
             ' An empty list throws here. The outer Catch shows the message and returns False.
             t3d = t3dfiles(0) 'should only be 1
+            LastT3DPath = t3d
             If doc Is Nothing Then
-                LastT3DPath = t3d
                 doc = Nothing
                 ' If creation leaves doc as Nothing, the Open call below throws and the outer
                 ' Catch reports it.

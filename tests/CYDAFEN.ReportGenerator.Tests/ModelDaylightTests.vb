@@ -3,9 +3,30 @@
 ''' generated through frmHost.ForceGenerate to a PDF (plain text under the viewer stand-in).
 ''' </summary>
 Public Class ModelDaylightTests
+    Implements IDisposable
 
     Const Zone1 = "00000000-0000-4000-8000-000000000001"
     Const Pane = "00000000-0000-4000-8000-000000000011", Frame = "00000000-0000-4000-8000-000000000012", Wall = "00000000-0000-4000-8000-000000000013"
+
+    ''' <summary>The text of a message box a job or panel showed; the box is closed at once (under Xvfb a modal box would hang the run).</summary>
+    Private shown As String
+    Private ReadOnly watch As Threading.Timer
+
+    Public Sub New()
+        watch = New Threading.Timer(Sub()
+                                        For Each box In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                            shown = CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(box))
+                                            box.BeginInvoke(New Action(AddressOf box.Close))
+                                        Next
+                                    End Sub, Nothing, 200, 200)
+    End Sub
+
+    ''' <summary>The wizard's shared state back as a standalone launch leaves it.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        watch.Dispose()
+        reportGlobals.ClientField = LaunchClient.TasManager
+        reportGlobals.t3dDoc = Nothing
+    End Sub
 
     <Fact>
     Public Sub PeakZoneLoadsListEachZoneWithItsAreaVolumeAndPeaks()
@@ -31,7 +52,7 @@ Public Class ModelDaylightTests
                                               </zone>
                                           </building></tbd>)
         Dim panel As New pnlDirectShading()
-        Assert.True(panel.Populate(New List(Of String) From {tbd}))
+        Assert.True(panel.Populate(New List(Of String) From {tbd}), shown)
         panel.model.First().zones(Zone1).export = True
         reportGlobals.args = New pnlDirectShadingArgsClass(172, panel.model.First())
 
@@ -58,7 +79,7 @@ Public Class ModelDaylightTests
                                               <buildingElement name="Frame" GUID=<%= Frame %> construction="Timber"/>
                                           </building></tbd>)
         Dim panel As New pnlWindowGroupReport()
-        Assert.True(panel.Populate(New List(Of String) From {tbd}))
+        Assert.True(panel.Populate(New List(Of String) From {tbd}), shown)
         panel.model.First().windows("Pair").export = True
         reportGlobals.args = New pnlWindowGroupReportArgClass With {.model = panel.model.First().windows}
 
@@ -78,7 +99,7 @@ Public Class ModelDaylightTests
         Dim t3d = Write("model.t3d", DaylightModel())
         Dim panel As New pnlDaylightFactorRanges()
         reportGlobals.optionsPanel = panel
-        Assert.True(panel.Populate(New List(Of String) From {t3d}))
+        Assert.True(panel.Populate(New List(Of String) From {t3d}), shown)
         Dim zone = panel.model.Single().calculations.Single().groups.Single().zones.Single()
         zone.export = True
 
@@ -89,13 +110,18 @@ Public Class ModelDaylightTests
 
     ''' <summary>
     ''' The same grid: 100 to 600 lux, mean 325, uniformity 100 / 325, 3 of 4 points (75 %) above the base of 2 %,
-    ''' with the zone's plan drawn and one row a building element of its surfaces (the glazing's outer/inner specs).
+    ''' with the zone's plan drawn and one row a building element of its surfaces (the glazing's outer/inner specs);
+    ''' on the 3D model the 3D modeller hands over.
     ''' </summary>
     <Fact>
     Public Sub DaylightReportGivesTheZoneLuxAndDaylightFactorFiguresWithItsPlan()
         Dim t3d = Write("model.t3d", DaylightModel())
+        Dim doc As New TAS3D.T3DDocument()
+        Assert.True(doc.Open(t3d))
+        reportGlobals.ClientField = LaunchClient.Tas3D
+        Call New frmHost().SetT3DPointer(doc, t3d)
         Dim panel As New pnlDaylightReport()
-        Assert.True(panel.Populate(New List(Of String) From {t3d}))
+        Assert.True(panel.Populate(New List(Of String) From {t3d}), shown)
         For Each zone In panel.model.Single().calculations.Single().groups.Single().zones
             zone.export = True
             zone.baseDF = 2
@@ -205,22 +231,11 @@ Public Class ModelDaylightTests
         Return Path.Combine(dir, name).Replace("/", "\")
     End Function
 
-    ''' <summary>
-    ''' The report of the file; a message box the job shows is closed at once (under Xvfb a modal box would hang
-    ''' the run) and its text makes the test fail.
-    ''' </summary>
+    ''' <summary>The report of the file.</summary>
     Private Function Run(type As ReportType, file As String) As String
-        Dim shown As String = Nothing
-        Using watch As New Threading.Timer(Sub()
-                                               For Each box In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-                                                   shown = CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(box))
-                                                   box.BeginInvoke(New Action(AddressOf box.Close))
-                                               Next
-                                           End Sub, Nothing, 200, 200)
-            Dim text = Generate(New frmHost(), type, file)
-            Assert.True(shown Is Nothing AndAlso text IsNot Nothing, "No report: " & shown)
-            Return text
-        End Using
+        Dim text = Generate(New frmHost(), type, file)
+        Assert.True(shown Is Nothing AndAlso text IsNot Nothing, "No report: " & shown)
+        Return text
     End Function
 
     Private Function Row(ParamArray cells() As Object) As String
