@@ -479,7 +479,11 @@ Partial Public Module reportGlobals
                             Throw New Exception(RM.GetString("CouldNotOpenFile") & " " & OutputPath)
                         End If
 
-                        Process.Start(OutputPath)
+                        ' Opened with the system's viewer where there is one; without, the file stays written.
+                        Try
+                            Process.Start(OutputPath)
+                        Catch ex As System.ComponentModel.Win32Exception
+                        End Try
 
                     ' For View, the host form's controls are replaced by the main panel filled
                     ' with the report.
@@ -500,10 +504,11 @@ Partial Public Module reportGlobals
                 End If
             End If
 
-            ' For exports, the host form is completed and closed, while View keeps it open.
+            ' For exports, the host form is completed and closed, with OK when the report was written (Launch returns True), while View keeps it open.
             If frm IsNot Nothing AndAlso OutputField <> OutputType.View Then
                 frm.CompleteEvent()
                 If frm IsNot Nothing Then
+                    frm.DialogResult = If(e.Cancelled, DialogResult.Cancel, DialogResult.OK)
                     frm.Close()
                 End If
             End If
