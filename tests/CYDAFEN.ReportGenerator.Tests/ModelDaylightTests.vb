@@ -39,7 +39,10 @@ Public Class ModelDaylightTests
         Assert.Equal(Row("Office", 1, 20, 60, 1.5, 2.5), rows.Last())
     End Sub
 
-    ''' <summary>The wall is sunlit (proportion above 0) in hours 9 to 16 of day 172: 8 hours, from 08:00 to 16:00.</summary>
+    ''' <summary>
+    ''' The wall is sunlit (proportion above 0) in hours 9 to 16 of day 172: 8 hours, from 08:00 to 16:00; the other
+    ''' wall has no shading data: none. The model's only zone is in no zone group.
+    ''' </summary>
     <Fact>
     Public Sub DirectShadingCountsTheSunlitHoursOfEachOpaqueSurfaceOnTheShadingDay()
         Dim tbd = Write("model.tbd", <tbd><building name="b" shadeDays="172">
