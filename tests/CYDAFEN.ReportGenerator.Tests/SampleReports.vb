@@ -1,6 +1,9 @@
+' The reports share the generator's module state (reportGlobals), so no two tests run at once.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Generates a report of the stand-in's sample files through the report generator's own code,
-''' without the wizard (frmHost.SetFilesList + ForceGenerate), and reads the PDF written.
+''' without the wizard (frmHost.SetFilesList + ForceGenerate), and reads the report written.
 ''' </summary>
 Module SampleReports
 
@@ -15,16 +18,21 @@ Module SampleReports
         Return Path.Combine(dir, "house.tsd").Replace("/", "\")
     End Function
 
-    ''' <summary>The text of the PDF the report of the given type writes beside the results file.</summary>
-    Function Generate(host As frmHost, type As ReportType, tsdPath As String) As String
-        Dim pdfPath = Path.Combine(Path.GetDirectoryName(tsdPath.Replace("\", "/")), "report.pdf")
+    ''' <summary>
+    ''' The text of the report of the given type: the PDF (or Excel) file it writes beside the results
+    ''' file, or the page the viewer shows.
+    ''' </summary>
+    Function Generate(host As frmHost, type As ReportType, tsdPath As String, Optional output As OutputType = OutputType.PDF) As String
+        Dim outPath = Path.Combine(Path.GetDirectoryName(tsdPath.Replace("\", "/")), If(output = OutputType.XLS, "report.xlsx", "report.pdf"))
+        File.Delete(outPath)
         host.SetFilesList(New List(Of String) From {tsdPath})
-        host.ForceGenerate(type, pdfPath, OutputType.PDF)
+        host.ForceGenerate(type, outPath, output)
         Dim waited = Stopwatch.StartNew()
         While waited.Elapsed.TotalSeconds < 120
             Threading.Thread.Sleep(200)
             Try
-                If File.Exists(pdfPath) Then Return File.ReadAllText(pdfPath)
+                If output = OutputType.View AndAlso reportGlobals.ReportViewer.Controls(0).Text <> "" Then Return reportGlobals.ReportViewer.Controls(0).Text
+                If output <> OutputType.View AndAlso File.Exists(outPath) Then Return File.ReadAllText(outPath)
             Catch ex As IOException
             End Try
         End While
