@@ -109,4 +109,90 @@ Public Class OverheatingTests
         Assert.Contains("SpecVersion=""2026""", File.ReadAllText(Path.Combine(Path.GetDirectoryName(tsdPath.Replace("\", "/")), "Report XMLs", "resultsDomOv2.xml")))
     End Sub
 
+    ''' <summary>
+    ''' TM52 over the 8 x 153 = 1224 occupied summer hours: the office is 2 K over in all of them
+    ''' (criterion 1: 1224 against 3%, 36) and 16 K a day (criterion 2: at most 6), so it fails; the
+    ''' meeting room is 1 K over in 306 hours but only 2 K a day and never 4 K over, so it passes two
+    ''' criteria of three. Shown in the viewer.
+    ''' </summary>
+    <Fact>
+    Public Sub TM52ReportPassesAZoneOnTwoCriteriaOfThree()
+        Dim tsdPath = WriteSchool("London TRY")
+        Dim host As New frmHost()
+        Dim panel As New pnlDFES()
+        Assert.True(panel.Populate(New List(Of String) From {tsdPath}))
+        For Each zone In panel.model.Single().zones.Values
+            zone.export = True
+        Next
+        panel.selectedCategory = 1
+        reportGlobals.optionsPanel = panel
+
+        Dim rows = Me.Rows(Generate(host, ReportType.DFES, tsdPath, OutputType.View), "CYDAFEN_ReportGenerator_ObjDFES")
+
+        Assert.Equal({"Office", "1224", "36", "1224", "16", "0", "Fail"}, rows(0).Take(5).Concat({rows(0)(5), rows(0)(8)}))
+        Assert.Equal({"Meeting room", "1224", "36", "306", "2", "0", "Pass"}, rows(1).Take(5).Concat({rows(1)(5), rows(1)(8)}))
+    End Sub
+
+    ''' <summary>
+    ''' BB101 (2016) limits criterion 1 to 40 hours and requires it: the meeting room, 1 K over in
+    ''' 306 hours, fails though it passes criteria 2 and 3. Its weather must be a design summer year.
+    ''' </summary>
+    <Fact>
+    Public Sub BB101Of2016FailsAZoneOnCriterion1Alone()
+        Dim tsdPath = WriteSchool("London_DSY1_2020High50")
+        Dim host As New frmHost()
+        Dim panel As New pnlBB101_2016()
+        Assert.True(panel.Populate(New List(Of String) From {tsdPath}))
+        For Each zone In panel.model.Single().zones.Values
+            zone.export = True
+        Next
+        reportGlobals.args = New pnlBB101_2016ArgClass With {.model = panel.model, .buildingCatIndex = 1, .outputOverheatingData = True}
+
+        Dim rows = Me.Rows(Generate(host, ReportType.BB101_2016, tsdPath), "CYDAFEN_ReportGenerator_ObjDFES")
+
+        Assert.Equal({"Meeting room", "1224", "40", "306", "2", "0", "Fail"}, rows(1).Take(5).Concat({rows(1)(5), rows(1)(8)}))
+    End Sub
+
+    ''' <summary>
+    ''' BB101 (2006) over the weekday school hours of May to September (09:00-15:30, the last half
+    ''' hour counted half; 109 weekdays): the office, 14 K above the 15 °C outside on average and
+    ''' 6.5 x 109 = 708.5 hours above 28 °C, fails; the meeting room is 75 / 7 = 10.71 K above on
+    ''' average but peaks at 27.5 °C and is never above 28 °C, so it passes two criteria of three.
+    ''' Written as an Excel file.
+    ''' </summary>
+    <Fact>
+    Public Sub BB101ReportPassesAZoneOnTwoCriteriaOfThree()
+        Dim tsdPath = WriteSchool("London TRY")
+        Dim host As New frmHost()
+        Dim panel As New pnlBB101()
+        Assert.True(panel.Populate(New List(Of String) From {tsdPath}))
+        For Each zone In panel.model.Single().zones.Values
+            zone.export = True
+        Next
+        reportGlobals.optionsPanel = panel
+
+        Dim rows = Me.Rows(Generate(host, ReportType.BB101, tsdPath, OutputType.XLS), "CYDAFEN_ReportGenerator_objFrequency")
+
+        Assert.Equal({"Office", "14.00", "29.00", "708.5", "Fail"}, {0, 3, 4, 7, 8}.Select(Function(c) rows(0)(c)))
+        Assert.Equal({"Meeting room", "10.71", "27.50", "0", "Pass"}, {0, 3, 4, 7, 8}.Select(Function(c) rows(1)(c)))
+    End Sub
+
+    ''' <summary>
+    ''' The solar gain check sums each zone's solar gain from 1 April to 30 September (183 days) and
+    ''' compares it with the limit of its 4 m facade on the London test reference year, 4 x 261.73 =
+    ''' 1046.92 kWh: the office, 183 x 6 kWh = 1098 kWh, is 4.88% over it, the meeting room, 549 kWh,
+    ''' 47.56% under. The weather must be one of the regulations' test reference years.
+    ''' </summary>
+    <Fact>
+    Public Sub SolarGainCheckComparesEachZoneWithTheLimitOfItsFacade()
+        Dim tsdPath = WriteSchool("London TRY")
+        Dim host As New frmHost()
+        Assert.True(New pnlCriterion3().IsValid())
+
+        Dim rows = Me.Rows(Generate(host, ReportType.UKBRSolarCheck, tsdPath), "CYDAFEN_ReportGenerator_objSolarGain")
+
+        Assert.Equal({"Office", "1098", "1046.92", "False", "4.88"}, {0, 5, 6, 7, 8}.Select(Function(c) If(c = 8, Math.Round(CDbl(rows(0)(c)), 2).ToString(), rows(0)(c))))
+        Assert.Equal({"Meeting room", "549", "1046.92", "True", "-47.56"}, {0, 5, 6, 7, 8}.Select(Function(c) If(c = 8, Math.Round(CDbl(rows(1)(c)), 2).ToString(), rows(1)(c))))
+    End Sub
+
 End Class

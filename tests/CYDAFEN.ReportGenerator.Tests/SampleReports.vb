@@ -26,12 +26,21 @@ Module SampleReports
         Dim outPath = Path.Combine(Path.GetDirectoryName(tsdPath.Replace("\", "/")), If(output = OutputType.XLS, "report.xlsx", "report.pdf"))
         File.Delete(outPath)
         host.SetFilesList(New List(Of String) From {tsdPath})
+        ' The viewer shows a report once its form is up and the finished run is handled on this thread.
+        If output = OutputType.View Then host.Show()
         host.ForceGenerate(type, outPath, output)
         Dim waited = Stopwatch.StartNew()
         While waited.Elapsed.TotalSeconds < 120
             Threading.Thread.Sleep(200)
+            If output = OutputType.View Then Windows.Forms.Application.DoEvents()
             Try
-                If output = OutputType.View AndAlso reportGlobals.ReportViewer.Controls(0).Text <> "" Then Return reportGlobals.ReportViewer.Controls(0).Text
+                Dim page = reportGlobals.ReportViewer.Controls(0).Text
+                If output = OutputType.View AndAlso page <> "" Then
+                    ' Closed as the user closes it; the next report gets a new main panel, as frmHost.Launch gives it.
+                    host.Close()
+                    reportGlobals.main = New pnlMain()
+                    Return page
+                End If
                 If output <> OutputType.View AndAlso File.Exists(outPath) Then Return File.ReadAllText(outPath)
             Catch ex As IOException
             End Try
