@@ -271,7 +271,7 @@ Partial Public Module reportGlobals
             AddParameter("ReportName", RM.GetString("DFES_ReportNamePSBP"))
         End If
 
-        If TM52Type = TM52Mod.OverheatingAnalysisType.BB101_2016 Then
+        If TM52Type = TM52Mod.OverheatingAnalysisType.PSPB Then
             AddParameter("Report_Criteria", RM.GetString("DFES_PSBP"))
         Else
             AddParameter("Report_Criteria", RM.GetString("DFES_TM52"))
