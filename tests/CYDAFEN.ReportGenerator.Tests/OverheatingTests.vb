@@ -99,7 +99,7 @@ Public Class OverheatingTests
 
         Dim panel As New pnlDomOverheat()
         Assert.True(panel.Populate(New List(Of String) From {tsdPath}))
-        CType(panel.Controls.Find("cmbTM59Version", True).Single(), Windows.Forms.ComboBox).SelectedIndex = 1
+        CType(panel.Controls.Find("cmbTM59Version", True).Single(), ComboBox).SelectedIndex = 1
         Assert.True(panel.IsValid())
 
         text = Generate(host, ReportType.DomesticOverheating_2017, tsdPath)

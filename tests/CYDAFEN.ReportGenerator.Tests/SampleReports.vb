@@ -1,6 +1,3 @@
-' The reports share the generator's module state (reportGlobals), so no two tests run at once.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 ''' <summary>
 ''' Generates a report of the stand-in's sample files through the report generator's own code,
 ''' without the wizard (frmHost.SetFilesList + ForceGenerate), and reads the report written.
@@ -32,7 +29,7 @@ Module SampleReports
         Dim waited = Stopwatch.StartNew()
         While waited.Elapsed.TotalSeconds < 120
             Threading.Thread.Sleep(200)
-            If output = OutputType.View Then Windows.Forms.Application.DoEvents()
+            If output = OutputType.View Then Application.DoEvents()
             Try
                 Dim page = reportGlobals.ReportViewer.Controls(0).Text
                 If output = OutputType.View AndAlso page <> "" Then
