@@ -387,18 +387,13 @@ Partial Public Module reportGlobals
                 genThread.ReportProgress(progress)
             Next
 
-            Dim groupIndex As Integer = 1
-            ' Unlike the DFES report, zones are gathered from every zone data group in turn, again
-            ' keeping the first entry per GUID.
-            While st.SimulationData.GetZoneDataGroup(groupIndex) IsNot Nothing
-                Dim ZoneDataGroupTemp As TSD.ZoneDataGroup = st.SimulationData.GetZoneDataGroup(groupIndex)
-                Dim zoneIndex As Integer = 1
-                While ZoneDataGroupTemp.GetZoneData(zoneIndex) IsNot Nothing
-                    Dim zdata As TSD.ZoneData = ZoneDataGroupTemp.GetZoneData(zoneIndex)
-                    If zdl.ContainsKey(zdata.zoneGUID) = False Then zdl.Add(zdata.zoneGUID, zdata)
-                    zoneIndex += 1
-                End While
-                groupIndex += 1
+            Dim zoneIndex As Integer = 1
+            ' Zones are gathered from the building, so that a zone in no zone group (the panel offers
+            ' them under "<No Zone Group>") is found too, keeping the first entry per GUID.
+            While st.SimulationData.GetBuildingData.GetZoneData(zoneIndex) IsNot Nothing
+                Dim zdata As TSD.ZoneData = st.SimulationData.GetBuildingData.GetZoneData(zoneIndex)
+                If zdl.ContainsKey(zdata.zoneGUID) = False Then zdl.Add(zdata.zoneGUID, zdata)
+                zoneIndex += 1
             End While
 
             Dim firstdayofres As Integer = 0

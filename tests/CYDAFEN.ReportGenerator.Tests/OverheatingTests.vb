@@ -26,7 +26,7 @@ Public Class OverheatingTests
     End Function
 
     ''' <summary>
-    ''' Writes results.tsd (days 1-365, all zones in one zone group) and its model.tbd (a weekday and
+    ''' Writes results.tsd (days 1-365, zones in no zone group) and its model.tbd (a weekday and
     ''' weekend calendar from day 1, zones with a 4 m facade and an office activity) to a new folder.
     ''' Occupied hours hold a person (75 W).
     ''' </summary>
@@ -46,7 +46,6 @@ Public Class OverheatingTests
         tbd.Save(Path.Combine(dir, "model.tbd"))
         Dim tsd = <tsd buildingPath="model.tbd" firstDay="1" lastDay="365">
                       <building><result array="2" values=<%= Hours(15, 15) %>/></building>
-                      <zoneGroup name="All" zones=<%= String.Join(" ", zones.Select(Function(z, i) i + 1)) %>/>
                       <%= zones.Select(Function(z, i) <zone name=<%= z.Name %> GUID=<%= ZoneGuid(i) %> floorArea="20" volume="50">
                                                           <result array="dryBulbTemp" values=<%= z.Temps %>/>
                                                           <result array="MRTTemp" values=<%= z.Temps %>/>
@@ -158,7 +157,7 @@ Public Class OverheatingTests
     ''' hour counted half; 109 weekdays): the office, 14 K above the 15 °C outside on average and
     ''' 6.5 x 109 = 708.5 hours above 28 °C, fails; the meeting room is 75 / 7 = 10.71 K above on
     ''' average but peaks at 27.5 °C and is never above 28 °C, so it passes two criteria of three.
-    ''' Written as an Excel file.
+    ''' Written as an Excel file; the zones are in no zone group.
     ''' </summary>
     <Fact>
     Public Sub BB101ReportPassesAZoneOnTwoCriteriaOfThree()
