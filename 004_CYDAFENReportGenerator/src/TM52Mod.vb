@@ -18,9 +18,9 @@ Module TM52Mod
     Private Const LastSummerDay As Integer = 273
 
     ''' <summary>
-    ''' Fills maxTemps(day - 1) with the highest acceptable temperature of each day and weatherRows
-    ''' with one objDFESAdaptiveTemp a summer day. The running mean of the daily mean outdoor
-    ''' temperature starts on day 8 from the seven days before it (weights 1, 0.8, 0.6, 0.5, 0.4,
+    ''' Fills maxTemps(day - 1) with the highest acceptable temperature of each day up to the end of
+    ''' the summer and weatherRows with one objDFESAdaptiveTemp a summer day. The running mean of
+    ''' the daily mean outdoor temperature starts on day 8 from the seven days before it (weights 1, 0.8, 0.6, 0.5, 0.4,
     ''' 0.3, 0.2 over 3.8), then is 0.2 of yesterday's mean plus 0.8 of yesterday's running mean.
     ''' Comfort is 0.33 of the running mean plus 18.8; the category (0 I, 1 II, 2 III; none taken
     ''' as II) adds 2, 3 or 4 for the maximum, and the upper limit is 4 above that.
@@ -36,30 +36,25 @@ Module TM52Mod
         If weather Is Nothing Then Throw New Exception("The source TBD file does not contain any weather.")
         weatherName = weather.name
 
-        Dim dailyMean(364) As Double
+        Dim hourlyDryBulb(8759) As Double
         For day As Integer = 1 To 365
             Dim weatherDay = weather.weatherDays(day)
             For h As Integer = 1 To 24
-                dailyMean(day - 1) += weatherDay.dryBulb(h) / 24
+                hourlyDryBulb((day - 1) * 24 + h - 1) = weatherDay.dryBulb(h)
             Next
         Next
 
-        Dim runningMean As Double
-        For i As Integer = 7 To 364
-            If i = 7 Then
-                runningMean = (dailyMean(6) + 0.8 * dailyMean(5) + 0.6 * dailyMean(4) + 0.5 * dailyMean(3) +
-                               0.4 * dailyMean(2) + 0.3 * dailyMean(1) + 0.2 * dailyMean(0)) / 3.8
-            Else
-                runningMean = 0.2 * dailyMean(i - 1) + 0.8 * runningMean
-            End If
-            Dim comfort As Double = 0.33 * runningMean + 18.8
-            maxTemps(i) = CSng(comfort + category + 2)
+        ' The data library's adaptive weather: daily means, running means seeded on day 8 and
+        ' comfort temperatures, up to the end of the summer.
+        Dim adaptive = Global.CYDAFEN.ReportGenerator.Data.CalculationClasses.WeatherCalculations.CalculateAdaptiveWeatherDataFromDryBulb(hourlyDryBulb, False, False)
+        For i As Integer = 7 To adaptive.ComfortTemp.Length - 1
+            maxTemps(i) = CSng(adaptive.ComfortTemp(i) + category + 2)
             If i + 1 >= FirstSummerDay And i + 1 <= LastSummerDay Then
                 weatherRows.Add(New objDFESAdaptiveTemp With {
                     .Day = New Date(2001, 1, 1).AddDays(i).ToString("dd MMM"),
-                    .theta_ed = CSng(dailyMean(i)),
-                    .theta_rm = CSng(runningMean),
-                    .theta_comf = CSng(comfort),
+                    .theta_ed = CSng(adaptive.AvgDryBulb(i)),
+                    .theta_rm = CSng(adaptive.RunningMeanTemp(i)),
+                    .theta_comf = CSng(adaptive.ComfortTemp(i)),
                     .theta_max = maxTemps(i),
                     .theta_upp = maxTemps(i) + 4})
             End If
