@@ -486,7 +486,7 @@ namespace TPD
         public string GetFullName() => FullName();
         public PlantSchedule GetSchedule() => Obj<PlantSchedule>("Schedule");
         public string GUID { get => GUIDValue; set => Put("GUID", value); }
-        public string HeatGainFactor { get => Get<string>("HeatGainFactor"); }
+        public double HeatGainFactor { get => Get<double>("HeatGainFactor"); set => Put("HeatGainFactor", value); }
         public SizedFlowVariable MinimumFlowRate { get => Obj<SizedFlowVariable>("MinimumFlowRate"); }
         public object MinimumFlowType { get => Any("MinimumFlowType"); }
         public object OverallEfficiency { get => Any("OverallEfficiency"); }
@@ -554,7 +554,7 @@ namespace TPD
         public double Capacity { get => Get<double>("Capacity"); }
         public double DesignPressureDrop { get => Get<double>("DesignPressureDrop"); }
         public string GetFullName() => FullName();
-        public string GfunctionReferenceRatio { get => Get<string>("GfunctionReferenceRatio"); }
+        public double GfunctionReferenceRatio { get => Get<double>("GfunctionReferenceRatio"); set => Put("GfunctionReferenceRatio", value); }
         public double GroundConductivity { get => Get<double>("GroundConductivity"); }
         public double GroundDensity { get => Get<double>("GroundDensity"); }
         public double GroundHeatCapacity { get => Get<double>("GroundHeatCapacity"); }
@@ -1158,7 +1158,7 @@ namespace TPD
         public PlantSchedule GetSchedule() => Obj<PlantSchedule>("Schedule");
         public string GUID { get => GUIDValue; set => Put("GUID", value); }
         public object Setpoint { get => Any("Setpoint"); }
-        public string TankHours { get => Get<string>("TankHours"); }
+        public int TankHours { get => Get<int>("TankHours"); set => Put("TankHours", value); }
         public SizedVariable TankVolume { get => Obj<SizedVariable>("TankVolume"); }
         public SizedVariable WaterFlowCapacity { get => Obj<SizedVariable>("WaterFlowCapacity"); }
         public object WaterFlowCapacityType { get => Any("WaterFlowCapacityType"); }

@@ -125,13 +125,17 @@ namespace CYDAFEN.Tests.Data
                     Assert.Contains("Title = Air System Summary", text);
                     Assert.Contains("\tRadiator\t", Row(text, "Plant/AHU/Room/Rad\t"));
                     Assert.Contains("\t35 °C\t20 °C\t", Row(text, "Plant/AHU/Coil\t"));
+                    Assert.Contains("\t0.75\t", Row(text, "Plant/AHU/Fan\t"));
+                    Assert.Contains("\t48\t", Row(text, "Plant/AHU/Cooler\t"));
                 }
                 using (var plant = new PlantSideSummaryReportGen(doc, path))
                 {
                     // The boiler's annual heating demand: 29.2 MWh (see SystemsTests).
-                    var boiler = Row(Render(plant), "Plant/Boiler\t");
+                    var text = Render(plant);
+                    var boiler = Row(text, "Plant/Boiler\t");
                     Assert.Contains("\t70 °C\t0.9\t", boiler);
                     Assert.Contains("\t29.2\t", boiler);
+                    Assert.Contains("\t0.0005\t", Row(text, "Plant/Borehole\t"));
                 }
             }
         }

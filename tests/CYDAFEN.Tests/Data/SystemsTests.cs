@@ -16,7 +16,7 @@ namespace CYDAFEN.Tests.Data
     {
         /// <summary>
         /// A plant room with a heating group and a boiler (efficiency 0.9, heating demand 10000 W from 0:00 to 8:00),
-        /// and an air system with a heating coil on that group and a zone with a radiator.
+        /// a borehole, and an air system with a heating coil on that group, a zone with a radiator, a fan and an evaporative cooler.
         /// </summary>
         public static string Write()
         {
@@ -25,8 +25,10 @@ namespace CYDAFEN.Tests.Data
             File.WriteAllText(path, "<TPD><EnergyCentre Name=\"Centre\" FloorArea=\"100\" GUID=\"{E}\"><PlantRoom Name=\"Plant\">" +
                 "<HeatingGroup GUID=\"{H}\" Name=\"LTHW\" VariableFlowCapacity=\"0\"><ProfileData of=\"DistributionEfficiency\" Value=\"0.95\"/></HeatingGroup>" +
                 $"<BoilerPlant GUID=\"{{B}}\" Name=\"Boiler\"><ProfileData of=\"Efficiency\" Value=\"0.9\"/><ProfileData of=\"Setpoint\" Value=\"70\"/>" +
-                $"<ProfileData of=\"AncillaryLoad\" Value=\"0\"/><SizedVariable of=\"Duty\" Value=\"12000\" Type=\"2\"/><Results Column=\"4\">{demand}</Results></BoilerPlant>" +
-                "<System Name=\"AHU\"><HeatingCoil Name=\"Coil\" HeatingGroup=\"{H}\"><ProfileData of=\"Setpoint\" Value=\"20\"/><ProfileData of=\"MaximumOffcoil\" Value=\"35\"/><SizedVariable of=\"Duty\" Value=\"2000\" Type=\"2\"/></HeatingCoil><SystemZone Name=\"Room\"><Radiator Name=\"Rad\" HeatingGroup=\"{H}\"><ProfileData of=\"Efficiency\" Value=\"1\"/><SizedVariable of=\"Duty\" Value=\"1500\" Type=\"2\"/></Radiator></SystemZone></System>" +
+                $"<ProfileData of=\"AncillaryLoad\" Value=\"0\"/><SizedVariable of=\"Duty\" Value=\"12000\" Type=\"2\"/><Results Column=\"4\">{demand}</Results></BoilerPlant><GroundSource Name=\"Borehole\" GfunctionReferenceRatio=\"0.0005\"/>" +
+                "<System Name=\"AHU\"><HeatingCoil Name=\"Coil\" HeatingGroup=\"{H}\"><ProfileData of=\"Setpoint\" Value=\"20\"/><ProfileData of=\"MaximumOffcoil\" Value=\"35\"/><SizedVariable of=\"Duty\" Value=\"2000\" Type=\"2\"/></HeatingCoil><SystemZone Name=\"Room\"><Radiator Name=\"Rad\" HeatingGroup=\"{H}\"><ProfileData of=\"Efficiency\" Value=\"1\"/><SizedVariable of=\"Duty\" Value=\"1500\" Type=\"2\"/></Radiator></SystemZone>" +
+                "<Fan Name=\"Fan\" HeatGainFactor=\"0.75\" Pressure=\"500\"><SizedFlowVariable of=\"DesignFlowRate\" Value=\"0.1\"/><ProfileData of=\"OverallEfficiency\" Value=\"0.6\"/></Fan><SprayHumidifier Name=\"Cooler\" Flags=\"1\" TankHours=\"48\"><ProfileData of=\"Effectiveness\" Value=\"0.8\"/><ProfileData of=\"ElectricalLoad\" Value=\"20\"/><ProfileData of=\"Setpoint\" Value=\"18\"/>" +
+                "<SizedVariable of=\"TankVolume\" Value=\"0.05\"/><SizedVariable of=\"WaterFlowCapacity\" Value=\"0.01\"/></SprayHumidifier></System>" +
                 "</PlantRoom></EnergyCentre></TPD>");
             return path;
         }
