@@ -58,6 +58,12 @@ namespace CYDAFEN.Tests.Data
             Assert.Equal(new[] { 2920, 87, 365 }, new[] { r["Kitchen"].TM59MechVentOccHours, r["Kitchen"].TM59MechVentMaxExceedableHours, r["Kitchen"].TM59MechVentHoursOver26 });
             Assert.Equal(new[] { false, false, true }, new[] { r["Bed"].HasPassed, r["Kitchen"].HasPassed, r["Study"].HasPassed });
             Assert.False(r["Bed"].TM59NatVentBedroomSetupIncorrectly);
+
+            // The factory's 2017 context for the kitchen, through the modern calculation, counts the same days of the year.
+            var kitchen = TM59Factory.Create(new TM59ArgsModern(z[1], TM59RoomUse.Other, TM59SystemType.MechVent, AdaptiveOverheatBuildingCat.CategoryII), TM59Version.V2017, false);
+            new TM59Calc_Modern(new TSDDocAdapter(doc), new List<TM59ZoneObjContextBase> { kitchen }).RunAssessment(false);
+            Assert.Equal(new[] { 2920, 365 }, new[] { kitchen.TM59MechVentOccHours, kitchen.TM59MechVentHoursOverLimit });
+            Assert.False(kitchen.HasPassed);
         }
 
         [Fact]

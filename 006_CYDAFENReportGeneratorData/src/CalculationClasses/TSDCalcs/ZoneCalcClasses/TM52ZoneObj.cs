@@ -11,10 +11,10 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.ZoneCalcClass
     {
         private int[] _m_DeltaT = new int[8760];
         /// <summary>
-        /// Sized 273 and indexed by day - 1, so only days 121-273 (1 May-30 Sep) are filled. The
-        /// earlier entries stay 0.
+        /// A value a day of the year, indexed by day - 1. TM52 fills only days 121-273 (1 May-30
+        /// Sep); the other entries stay 0.
         /// </summary>
-        private int[] _m_DaySummerOccupiedHours = new int[273];
+        private int[] _m_DaySummerOccupiedHours = new int[365];
         private int[] _m_TM52C1HoursOver = new int[273];
         private int[] _m_TM52C2DayWeightedExccedance = new int[273];
         private int[] _m_TM52C3HoursOverAbsLimit = new int[273];
