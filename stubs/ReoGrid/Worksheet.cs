@@ -1,6 +1,7 @@
 // Stand-in for the ReoGrid spreadsheet control (unvell.ReoGrid): a worksheet of cells, its column
 // headers, widths, hidden columns and column filter, and the events a user's edit, paste or move
-// of cells raises (the control's grid, in ReoGridControl.cs, turns the user's actions into these).
+// of cells raises (the control's grid, in ReoGridControl.cs, turns the user's actions into these);
+// a change of a cell's data, by the user or by code, raises CellDataChanged.
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -149,7 +150,7 @@ namespace unvell.ReoGrid
                 AfterCellEdit?.Invoke(this, e);
                 newData = e.NewData;
             }
-            SetByUser(cell, newData);
+            cell.Data = newData;
         }
 
         /// <summary>A user's paste of rows of values into a range, unless a BeforePaste handler cancels it.</summary>
@@ -162,7 +163,7 @@ namespace unvell.ReoGrid
                 for (int c = 0; c < values[r].Length && range.Col + c <= range.EndCol; c++)
                 {
                     var cell = Cells[range.Row + r, range.Col + c];
-                    if (!cell.IsReadOnly) SetByUser(cell, values[r][c]);
+                    if (!cell.IsReadOnly) cell.Data = values[r][c];
                 }
         }
 
@@ -177,17 +178,12 @@ namespace unvell.ReoGrid
                 for (int c = from.Col; c <= from.EndCol; c++)
                 {
                     moved.Add((r - from.Row + toRow, c - from.Col + toCol, this[r, c]));
-                    SetByUser(Cells[r, c], null);
+                    Cells[r, c].Data = null;
                 }
-            foreach (var m in moved) SetByUser(Cells[m.row, m.col], m.data);
+            foreach (var m in moved) Cells[m.row, m.col].Data = m.data;
         }
 
-        private void SetByUser(Cell cell, object data)
-        {
-            var old = cell.Data;
-            cell.Data = data;
-            if (!Equals(old, data)) CellDataChanged?.Invoke(this, new CellEventArgs(cell));
-        }
+        internal void DataChanged(Cell cell) => CellDataChanged?.Invoke(this, new CellEventArgs(cell));
 
         internal Worksheet Copy(string copyName)
         {
@@ -254,10 +250,17 @@ namespace unvell.ReoGrid
         public int Row { get; }
         public int Column { get; }
 
+        /// <summary>The cell's data; a change of it raises the sheet's CellDataChanged.</summary>
         public object Data
         {
             get => data;
-            set { data = value; Changed(); }
+            set
+            {
+                var old = data;
+                data = value;
+                Changed();
+                if (!Equals(old, value)) Worksheet.DataChanged(this);
+            }
         }
 
         public bool IsReadOnly

@@ -19,6 +19,14 @@ namespace CYDAFEN.Tests.TM59Wizard
 			var page = new pnlGainsSetup();
 			WizardModel.DismissingDialogs(() => page.Initialise());
 			Worksheet zones = ((ReoGridControl)page.Controls.Find("reoGridControl1", true)[0]).Worksheets[0];
+			bool valid = false;
+			WizardModel.DismissingDialogs(() => valid = page.Validate());
+
+			Assert.True(valid);
+			ZoneData bedroom = MainTBD.ZoneDataDict.Values.Single(z => z.ZoneName == "Bedroom");
+			Assert.Equal(RM.GetString("ProfileName_StudioOcc"), bedroom.OccupancyProfile.profileName);
+			Assert.Equal(RM.GetString("ProfileName_LivingRoomKitchenGains"), bedroom.EquipmentProfile.profileName);
+
 			for (int row = 0; zones[row, 0] != null; row++)
 			{
 				zones[row, 3] = RM.GetString("RoomTypeOptions_DoubleBedroom");
@@ -28,11 +36,9 @@ namespace CYDAFEN.Tests.TM59Wizard
 			int bedroomRow = Enumerable.Range(0, 3).First(r => (string)zones[r, 1] == "Bedroom");
 			zones[bedroomRow, 9] = "1.5";
 
-			bool valid = false;
 			WizardModel.DismissingDialogs(() => valid = page.Validate());
 
 			Assert.True(valid);
-			ZoneData bedroom = MainTBD.ZoneDataDict.Values.Single(z => z.ZoneName == "Bedroom");
 			Assert.Equal(RoomType.DoubleBedroom, bedroom.RoomType);
 			Assert.Equal(RM.GetString("ProfileName_DoubleBedroomOcc"), bedroom.OccupancyProfile.profileName);
 			Assert.Equal(1.5, bedroom.VentilationACH);
