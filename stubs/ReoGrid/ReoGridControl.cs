@@ -197,7 +197,10 @@ namespace unvell.ReoGrid
             {
                 var combo = new DataGridViewComboBoxCell { Tag = list };
                 combo.Items.AddRange(list.Items.ToArray());
-                this[cell.Column, cell.Row] = combo;
+                var cells = Rows[cell.Row].Cells;
+                cells[cell.Column] = combo;
+                // Mono's setter inserts the new cell before the old one instead of replacing it.
+                if (cells.Count > ColumnCount) cells.RemoveAt(cell.Column + 1);
             }
             InvalidateCell(cell.Column, cell.Row);
         }
