@@ -68,7 +68,14 @@ namespace TM59Wizard
 
         private void HelpButtonPressedEventHandler(object sender, EventArgs e)
         {
-            System.Diagnostics.Process.Start("https://docs.cydafen.net/" + TasVersion.TasVersionString + "/tm59/" );
+            // Opened where the system has a program for it; without, the wizard stays where it was.
+            try
+            {
+                System.Diagnostics.Process.Start("https://docs.cydafen.net/" + TasVersion.TasVersionString + "/tm59/" );
+            }
+            catch (Win32Exception)
+            {
+            }
         }
 
         #region MOVING FORWARDS IN WIZARD
