@@ -98,8 +98,8 @@ namespace TM59Wizard.Panels
         }
 
         /// <summary>
-        /// As createReport_2017, with the 2026 version set on the arguments: 004's createTM59Report
-        /// then makes the 2026 report and sets its report type.
+        /// As createReport_2017, with the 2026 version set on the arguments for this report only:
+        /// 004's createTM59Report then makes the 2026 report and sets its report type.
         /// </summary>
         private bool createReport_2026(string filepath, ref BackgroundWorker bWorker)
         {
@@ -108,7 +108,14 @@ namespace TM59Wizard.Panels
                 createArgs();
             }
             _args.Version = "2026";
-            return createReport_2017(filepath, ref bWorker);
+            try
+            {
+                return createReport_2017(filepath, ref bWorker);
+            }
+            finally
+            {
+                _args.Version = "2017";
+            }
         }
 
         /// <summary>
@@ -142,7 +149,7 @@ namespace TM59Wizard.Panels
                     tmpZItem.CeilingFanSpeed = 0;
                     // A speed other than the 0.1 default marks the whole report as using custom
                     // wind speeds. One zone at 0.3, for example, sets customWindSpeeds to true.
-                    if (tmpZItem.windspeed != 0.1f)
+                    if (tmpZItem.windspeed != 0.1)
                         custWind = true;
                 }
                 else
