@@ -1257,7 +1257,7 @@ Public Class pnlTSDFrequency
     ''' </summary>
     Private Sub txtBand_Leave(sender As Object, e As EventArgs) Handles txtBand.Leave
 
-        If CDbl(Me.txtBand.Text.Substring(0, 4)) = 0 Then
+        If CDbl(Me.txtBand.Text.Split(" ")(0)) = 0 Then
             MessageBox.Show(reportGlobals.RM.GetString("pnlTSDFrequency_ZeroBandError"), reportGlobals.RM.GetString("Error_Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.txtBand.Text = 1.ToString
         End If

@@ -191,6 +191,47 @@ Public Class ZoneLoadsTests
     End Sub
 
     ''' <summary>
+    ''' The band box, left with the bare value it shows while focused: 1 K is kept; 0 brings the
+    ''' zero-band message (closed here) and the band back to 1 K, the band the report takes.
+    ''' </summary>
+    <Fact>
+    Public Sub FrequencyBandBoxSetsAZeroBandBackToOne()
+        reportGlobals.TypeField = ReportType.Frequency
+        Dim panel As New pnlTSDFrequency()
+        Assert.True(panel.Populate(New List(Of String) From {WriteResults("a.tsd")}))
+        Dim form As New Form()
+        form.Controls.Add(panel)
+        form.Show()
+        Dim find = Function(name As String) panel.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(panel)
+        Dim band As CYDAFEN.Controls.UnitTextBox.UnitTextBox = find("txtBand")
+        find("tcOptions").SelectedTab = find("tpSetup")
+        Dim shown = 0
+        Dim closer As New Timer With {.Interval = 100}
+        AddHandler closer.Tick, Sub()
+                                    For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                        shown += 1
+                                        box.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        For Each typed In {"1", "0"}
+            band.Focus()
+            Assert.Equal("1", band.Text)
+            band.Text = typed
+            find("txtStart").Focus()
+            ' The text set back to 1 is taken when the box's edit timer commits it, a second on.
+            Dim waited = Stopwatch.StartNew()
+            While (band.Text <> "1 K" OrElse panel.bandTemp <> 1) AndAlso waited.Elapsed.TotalSeconds < 5
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            End While
+            Assert.Equal({"1 K", If(typed = "0", 1, 0), 1.0}, {band.Text, shown, panel.bandTemp})
+        Next
+        closer.Stop()
+        form.Close()
+    End Sub
+
+    ''' <summary>
     ''' The sample house simulated for the Bedroom at day 3, hour 4: outside 14 °C, occupants
     ''' 4.2 W/m2 x 12.5 m2 = 52.5 W, so the room is 14 + 52.5 / (2 W/m2K x 12.5 m2) = 16.1 °C and
     ''' loses the 52.5 W through its exposed wall (9.8 m2) and window (1.6 m2) by area.
@@ -225,7 +266,7 @@ Public Class ZoneLoadsTests
 
         margin.Text = "ten"
         Assert.Equal({0, 0}, {margin.Parse(), margin.GetTasUnit().GetSIVal()})
-        Assert.Equal("0", margin.Text)
+        Assert.Equal("0 %", margin.Text)
         margin.Text = "12.5"
         Assert.Equal({1, 12.5}, {margin.Parse(), margin.GetTasUnit().GetSIVal()})
     End Sub

@@ -86,7 +86,7 @@ namespace TasConv
         public double GetDisplayVal() { var u = UnitOf(m_iType); return m_dSI * u.Factor + u.Offset; }
         public int SetDisplayVal(double value) { var u = UnitOf(m_iType); m_dSI = (value - u.Offset) / u.Factor; return 1; }
         public string GetUnitString() => UnitOf(m_iType).Text;
-        public string GetDisplayString() => GetDisplayVal().ToString("G6", CultureInfo.CurrentCulture);
+        public string GetDisplayString() => (GetDisplayVal().ToString("G6", CultureInfo.CurrentCulture) + " " + GetUnitString()).Trim();
 
         /// <summary>Parses a display text (a trailing unit string is allowed); returns 0 when it is not a number.</summary>
         public int SetDisplayString(string text)

@@ -11,7 +11,7 @@ namespace CYDAFEN.Tests.Controls
         {
             var box = new UnitTextBox();
             box.Init(0.25, UnitType.typeDistanceSmall);
-            Assert.Equal("250", box.Text);
+            Assert.Equal("250 mm", box.Text);
             Assert.Equal("mm", box.GetTasUnit().GetUnitString());
 
             box.Text = "400";
