@@ -4,11 +4,11 @@
 ''' </summary>
 Module SampleReports
 
-    ''' <summary>The sample results (house.tsd, with its house.tbd and the systems document systems.tpd) copied to a new folder, as a Windows path.</summary>
+    ''' <summary>The sample results (house.tsd, with its house.tbd and the systems documents systems.tpd and systems_b.tpd) copied to a new folder, as a Windows path.</summary>
     Function CopySamples() As String
         Dim dir = Path.Combine(Path.GetTempPath(), "cydafen-rg-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
-        For Each sample In {"house.tsd", "house.tbd", "systems.tpd"}
+        For Each sample In {"house.tsd", "house.tbd", "systems.tpd", "systems_b.tpd"}
             File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "samples", sample), Path.Combine(dir, sample))
         Next
         ' The report code takes Windows paths apart at backslashes; Mono maps them (MONO_IOMAP=all).

@@ -33,7 +33,7 @@ namespace TPD
     public enum tpdFlowCtrlMode { FlowCtrlDesign_Minimum_Rate }
     public enum tpdOptimiserFlags { OP_NOOPTIMISATION = 1 }
     public enum tpdResultType { trNone, trHeatingConsumption, trZoneHeatingSupplyFromHeater }
-    public enum tpdResultVectorType { tpdWRHourly_BuildingThermComponent }
+    public enum tpdResultVectorType { tpdWRHourly_BuildingThermComponent = 9 }
     public enum tpdSprayHumidifierModes { SPRAYHUM_HUMIDIFIER }
     public enum tpdSystemController { tpd_fixed }
     public enum tpdTankFlags { tpdTankFlagLossRateDefined = 1 }

@@ -67,6 +67,8 @@ namespace TasConv
             { (int)UnitType.typeSecondOrderConductance, new Unit("W/m²K²") },
             { (int)UnitType.typeLiquidVolumeFlowRatePerArea, new Unit("l/s/m²", 1000) },
             { (int)UnitType.typeFlowCapacity, new Unit("W/K") },
+            { (int)UnitType.typeCost, new Unit("£") },
+            { (int)UnitType.typeAreaCost, new Unit("£/m²") },
         };
 
         private double m_dSI;
