@@ -64,7 +64,7 @@ Partial Class SystemsComponentMethods
             ' slinky coil and boreholes. Every branch that sets it True also calls getResults.
             _obj.ResultsSummary = False
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop1") 'Heat exchanger
+            _obj(i) = RM.GetString("System_DesignPressureDrop1") 'Heat exchanger
 
             ' Each connection's pressure drop is paired with the capacity of the same number and a
             ' bracket text for that side. Single-connection components below pass Nothing for the
@@ -72,19 +72,19 @@ Partial Class SystemsComponentMethods
             getDesignPressureDrop(HeX.DesignPressureDrop1, _obj, i, RM.GetString("System_LeftBracket"), HeX.Capacity1)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop2") 'Heat exchanger
+            _obj(i) = RM.GetString("System_DesignPressureDrop2") 'Heat exchanger
 
             getDesignPressureDrop(HeX.DesignPressureDrop2, _obj, i, RM.GetString("System_RightBracket"), HeX.Capacity2)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_CalcMethod")
+            _obj(i) = RM.GetString("System_CalcMethod")
 
             ' The calc-method row takes the chosen method as its value. For the efficiency method
             ' that value and the following row, labelled efficiency, are written together, which
             ' is why i moves on by 2.
             If HeX.ExchCalcType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcEfficiency Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
-                _obj.ComponentPropertySet(i + 1) = RM.GetString("System_Efficiency")
+                _obj(i + 1) = RM.GetString("System_Efficiency")
                 modifierCheck(HeX.Efficiency, _obj, i + 1, TasConv.UnitType.typeDimensionless)
                 i = i + 2
             ElseIf HeX.ExchCalcType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcNTU Then
@@ -93,14 +93,14 @@ Partial Class SystemsComponentMethods
                 GetExchangerNTUProperties(HeX, _obj, i)
             End If
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Bypass")
+            _obj(i) = RM.GetString("System_Bypass")
 
             getBypassPosition(HeX.BypassPosition, _obj, i)
             i = i + 1
 
             ' With no bypass position, none of the setpoint rows are written.
             If HeX.BypassPosition <> TPD.tpdExchangerPosition.tpdExchangerPositionNone Then
-                _obj.ComponentPropertySet(i) = RM.GetString("System_Setpoint")
+                _obj(i) = RM.GetString("System_Setpoint")
 
                 ' With a controller arc on the variable passed here, the setpoint row shows the
                 ' controller text and the method returns. The setpoint position and second
@@ -115,13 +115,13 @@ Partial Class SystemsComponentMethods
                 End If
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_SetpointPosition")
+                _obj(i) = RM.GetString("System_SetpointPosition")
                 getBypassPosition(HeX.setpointposition, _obj, i)
                 i = i + 1
 
                 ' A second setpoint row appears only for the two both-ways setpoint positions.
                 If HeX.setpointposition = TPD.tpdExchangerPosition.tpdExchangerPositionBothWaysPrim Or HeX.setpointposition = TPD.tpdExchangerPosition.tpdExchangerPositionBothWaysSec Then
-                    _obj.ComponentPropertySet(i) = RM.GetString("System_Setpoint2")
+                    _obj(i) = RM.GetString("System_Setpoint2")
                     modifierCheck(HeX.Setpoint2, _obj, i, TasConv.UnitType.typeTemperature)
                     i = i + 1
                     Return
@@ -140,25 +140,25 @@ Partial Class SystemsComponentMethods
             getAssignedSchedule(pump, _obj, i)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_ElectricalSource")
+            _obj(i) = RM.GetString("System_ElectricalSource")
 
             getFuelSource(pump, _obj, i, 1)
             i = i + 1
             getPlantRoomFlowRate(pump, _obj, i)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_OverallEfficiency")
+            _obj(i) = RM.GetString("System_OverallEfficiency")
 
             modifierCheck(pump.OverallEfficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Partload")
+            _obj(i) = RM.GetString("System_Partload")
             ' The part-load row always gets the using-modifier text as its value. Nothing is read
             ' from the pump for this row.
             _obj.ComponentPropertySet(i) = RM.GetString("System_UsingModifier")
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_PeakPressure")
+            _obj(i) = RM.GetString("System_PeakPressure")
 
             Dim pressure As New TasConv.TasUnit
             ' The stored pressure is converted to display units and rounded to 2 decimals.
@@ -168,7 +168,7 @@ Partial Class SystemsComponentMethods
             _obj.ComponentPropertySet(i) = String.Format("{0} {1}", Math.Round(pressure.GetDisplayVal, 2).ToString, pressure.GetUnitString)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_ControlMethod")
+            _obj(i) = RM.GetString("System_ControlMethod")
 
             ' A temperature controller arc takes precedence over ControlType. Both temperature
             ' cases show the same controller text, and anything else shows fixed speed.
@@ -204,45 +204,45 @@ Partial Class SystemsComponentMethods
             ' heat-loss row is written. Otherwise two insulation rows are written, so every later
             ' row sits one index lower when the bit is set.
             If (tank.Flags And TPD.tpdTankFlags.tpdTankFlagLossRateDefined) <> 0 Then
-                _obj.ComponentPropertySet(i) = RM.GetString("System_DefinedHeatLossRate")
+                _obj(i) = RM.GetString("System_DefinedHeatLossRate")
                 setDoubleValue(tank.DefinedHeatLoss, _obj, i, TasConv.UnitType.typeThermalPower)
                 i = i + 1
             Else
-                _obj.ComponentPropertySet(i) = RM.GetString("System_InsulationConductivity")
+                _obj(i) = RM.GetString("System_InsulationConductivity")
                 setDoubleValue(tank.InsConductivity, _obj, i, TasConv.UnitType.typeConductivity)
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_InsulationThickness")
+                _obj(i) = RM.GetString("System_InsulationThickness")
                 setDoubleValue(tank.InsThickness, _obj, i, TasConv.UnitType.typeDistance)
                 i = i + 1
             End If
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDropTank")
+            _obj(i) = RM.GetString("System_DesignPressureDropTank")
             ' Each of the three tank connections pairs its own pressure drop, capacity and bracket
             ' text. The label for the first connection uses a tank-specific key.
             getDesignPressureDrop(tank.DesignPressureDrop1, _obj, i, RM.GetString("System_TankBracket"), tank.Capacity1)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop2")
+            _obj(i) = RM.GetString("System_DesignPressureDrop2")
 
             getDesignPressureDrop(tank.DesignPressureDrop2, _obj, i, RM.GetString("System_BottomBracket"), tank.Capacity2)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop3")
+            _obj(i) = RM.GetString("System_DesignPressureDrop3")
 
             getDesignPressureDrop(tank.DesignPressureDrop3, _obj, i, RM.GetString("System_TopBracket"), tank.Capacity3)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Volume")
+            _obj(i) = RM.GetString("System_Volume")
             setDoubleValue(tank.Volume, _obj, i, TasConv.UnitType.typeVolume)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_HeightTopToBottom")
+            _obj(i) = RM.GetString("System_HeightTopToBottom")
 
             setDoubleValue(tank.Height, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_SetpointMethod")
+            _obj(i) = RM.GetString("System_SetpointMethod")
 
             ' The control setpoint method writes an On row followed by the setpoint row. Any other
             ' method writes only the Off row.
@@ -251,7 +251,7 @@ Partial Class SystemsComponentMethods
                 _obj.ComponentPropertySet(i) = RM.GetString("System_On")
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_Setpoint")
+                _obj(i) = RM.GetString("System_Setpoint")
 
                 modifierCheck(tank.Setpoint, _obj, i, TasConv.UnitType.typeTemperature)
                 i = i + 1
@@ -261,15 +261,15 @@ Partial Class SystemsComponentMethods
                 i = i + 1
             End If
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_HE2")
+            _obj(i) = RM.GetString("System_HE2")
             setDoubleValue(tank.HeatExEff1, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_HE3")
+            _obj(i) = RM.GetString("System_HE3")
             setDoubleValue(tank.HeatExEff2, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_AmbTempOutsideTank")
+            _obj(i) = RM.GetString("System_AmbTempOutsideTank")
             modifierCheck(tank.AmbTemp, _obj, i, TasConv.UnitType.typeTemperature)
             i = i + 1
 
@@ -294,12 +294,12 @@ Partial Class SystemsComponentMethods
             ' capacity: for example, capacity 3 with pressure drop 5 takes that last case. And
             ' does not short-circuit, so both comparisons are always evaluated.
             If (v.Capacity <> 0 And v.DesignPressureDrop = 0) Then
-                _obj.ComponentPropertySet(i) = RM.GetString("System_Capacity")
+                _obj(i) = RM.GetString("System_Capacity")
 
                 setDoubleValue(v.Capacity, _obj, i, TasConv.UnitType.typeFlowCapacity)
                 i = i + 1
             ElseIf (v.Capacity = 0 And v.DesignPressureDrop = 0) Then
-                _obj.ComponentPropertySet(i) = RM.GetString("System_Capacity")
+                _obj(i) = RM.GetString("System_Capacity")
 
                 ' Hyphens are removed from the sized text, which is the same form the cooling
                 ' tower tests for as a prefix.
@@ -309,7 +309,7 @@ Partial Class SystemsComponentMethods
                 getPlantRoomFlowRate(v, _obj, i)
                 i = i + 1
             Else
-                _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop")
+                _obj(i) = RM.GetString("System_DesignPressureDrop")
 
                 setDoubleValue(v.DesignPressureDrop, _obj, i, TasConv.UnitType.typePressure)
                 i = i + 1
@@ -322,7 +322,7 @@ Partial Class SystemsComponentMethods
             ' exists.
             If v.GetControlArcCount(TPD.tpdControlVariable.tpdControlVariableTemperature) > 0 Then
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_DesignFlowCapacitySignal")
+                _obj(i) = RM.GetString("System_DesignFlowCapacitySignal")
 
                 setDoubleValue(v.DesignCapacitySignal, _obj, i, TasConv.UnitType.typeDimensionless)
                 i = i + 1
@@ -335,55 +335,55 @@ Partial Class SystemsComponentMethods
             _obj.ComponentGUID = p.GUID
             _obj.ResultsSummary = False
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop")
+            _obj(i) = RM.GetString("System_DesignPressureDrop")
             getDesignPressureDrop(p.DesignPressureDrop, _obj, i, Nothing, p.Capacity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Length")
+            _obj(i) = RM.GetString("System_Length")
             setDoubleValue(p.length, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_PipeInsideDiameter")
+            _obj(i) = RM.GetString("System_PipeInsideDiameter")
             setDoubleValue(p.PipeDiamIn, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_PipeOutsideDiameter")
+            _obj(i) = RM.GetString("System_PipeOutsideDiameter")
             setDoubleValue(p.PipeDiamOut, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_PipeConductivity")
+            _obj(i) = RM.GetString("System_PipeConductivity")
             setDoubleValue(p.PipeConductivity, _obj, i, TasConv.UnitType.typeConductivity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_InsulThick")
+            _obj(i) = RM.GetString("System_InsulThick")
             setDoubleValue(p.InsThickness, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_InsulConductivity")
+            _obj(i) = RM.GetString("System_InsulConductivity")
 
             setDoubleValue(p.InsConductivity, _obj, i, TasConv.UnitType.typeConductivity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_HeatExchangerType")
+            _obj(i) = RM.GetString("System_HeatExchangerType")
             ' Underground pipes list the ground properties. Pipes in air list only the ambient
             ' temperature.
             If p.IsUnderground Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_WithGround")
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_GroundConductivity")
+                _obj(i) = RM.GetString("System_GroundConductivity")
                 setDoubleValue(p.GrConductivity, _obj, i, TasConv.UnitType.typeConductivity)
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_GroundHeatCapacity")
+                _obj(i) = RM.GetString("System_GroundHeatCapacity")
                 setDoubleValue(p.GrHeatCapacity, _obj, i, TasConv.UnitType.typeDimensionless)
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_GroundDensity")
+                _obj(i) = RM.GetString("System_GroundDensity")
                 setDoubleValue(p.GrDensity, _obj, i, TasConv.UnitType.typeDensity)
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_UndisturbedGroundTemperature")
+                _obj(i) = RM.GetString("System_UndisturbedGroundTemperature")
                 ' A ground temperature of exactly -1000 is shown as the ground-water-temperature
                 ' text instead of a number.
                 If p.GrTemp = -1000 Then
@@ -400,7 +400,7 @@ Partial Class SystemsComponentMethods
                 _obj.ComponentPropertySet(i) = RM.GetString("System_WithAir")
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_AmbientTemp")
+                _obj(i) = RM.GetString("System_AmbientTemp")
                 modifierCheck(p.AmbTemp, _obj, i, TasConv.UnitType.typeTemperature)
                 i = i + 1
                 Return
@@ -425,27 +425,27 @@ Partial Class SystemsComponentMethods
             getAssignedSchedule(c, _obj, i)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_FuelSource")
+            _obj(i) = RM.GetString("System_FuelSource")
 
             getFuelSource(c, _obj, i, 1)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_FanFuelSource")
+            _obj(i) = RM.GetString("System_FanFuelSource")
 
             getFuelSource(c, _obj, i, 2)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop")
+            _obj(i) = RM.GetString("System_DesignPressureDrop")
 
             getDesignPressureDrop(c.DesignPressureDrop, _obj, i, Nothing, c.Capacity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignFlowDeltaT")
+            _obj(i) = RM.GetString("System_DesignFlowDeltaT")
 
             getDesignFlowDeltaT(c.DesignDeltaT, _obj, i)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Setpoint") 'Setpoint
+            _obj(i) = RM.GetString("System_Setpoint") 'Setpoint
 
             ' The helper fills the setpoint row at i. Exactly one row is counted for its output by
             ' the increment that follows.
@@ -454,15 +454,15 @@ Partial Class SystemsComponentMethods
 
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
+            _obj(i) = RM.GetString("System_Efficiency")
             modifierCheck(c.Efficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Duty")
+            _obj(i) = RM.GetString("System_Duty")
             reportSizedVariablesWithModifiers(c.Duty, _obj, i, TasConv.UnitType.typeThermalPower)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_ExtraFanLoad")
+            _obj(i) = RM.GetString("System_ExtraFanLoad")
             modifierCheck(c.CondenserFanLoad, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
@@ -508,55 +508,55 @@ Partial Class SystemsComponentMethods
             getAssignedSchedule(WSc, _obj, i)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_FuelSource")
+            _obj(i) = RM.GetString("System_FuelSource")
             getFuelSource(WSc, _obj, i, 1)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryFuelSource")
+            _obj(i) = RM.GetString("System_AncillaryFuelSource")
             getFuelSource(WSc, _obj, i, 2)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop1")
+            _obj(i) = RM.GetString("System_DesignPressureDrop1")
             getDesignPressureDrop(WSc.DesignPressureDrop1, _obj, i, RM.GetString("System_LeftBracket"), WSc.Capacity1)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop2")
+            _obj(i) = RM.GetString("System_DesignPressureDrop2")
 
             getDesignPressureDrop(WSc.DesignPressureDrop2, _obj, i, RM.GetString("System_RightBracket"), WSc.Capacity2)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignFlowDeltaT1")
+            _obj(i) = RM.GetString("System_DesignFlowDeltaT1")
             getDesignFlowDeltaT(WSc.DesignDeltaT1, _obj, i)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignFlowDeltaT2")
+            _obj(i) = RM.GetString("System_DesignFlowDeltaT2")
             getDesignFlowDeltaT(WSc.DesignDeltaT2, _obj, i)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Setpoint") 'Setpoint
+            _obj(i) = RM.GetString("System_Setpoint") 'Setpoint
             checkForSetpointAndController(WSc, _obj, i, 1, TasConv.UnitType.typeTemperature)
 
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
+            _obj(i) = RM.GetString("System_Efficiency")
 
             modifierCheck(WSc.Efficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Duty")
+            _obj(i) = RM.GetString("System_Duty")
 
             reportSizedVariablesWithModifiers(WSc.Duty, _obj, i, TasConv.UnitType.typeThermalPower)
             i = i + 1
 
             If WSc.IsDirectAbsChiller = 0 Then 'if it is not an absorption chiller
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_MotorEfficiency")
+                _obj(i) = RM.GetString("System_MotorEfficiency")
 
                 modifierCheck(WSc.MotorEfficiency, _obj, i, TasConv.UnitType.typePercentage)
                 i = i + 1
             End If
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_FreeCooling")
+            _obj(i) = RM.GetString("System_FreeCooling")
 
             ' A free-cooling type other than the three listed leaves this row with only its label,
             ' but i still advances.
@@ -573,11 +573,11 @@ Partial Class SystemsComponentMethods
             ' The exchanger calculation rows appear only when free cooling is in use. As for the
             ' heat exchanger, the efficiency method writes two rows, hence the step of 2.
             If WSc.FreeCoolingType <> TPD.tpdFreeCoolingType.tpdFreeCoolingNone Then
-                _obj.ComponentPropertySet(i) = RM.GetString("System_CalcMethod")
+                _obj(i) = RM.GetString("System_CalcMethod")
 
                 If WSc.ExchCalcType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcEfficiency Then
                     _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
-                    _obj.ComponentPropertySet(i + 1) = RM.GetString("System_ExchangerEfficiency")
+                    _obj(i + 1) = RM.GetString("System_ExchangerEfficiency")
                     modifierCheck(WSc.ExchangerEfficiency, _obj, i + 1, TasConv.UnitType.typeDimensionless)
                     i = i + 2
                 ElseIf WSc.ExchCalcType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcNTU Then
@@ -585,7 +585,7 @@ Partial Class SystemsComponentMethods
                 End If
             End If
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryLoad")
+            _obj(i) = RM.GetString("System_AncillaryLoad")
             modifierCheck(WSc.AncillaryLoad, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
@@ -628,11 +628,11 @@ Partial Class SystemsComponentMethods
                 _obj.ComponentType = RM.GetString("System_WaterSourceAbsorptionChiller") 'TPD.PlantComponent
             End If
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop1")
+            _obj(i) = RM.GetString("System_DesignPressureDrop1")
             getDesignPressureDrop(abs.DesignPressureDrop1, _obj, i, RM.GetString("System_TopBracket"), abs.Capacity1)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop2")
+            _obj(i) = RM.GetString("System_DesignPressureDrop2")
 
             getDesignPressureDrop(abs.DesignPressureDrop2, _obj, i, RM.GetString("System_RightBracket"), abs.Capacity2)
             i = i + 1
@@ -640,36 +640,36 @@ Partial Class SystemsComponentMethods
             ' Connections 1 to 3 use the top, right and left bracket texts.
             If abs.IsWaterSource <> 0 Then
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop3")
+                _obj(i) = RM.GetString("System_DesignPressureDrop3")
 
                 getDesignPressureDrop(abs.DesignPressureDrop3, _obj, i, RM.GetString("System_LeftBracket"), abs.Capacity3)
                 i = i + 1
             End If
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Setpoint") 'Setpoint
+            _obj(i) = RM.GetString("System_Setpoint") 'Setpoint
             checkForSetpointAndController(abs, _obj, i, 1, TasConv.UnitType.typeTemperature)
 
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
+            _obj(i) = RM.GetString("System_Efficiency")
 
             modifierCheck(abs.Efficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Duty")
+            _obj(i) = RM.GetString("System_Duty")
 
             reportSizedVariablesWithModifiers(abs.Duty, _obj, i, TasConv.UnitType.typeThermalPower)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_MinimumLeavingTempTop") 'setpoint
+            _obj(i) = RM.GetString("System_MinimumLeavingTempTop") 'setpoint
 
             modifierCheck(abs.MinOutTempSource, _obj, i, TasConv.UnitType.typeTemperature)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryFuelSource")
+            _obj(i) = RM.GetString("System_AncillaryFuelSource")
             getFuelSource(abs, _obj, i, 2)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryLoad")
+            _obj(i) = RM.GetString("System_AncillaryLoad")
             modifierCheck(abs.AncillaryLoad, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
@@ -704,17 +704,17 @@ Partial Class SystemsComponentMethods
 
 
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_FuelSource")
+            _obj(i) = RM.GetString("System_FuelSource")
 
             getFuelSource(ic, _obj, i, 1)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_FanFuelSource")
+            _obj(i) = RM.GetString("System_FanFuelSource")
 
             getFuelSource(ic, _obj, i, 2)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryFuelSource")
+            _obj(i) = RM.GetString("System_AncillaryFuelSource")
 
             getFuelSource(ic, _obj, i, 3)
             i = i + 1
@@ -723,73 +723,73 @@ Partial Class SystemsComponentMethods
             ' and two sizings (numbered rows for both connections). The first delta T value is
             ' reported in either case.
             If ic.IsWaterSource = 0 Then '1 sizing
-                _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop")
+                _obj(i) = RM.GetString("System_DesignPressureDrop")
 
                 getDesignPressureDrop(ic.DesignPressureDrop1, _obj, i, Nothing, ic.Capacity1)
                 i = i + 1
             Else '2 sizings
-                _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop1")
+                _obj(i) = RM.GetString("System_DesignPressureDrop1")
                 getDesignPressureDrop(ic.DesignPressureDrop1, _obj, i, RM.GetString("System_1Bracket"), ic.Capacity1)
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop2")
+                _obj(i) = RM.GetString("System_DesignPressureDrop2")
                 getDesignPressureDrop(ic.DesignPressureDrop2, _obj, i, RM.GetString("System_2Bracket"), ic.Capacity2)
                 i = i + 1
 
             End If
 
             If ic.IsWaterSource = 0 Then '1 sizing
-                _obj.ComponentPropertySet(i) = RM.GetString("System_DesignFlowDeltaT")
+                _obj(i) = RM.GetString("System_DesignFlowDeltaT")
             Else '2 sizings
-                _obj.ComponentPropertySet(i) = RM.GetString("System_DesignFlowDeltaT1")
+                _obj(i) = RM.GetString("System_DesignFlowDeltaT1")
             End If
 
             getDesignFlowDeltaT(ic.DesignDeltaT1, _obj, i)
             i = i + 1
 
             If ic.IsWaterSource <> 0 Then '2 sizings
-                _obj.ComponentPropertySet(i) = RM.GetString("System_DesignFlowDeltaT2")
+                _obj(i) = RM.GetString("System_DesignFlowDeltaT2")
                 getDesignFlowDeltaT(ic.DesignDeltaT2, _obj, i)
                 i = i + 1
             End If
 
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Setpoint") 'Setpoint
+            _obj(i) = RM.GetString("System_Setpoint") 'Setpoint
             checkForSetpointAndController(ic, _obj, i, 1, TasConv.UnitType.typeTemperature)
 
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
+            _obj(i) = RM.GetString("System_Efficiency")
 
             modifierCheck(ic.Efficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
             If ic.IsWaterSource = 0 Then 'this is a bug in tpd to workaround
-                _obj.ComponentPropertySet(i) = RM.GetString("System_IceMakingEff")
+                _obj(i) = RM.GetString("System_IceMakingEff")
 
                 modifierCheck(ic.IceMakingEfficiency, _obj, i, TasConv.UnitType.typeDimensionless)
                 i = i + 1
             End If
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Duty")
+            _obj(i) = RM.GetString("System_Duty")
 
             reportSizedVariablesWithModifiers(ic.Duty, _obj, i, TasConv.UnitType.typeThermalPower)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_IceCapacity")
+            _obj(i) = RM.GetString("System_IceCapacity")
             reportSizedVariablesWithModifiers(ic.IceCapacity, _obj, i, TasConv.UnitType.typeThermalEnergy)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_InitialIceReserve")
+            _obj(i) = RM.GetString("System_InitialIceReserve")
 
             setDoubleValue(ic.InitialIceReserve, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_IceMeltChillerFraction")
+            _obj(i) = RM.GetString("System_IceMeltChillerFraction")
 
             setDoubleValue(ic.IceMeltChillerFraction, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_CoolingWithIce")
+            _obj(i) = RM.GetString("System_CoolingWithIce")
             ' When no schedule is assigned, the row shows the always-on text. The ice-making row
             ' below follows the same rule.
             If ic.GetIceCoolingSchedule IsNot Nothing Then
@@ -799,7 +799,7 @@ Partial Class SystemsComponentMethods
             End If
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_MakingIce")
+            _obj(i) = RM.GetString("System_MakingIce")
             If ic.GetIceMakingSchedule IsNot Nothing Then
                 _obj.ComponentPropertySet(i) = ic.GetIceMakingSchedule.Name
             Else
@@ -810,18 +810,18 @@ Partial Class SystemsComponentMethods
             ' Water-source units show the motor efficiency row and the others show the extra fan
             ' load row, so exactly one of the two is written.
             If ic.IsWaterSource <> 0 Then
-                _obj.ComponentPropertySet(i) = RM.GetString("System_MotorEfficiency")
+                _obj(i) = RM.GetString("System_MotorEfficiency")
 
                 modifierCheck(ic.MotorEfficiency, _obj, i, TasConv.UnitType.typePercentage)
                 i = i + 1
             End If
             If ic.IsWaterSource = 0 Then '1 sizing
-                _obj.ComponentPropertySet(i) = RM.GetString("System_ExtraFanLoad")
+                _obj(i) = RM.GetString("System_ExtraFanLoad")
 
                 modifierCheck(ic.CondenserFanLoad, _obj, i, TasConv.UnitType.typePercentage)
                 i = i + 1
             End If
-            _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryLoad")
+            _obj(i) = RM.GetString("System_AncillaryLoad")
 
             modifierCheck(ic.AncillaryLoad, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
@@ -866,17 +866,17 @@ Partial Class SystemsComponentMethods
             getAssignedSchedule(AShp, _obj, i)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_FuelSource")
+            _obj(i) = RM.GetString("System_FuelSource")
 
             getFuelSource(AShp, _obj, i, 1)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_FanFuelSource")
+            _obj(i) = RM.GetString("System_FanFuelSource")
 
             getFuelSource(AShp, _obj, i, 2)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryFuelSource")
+            _obj(i) = RM.GetString("System_AncillaryFuelSource")
 
             getFuelSource(AShp, _obj, i, 3)
             i = i + 1
@@ -888,11 +888,11 @@ Partial Class SystemsComponentMethods
 
             getRefrigeHeatPumpDuty(AShp, _obj, i, True)
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_StandbyPower")
+            _obj(i) = RM.GetString("System_StandbyPower")
             setDoubleValue(AShp.StandbyPower, _obj, i, TasConv.UnitType.typeThermalPower)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryLoad")
+            _obj(i) = RM.GetString("System_AncillaryLoad")
             modifierCheck(AShp.AncillaryLoad, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
@@ -932,22 +932,22 @@ Partial Class SystemsComponentMethods
             getAssignedSchedule(WShp, _obj, i)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_FuelSource")
+            _obj(i) = RM.GetString("System_FuelSource")
 
             getFuelSource(WShp, _obj, i, 1)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryFuelSource")
+            _obj(i) = RM.GetString("System_AncillaryFuelSource")
 
             getFuelSource(WShp, _obj, i, 2)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop")
+            _obj(i) = RM.GetString("System_DesignPressureDrop")
 
             getDesignPressureDrop(WShp.DesignPressureDrop, _obj, i, Nothing, WShp.Capacity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignFlowDeltaT")
+            _obj(i) = RM.GetString("System_DesignFlowDeltaT")
             getDesignFlowDeltaT(WShp.DesignDeltaT, _obj, i)
             i = i + 1
 
@@ -955,15 +955,15 @@ Partial Class SystemsComponentMethods
 
             getRefrigeHeatPumpDuty(WShp, _obj, i, False)
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_MotorEfficiency")
+            _obj(i) = RM.GetString("System_MotorEfficiency")
             modifierCheck(WShp.MotorEfficiency, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_StandbyPower")
+            _obj(i) = RM.GetString("System_StandbyPower")
             setDoubleValue(WShp.StandbyPower, _obj, i, TasConv.UnitType.typeThermalPower)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryLoad")
+            _obj(i) = RM.GetString("System_AncillaryLoad")
             modifierCheck(WShp.AncillaryLoad, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
@@ -999,32 +999,32 @@ Partial Class SystemsComponentMethods
             getAssignedSchedule(WShp2, _obj, i)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_FuelSource")
+            _obj(i) = RM.GetString("System_FuelSource")
 
             getFuelSource(WShp2, _obj, i, 1)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryFuelSource")
+            _obj(i) = RM.GetString("System_AncillaryFuelSource")
 
             getFuelSource(WShp2, _obj, i, 2)
             i = i + 1
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop1")
+            _obj(i) = RM.GetString("System_DesignPressureDrop1")
             getDesignPressureDrop(WShp2.DesignPressureDrop1, _obj, i, RM.GetString("System_LeftBracket"), WShp2.Capacity1)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop2")
+            _obj(i) = RM.GetString("System_DesignPressureDrop2")
 
             getDesignPressureDrop(WShp2.DesignPressureDrop2, _obj, i, RM.GetString("System_RightBracket"), WShp2.Capacity2)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignFlowDeltaT1")
+            _obj(i) = RM.GetString("System_DesignFlowDeltaT1")
             getDesignFlowDeltaT(WShp2.DesignDeltaT1, _obj, i)
             i = i + 1
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignFlowDeltaT2")
+            _obj(i) = RM.GetString("System_DesignFlowDeltaT2")
             getDesignFlowDeltaT(WShp2.DesignDeltaT2, _obj, i)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_HeatingSetpoint")
+            _obj(i) = RM.GetString("System_HeatingSetpoint")
 
             ' Heating and cooling setpoints each check their own control variable. An arc on that
             ' variable replaces the fixed setpoint with the controller text.
@@ -1036,7 +1036,7 @@ Partial Class SystemsComponentMethods
             i = i + 1
 
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_CoolingSetpoint")
+            _obj(i) = RM.GetString("System_CoolingSetpoint")
 
             If WShp2.getControlArcCount(1) > 0 Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_ControllerTemp")
@@ -1046,31 +1046,31 @@ Partial Class SystemsComponentMethods
 
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_HeatingEfficiency")
+            _obj(i) = RM.GetString("System_HeatingEfficiency")
 
             modifierCheck(WShp2.HeatingEfficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_CoolingEfficiency")
+            _obj(i) = RM.GetString("System_CoolingEfficiency")
 
             modifierCheck(WShp2.CoolingEfficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_HeatingDuty")
+            _obj(i) = RM.GetString("System_HeatingDuty")
             reportSizedVariablesWithModifiers(WShp2.HeatingDuty, _obj, i, TasConv.UnitType.typeThermalPower)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_CoolingDuty")
+            _obj(i) = RM.GetString("System_CoolingDuty")
             reportSizedVariablesWithModifiers(WShp2.CoolingDuty, _obj, i, TasConv.UnitType.typeThermalPower)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_MotorEfficiency")
+            _obj(i) = RM.GetString("System_MotorEfficiency")
 
             modifierCheck(WShp2.MotorEfficiency, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryLoad")
+            _obj(i) = RM.GetString("System_AncillaryLoad")
             modifierCheck(WShp2.AncillaryLoad, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
@@ -1104,32 +1104,32 @@ Partial Class SystemsComponentMethods
             getAssignedSchedule(ct, _obj, i)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_FuelSource")
+            _obj(i) = RM.GetString("System_FuelSource")
 
             getFuelSource(ct, _obj, i, 1)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_FanFuelSource")
+            _obj(i) = RM.GetString("System_FanFuelSource")
 
             getFuelSource(ct, _obj, i, 2)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop")
+            _obj(i) = RM.GetString("System_DesignPressureDrop")
 
             getDesignPressureDrop(ct.DesignPressureDrop, _obj, i, Nothing, ct.Capacity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_CoolingSetpoint")
+            _obj(i) = RM.GetString("System_CoolingSetpoint")
 
             checkForSetpointAndController(ct, _obj, i, 1, TasConv.UnitType.typeTemperature)
 
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_MinimumApproach")
+            _obj(i) = RM.GetString("System_MinimumApproach")
             setDoubleValue(ct.MinApproach, _obj, i, TasConv.UnitType.typeTemperatureRange)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_VariableSpeedFans")
+            _obj(i) = RM.GetString("System_VariableSpeedFans")
             If ct.VariableFans = 0 Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_No")
             Else
@@ -1139,15 +1139,15 @@ Partial Class SystemsComponentMethods
 
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_FanSFP")
+            _obj(i) = RM.GetString("System_FanSFP")
 
             modifierCheck(ct.FanSFP, _obj, i, TasConv.UnitType.typeSFP)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_HeatTransferCoe")
+            _obj(i) = RM.GetString("System_HeatTransferCoe")
             setDoubleValue(ct.HeatTransCoeff, _obj, i, TasConv.UnitType.typeConductivity)
             i = i + 1
-            _obj.ComponentPropertySet(i) = RM.GetString("System_HeatTransferSurfaceArea")
+            _obj(i) = RM.GetString("System_HeatTransferSurfaceArea")
 
             ' The value text written here is what the sized test further down inspects.
             reportSizedVariablesWithModifiers(ct.HeatTransSurfArea, _obj, i, TasConv.UnitType.typeArea, True)
@@ -1156,7 +1156,7 @@ Partial Class SystemsComponentMethods
             Dim HeatTransSurfAreaProperty As Integer = i
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_MaxAirFlowRate")
+            _obj(i) = RM.GetString("System_MaxAirFlowRate")
             ' Keeps the maximum air flow row index. In the non-absolute sizing branch this row
             ' gets only its label now, and its value is written later by the ratio branches.
             Dim MaxAirFlowRateProperty As Integer = i
@@ -1167,7 +1167,7 @@ Partial Class SystemsComponentMethods
                 modifierCheck(ct.MaxAirFlowRate, _obj, i, TasConv.UnitType.typeVolumeFlowRate)
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_MinAirFlowRate")
+                _obj(i) = RM.GetString("System_MinAirFlowRate")
                 setDoubleValue(ct.MinAirFlowRate, _obj, i, TasConv.UnitType.typeVolumeFlowRate)
                 i = i + 1
             Else
@@ -1176,16 +1176,16 @@ Partial Class SystemsComponentMethods
                 ' ratio text.
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_MinAirFlowRate")
+                _obj(i) = RM.GetString("System_MinAirFlowRate")
                 setDoubleValue(ct.MinAirFlowRate, _obj, i, TasConv.UnitType.typeVolumeFlowRate)
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_MinAirFlowSizeRatio")
+                _obj(i) = RM.GetString("System_MinAirFlowSizeRatio")
                 setDoubleValue(ct.FanLoadRatio, _obj, i, TasConv.UnitType.typeDimensionless)
                 i = i + 1
 
                 If ct.FanSizingType = TPD.tpdSizedVariable.tpdSizedVariableextractoractiveheatingload Then
-                    _obj.ComponentPropertySet(i) = RM.GetString("System_FanLoadRatio")
+                    _obj(i) = RM.GetString("System_FanLoadRatio")
                     setDoubleValue(ct.FanLoadRatio, _obj, i, TasConv.UnitType.typeDimensionless)
                     i = i + 1
                     ' Fills the value of the maximum air flow row kept earlier with the ratio
@@ -1193,7 +1193,7 @@ Partial Class SystemsComponentMethods
                     ' its label.
                     _obj.ComponentPropertySet(MaxAirFlowRateProperty) = RM.GetString("System_FanLoadRatio")
                 ElseIf ct.FanSizingType = TPD.tpdSizedVariable.tpdSizedVariableRatio Then
-                    _obj.ComponentPropertySet(i) = RM.GetString("System_AirFlowToWaterFlowRatio")
+                    _obj(i) = RM.GetString("System_AirFlowToWaterFlowRatio")
                     setDoubleValue(ct.AirWaterFlowRatio, _obj, i, TasConv.UnitType.typeDimensionless)
                     i = i + 1
                     ' Same fill-in of the kept maximum air flow row, for the air-to-water flow
@@ -1212,7 +1212,7 @@ Partial Class SystemsComponentMethods
             ' wetbulb, approach and range rows written. The stored text must be at least
             ' key.Length characters long, or Substring throws ArgumentOutOfRangeException.
             If _obj.ComponentPropertyRead(HeatTransSurfAreaProperty).Substring(0, key.Length) = key Then 'its a sizing
-                _obj.ComponentPropertySet(i) = RM.GetString("System_DesignWaterFlowRate")
+                _obj(i) = RM.GetString("System_DesignWaterFlowRate")
                 If ct.WaterFlowSizingType = TPD.tpdSizedVariable.tpdSizedVariableValue Then
                     setDoubleValue(ct.DesignWaterFlowRate, _obj, i, TasConv.UnitType.typeLiquidVolumeFlowRate)
                     i = i + 1
@@ -1221,7 +1221,7 @@ Partial Class SystemsComponentMethods
                     i = i + 1
                 End If
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_DesignWetbulbTemperature")
+                _obj(i) = RM.GetString("System_DesignWetbulbTemperature")
                 Dim des As String = ""
                 ' An absolute wetbulb source shows the plain value. The other sources show a
                 ' described value, and only the final case adds the limiting wetbulb row.
@@ -1245,29 +1245,29 @@ Partial Class SystemsComponentMethods
                     _obj.ComponentPropertySet(i) = des & " " & _obj.ComponentPropertyRead(i)
 
                     i = i + 1
-                    _obj.ComponentPropertySet(i) = RM.GetString("System_LimitingWetbulb")
+                    _obj(i) = RM.GetString("System_LimitingWetbulb")
                     setDoubleValue(ct.LimitingWetbulb, _obj, i, TasConv.UnitType.typeTemperature)
                     i = i + 1
                 End If
-                _obj.ComponentPropertySet(i) = RM.GetString("System_DesignApproach")
+                _obj(i) = RM.GetString("System_DesignApproach")
                 setDoubleValue(ct.DesignApproach, _obj, i, TasConv.UnitType.typeTemperatureRange)
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_DesignRange")
+                _obj(i) = RM.GetString("System_DesignRange")
                 setDoubleValue(ct.DesignRange, _obj, i, TasConv.UnitType.typeTemperatureRange)
                 i = i + 1
             End If
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DriftLossAtMaxAirFlow")
+            _obj(i) = RM.GetString("System_DriftLossAtMaxAirFlow")
 
             setDoubleValue(ct.WaterDriftLoss, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_BlowdownConcentrationRatio")
+            _obj(i) = RM.GetString("System_BlowdownConcentrationRatio")
 
             setDoubleValue(ct.BlowdownConcentrationRatio, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryLoad")
+            _obj(i) = RM.GetString("System_AncillaryLoad")
 
             modifierCheck(ct.AncillaryLoad, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
@@ -1302,52 +1302,52 @@ Partial Class SystemsComponentMethods
             _obj.ComponentGUID = hghe.GUID
             _obj.ResultsSummary = False
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop")
+            _obj(i) = RM.GetString("System_DesignPressureDrop")
             getDesignPressureDrop(hghe.DesignPressureDrop, _obj, i, Nothing, hghe.Capacity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_GroundDensity")
+            _obj(i) = RM.GetString("System_GroundDensity")
             setDoubleValue(hghe.GroundDensity, _obj, i, TasConv.UnitType.typeDensity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_GroundHeatCapacity")
+            _obj(i) = RM.GetString("System_GroundHeatCapacity")
             setDoubleValue(hghe.GroundHeatCap, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_GroundConductivity")
+            _obj(i) = RM.GetString("System_GroundConductivity")
             setDoubleValue(hghe.GroundConductivity, _obj, i, TasConv.UnitType.typeConductivity)
             i = i + 1
 
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_GroundSolarReflectance")
+            _obj(i) = RM.GetString("System_GroundSolarReflectance")
             setDoubleValue(hghe.GroundSolarReflectance, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_PipeInsideDiameter")
+            _obj(i) = RM.GetString("System_PipeInsideDiameter")
             setDoubleValue(hghe.PipeDiamIn, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_PipeOutsideDiameter")
+            _obj(i) = RM.GetString("System_PipeOutsideDiameter")
             setDoubleValue(hghe.PipeDiamOut, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_PipeConductivity")
+            _obj(i) = RM.GetString("System_PipeConductivity")
             setDoubleValue(hghe.PipeConductivity, _obj, i, TasConv.UnitType.typeConductivity)
 
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_TotalPipeLength")
+            _obj(i) = RM.GetString("System_TotalPipeLength")
             setDoubleValue(hghe.PipeLength, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_PipeSeperation")
+            _obj(i) = RM.GetString("System_PipeSeperation")
             setDoubleValue(hghe.PipeSeparation, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_PipeDepth")
+            _obj(i) = RM.GetString("System_PipeDepth")
             setDoubleValue(hghe.PipeDepth, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
@@ -1359,31 +1359,31 @@ Partial Class SystemsComponentMethods
             _obj.ComponentGUID = SWE.GUID
             _obj.ResultsSummary = False
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop")
+            _obj(i) = RM.GetString("System_DesignPressureDrop")
             getDesignPressureDrop(SWE.DesignPressureDrop, _obj, i, Nothing, SWE.Capacity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
+            _obj(i) = RM.GetString("System_Efficiency")
             modifierCheck(SWE.Efficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_PondVolume")
+            _obj(i) = RM.GetString("System_PondVolume")
             setDoubleValue(SWE.PondVolume, _obj, i, TasConv.UnitType.typeVolume)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_PondSurfaceArea")
+            _obj(i) = RM.GetString("System_PondSurfaceArea")
             setDoubleValue(SWE.PondSurfaceArea, _obj, i, TasConv.UnitType.typeArea)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_PondPerimeter")
+            _obj(i) = RM.GetString("System_PondPerimeter")
             setDoubleValue(SWE.PondPerimeter, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_GroundConductivity")
+            _obj(i) = RM.GetString("System_GroundConductivity")
             setDoubleValue(SWE.GroundConductivity, _obj, i, TasConv.UnitType.typeConductivity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_WaterTableDepthBeneathPond")
+            _obj(i) = RM.GetString("System_WaterTableDepthBeneathPond")
 
             setDoubleValue(SWE.WaterTableDepth, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
@@ -1395,64 +1395,64 @@ Partial Class SystemsComponentMethods
             _obj.ComponentGUID = sCoil.GUID
             _obj.ResultsSummary = False
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop")
+            _obj(i) = RM.GetString("System_DesignPressureDrop")
             getDesignPressureDrop(sCoil.DesignPressureDrop, _obj, i, Nothing, sCoil.Capacity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_GroundDensity")
+            _obj(i) = RM.GetString("System_GroundDensity")
             setDoubleValue(sCoil.GroundDensity, _obj, i, TasConv.UnitType.typeDensity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_GroundHeatCapacity")
+            _obj(i) = RM.GetString("System_GroundHeatCapacity")
             setDoubleValue(sCoil.GroundHeatCap, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_GroundConductivity")
+            _obj(i) = RM.GetString("System_GroundConductivity")
             setDoubleValue(sCoil.GroundConductivity, _obj, i, TasConv.UnitType.typeConductivity)
             i = i + 1
 
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_GroundSolarReflectance")
+            _obj(i) = RM.GetString("System_GroundSolarReflectance")
             setDoubleValue(sCoil.GroundSolarReflectance, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_PipeInsideDiameter")
+            _obj(i) = RM.GetString("System_PipeInsideDiameter")
             setDoubleValue(sCoil.PipeDiamIn, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_PipeOutsideDiameter")
+            _obj(i) = RM.GetString("System_PipeOutsideDiameter")
             setDoubleValue(sCoil.PipeDiamOut, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_PipeConductivity")
+            _obj(i) = RM.GetString("System_PipeConductivity")
 
             setDoubleValue(sCoil.PipeConductivity, _obj, i, TasConv.UnitType.typeConductivity)
             i = i + 1
 
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_TrenchLength")
+            _obj(i) = RM.GetString("System_TrenchLength")
             setDoubleValue(sCoil.TrenchLength, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_TrenchDepth")
+            _obj(i) = RM.GetString("System_TrenchDepth")
             setDoubleValue(sCoil.TrenchDepth, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_LoopPitchDisplacement")
+            _obj(i) = RM.GetString("System_LoopPitchDisplacement")
             setDoubleValue(sCoil.LoopPitch, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_CoilConfiguration")
+            _obj(i) = RM.GetString("System_CoilConfiguration")
             ' An IsUprightCoil value of 0 means flat horizontal, with a loop width row. Any other
             ' value means upright vertical, with a loop height row.
             If sCoil.IsUprightCoil = 0 Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_FlatHorizontal")
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_LoopWidth")
+                _obj(i) = RM.GetString("System_LoopWidth")
                 setDoubleValue(sCoil.LoopWidth, _obj, i, TasConv.UnitType.typeDistance)
                 i = i + 1
 
@@ -1460,7 +1460,7 @@ Partial Class SystemsComponentMethods
                 _obj.ComponentPropertySet(i) = RM.GetString("System_UprightVertical")
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_LoopHeight")
+                _obj(i) = RM.GetString("System_LoopHeight")
                 setDoubleValue(sCoil.LoopHeight, _obj, i, TasConv.UnitType.typeDistance)
                 i = i + 1
 
@@ -1476,58 +1476,58 @@ Partial Class SystemsComponentMethods
 
             _obj.ResultsSummary = False
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop")
+            _obj(i) = RM.GetString("System_DesignPressureDrop")
 
             getDesignPressureDrop(bh.DesignPressureDrop, _obj, i, Nothing, bh.Capacity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_NumberOfBoreholes")
+            _obj(i) = RM.GetString("System_NumberOfBoreholes")
             setDoubleValue(bh.NumBoreholes, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_BoreholeLength")
+            _obj(i) = RM.GetString("System_BoreholeLength")
             setDoubleValue(bh.Bhlength, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_BoreholeDiameter")
+            _obj(i) = RM.GetString("System_BoreholeDiameter")
             setDoubleValue(bh.Bhdiameter, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_GroundConductivity")
+            _obj(i) = RM.GetString("System_GroundConductivity")
             setDoubleValue(bh.GroundConductivity, _obj, i, TasConv.UnitType.typeConductivity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_GroundHeatCapacity")
+            _obj(i) = RM.GetString("System_GroundHeatCapacity")
             setDoubleValue(bh.GroundHeatCapacity, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_GroundDensity")
+            _obj(i) = RM.GetString("System_GroundDensity")
             setDoubleValue(bh.GroundDensity, _obj, i, TasConv.UnitType.typeDensity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_GFunctionReferenceRatio")
+            _obj(i) = RM.GetString("System_GFunctionReferenceRatio")
             ' Written as it stands, with no unit conversion or rounding, unlike the rows around
             ' it.
             _obj.ComponentPropertySet(i) = bh.GfunctionReferenceRatio
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_PipeInsideDiameter")
+            _obj(i) = RM.GetString("System_PipeInsideDiameter")
             setDoubleValue(bh.PipeInDiameter, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_PipeOutsideDiameter")
+            _obj(i) = RM.GetString("System_PipeOutsideDiameter")
             setDoubleValue(bh.PipeOutDiameter, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_PipeConductivity")
+            _obj(i) = RM.GetString("System_PipeConductivity")
             setDoubleValue(bh.PipeConductivity, _obj, i, TasConv.UnitType.typeConductivity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_GroutThermalConductivity")
+            _obj(i) = RM.GetString("System_GroutThermalConductivity")
             setDoubleValue(bh.GroutConductivity, _obj, i, TasConv.UnitType.typeConductivity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_AverageGroundTemperature")
+            _obj(i) = RM.GetString("System_AverageGroundTemperature")
 
             ' As for the pipe loss component, a ground temperature of exactly -1000 shows the
             ' ground-water-temperature text instead of a value.
@@ -1551,22 +1551,22 @@ Partial Class SystemsComponentMethods
             getAssignedSchedule(dc, _obj, i)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_FanFuelSource")
+            _obj(i) = RM.GetString("System_FanFuelSource")
 
             getFuelSource(dc, _obj, i, 1)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryFuelSource")
+            _obj(i) = RM.GetString("System_AncillaryFuelSource")
 
             getFuelSource(dc, _obj, i, 2)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop")
+            _obj(i) = RM.GetString("System_DesignPressureDrop")
 
             getDesignPressureDrop(dc.DesignPressureDrop, _obj, i, Nothing, dc.Capacity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_CoolingSetpoint")
+            _obj(i) = RM.GetString("System_CoolingSetpoint")
 
             ' A temperature controller arc takes precedence over the stored cooling setpoint.
             If dc.GetControlArcCount(TPD.tpdControlVariable.tpdControlVariableTemperature) > 0 Then
@@ -1576,7 +1576,7 @@ Partial Class SystemsComponentMethods
             End If
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_VariableSpeedFans")
+            _obj(i) = RM.GetString("System_VariableSpeedFans")
             If dc.VariableFans = 0 Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_No")
             Else
@@ -1584,23 +1584,23 @@ Partial Class SystemsComponentMethods
             End If
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_FanSFP")
+            _obj(i) = RM.GetString("System_FanSFP")
 
             modifierCheck(dc.FanSFP, _obj, i, TasConv.UnitType.typeSFP)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_CalcMethod")
+            _obj(i) = RM.GetString("System_CalcMethod")
 
             If dc.DryCoolerExchType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcEfficiency Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
-                _obj.ComponentPropertySet(i + 1) = RM.GetString("System_ExchangerEfficiency")
+                _obj(i + 1) = RM.GetString("System_ExchangerEfficiency")
                 modifierCheck(dc.Efficiency, _obj, i + 1, TasConv.UnitType.typeDimensionless)
                 i = i + 2
             ElseIf dc.DryCoolerExchType = TPD.tpdExchangerCalcMethod.tpdExchangerCalcNTU Then
                 GetExchangerNTUProperties(dc, _obj, i)
             End If
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_MaxAirFlowRate")
+            _obj(i) = RM.GetString("System_MaxAirFlowRate")
 
             ' An absolute maximum flow with modifiers shows the using-modifier text. Without
             ' modifiers the value is converted to display units and rounded to 2 decimals: for
@@ -1616,7 +1616,7 @@ Partial Class SystemsComponentMethods
                 End If
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_MinAirFlowRate")
+                _obj(i) = RM.GetString("System_MinAirFlowRate")
                 setDoubleValue(dc.MinAirFlowRate, _obj, i, TasConv.UnitType.typeVolumeFlowRate)
                 i = i + 1
             ElseIf (dc.MaxFlowRate.Type = TPD.tpdSizedVariable.tpdSizedVariableextractoractiveheatingload) Or (dc.MaxFlowRate.Type = TPD.tpdSizedVariable.tpdSizedVariableextractoractiveheatingload) Then
@@ -1625,15 +1625,15 @@ Partial Class SystemsComponentMethods
                 i = i + 1
 
                 i = i + 1
-                _obj.ComponentPropertySet(i) = RM.GetString("System_MinAirFlowRate")
+                _obj(i) = RM.GetString("System_MinAirFlowRate")
                 setDoubleValue(dc.MinAirFlowRate, _obj, i, TasConv.UnitType.typeVolumeFlowRate)
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_MinAirFlowSizeRatio")
+                _obj(i) = RM.GetString("System_MinAirFlowSizeRatio")
                 setDoubleValue(dc.MinAFRRatio, _obj, i, TasConv.UnitType.typeDimensionless)
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_DesignWaterFlowRate")
+                _obj(i) = RM.GetString("System_DesignWaterFlowRate")
                 If dc.WaterFlowSizingType = TPD.tpdSizedVariable.tpdSizedVariableValue Then
                     setDoubleValue(dc.DesignWaterFlowRate, _obj, i, TasConv.UnitType.typeLiquidVolumeFlowRate)
                     i = i + 1
@@ -1642,7 +1642,7 @@ Partial Class SystemsComponentMethods
                     i = i + 1
                 End If
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_DesignDrybulbTemperature")
+                _obj(i) = RM.GetString("System_DesignDrybulbTemperature")
                 Dim des As String = ""
                 If dc.DesignExternalDBSource = TPD.tpdSizedVariable.tpdSizedVariableValue Then
                     setDoubleValue(dc.DesignExternalDB, _obj, i, TasConv.UnitType.typeTemperature)
@@ -1665,23 +1665,23 @@ Partial Class SystemsComponentMethods
                     _obj.ComponentPropertySet(i) = des & " " & _obj.ComponentPropertyRead(i)
                     i = i + 1
 
-                    _obj.ComponentPropertySet(i) = RM.GetString("System_LimitingDrybulb")
+                    _obj(i) = RM.GetString("System_LimitingDrybulb")
                     setDoubleValue(dc.LimitingDB, _obj, i, TasConv.UnitType.typeTemperature)
                     i = i + 1
                 End If
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_DesignRange")
+                _obj(i) = RM.GetString("System_DesignRange")
                 setDoubleValue(dc.DesignRange, _obj, i, TasConv.UnitType.typeTemperatureRange)
                 i = i + 1
 
             End If
 
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_MinimumCoolingSetpointDeltaT")
+            _obj(i) = RM.GetString("System_MinimumCoolingSetpointDeltaT")
             setDoubleValue(dc.MinSetPDeltaTCooling, _obj, i, TasConv.UnitType.typeTemperatureRange)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_UseEvaporativePreCooling")
+            _obj(i) = RM.GetString("System_UseEvaporativePreCooling")
             ' The effectiveness and water flow capacity rows are added only when HasPreCooling is
             ' nonzero.
             If dc.HasPreCooling = 0 Then
@@ -1691,18 +1691,18 @@ Partial Class SystemsComponentMethods
                 _obj.ComponentPropertySet(i) = RM.GetString("System_Yes")
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_Effectiveness")
+                _obj(i) = RM.GetString("System_Effectiveness")
 
                 modifierCheck(dc.PreCoolEffectiveness, _obj, i, TasConv.UnitType.typeDimensionless)
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_WaterFlowCapacity")
+                _obj(i) = RM.GetString("System_WaterFlowCapacity")
 
                 reportSizedVariablesWithModifiers(dc.PreCoolWaterFlowCap, _obj, i, TasConv.UnitType.typeVolumeFlowRate, True)
                 i = i + 1
             End If
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_AllowWaterHeating")
+            _obj(i) = RM.GetString("System_AllowWaterHeating")
             ' The heating setpoint and minimum heating delta T rows are added only when
             ' AllowHeating is nonzero.
             If dc.AllowHeating = 0 Then
@@ -1712,16 +1712,16 @@ Partial Class SystemsComponentMethods
                 _obj.ComponentPropertySet(i) = RM.GetString("System_Yes")
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_HeatingSetpoint")
+                _obj(i) = RM.GetString("System_HeatingSetpoint")
                 modifierCheck(dc.HeatingSetpoint, _obj, i, TasConv.UnitType.typeTemperature)
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_MinimumHeatingSetpointDeltaT")
+                _obj(i) = RM.GetString("System_MinimumHeatingSetpointDeltaT")
                 setDoubleValue(dc.MinSetPDeltaTHeating, _obj, i, TasConv.UnitType.typeTemperatureRange)
                 i = i + 1
             End If
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryLoad")
+            _obj(i) = RM.GetString("System_AncillaryLoad")
 
             modifierCheck(dc.AncillaryLoad, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
@@ -1754,42 +1754,42 @@ Partial Class SystemsComponentMethods
             getAssignedSchedule(b, _obj, i)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_FuelSource")
+            _obj(i) = RM.GetString("System_FuelSource")
 
             getFuelSource(b, _obj, i, 1)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryFuelSource")
+            _obj(i) = RM.GetString("System_AncillaryFuelSource")
 
             getFuelSource(b, _obj, i, 2)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop")
+            _obj(i) = RM.GetString("System_DesignPressureDrop")
 
             getDesignPressureDrop(b.DesignPressureDrop, _obj, i, Nothing, b.Capacity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignFlowDeltaT")
+            _obj(i) = RM.GetString("System_DesignFlowDeltaT")
             getDesignFlowDeltaT(b.DesignDeltaT, _obj, i)
             i = i + 1
 
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Setpoint") 'Setpoint
+            _obj(i) = RM.GetString("System_Setpoint") 'Setpoint
             checkForSetpointAndController(b, _obj, i, 1, TasConv.UnitType.typeTemperature)
 
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
+            _obj(i) = RM.GetString("System_Efficiency")
 
             modifierCheck(b.Efficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Duty")
+            _obj(i) = RM.GetString("System_Duty")
 
             reportSizedVariablesWithModifiers(b.Duty, _obj, i, TasConv.UnitType.typeThermalPower)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_AncillaryLoad")
+            _obj(i) = RM.GetString("System_AncillaryLoad")
             modifierCheck(b.AncillaryLoad, _obj, i, TasConv.UnitType.typePercentage)
             i = i + 1
 
@@ -1821,43 +1821,43 @@ Partial Class SystemsComponentMethods
             getAssignedSchedule(ch, _obj, i)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_FuelSource")
+            _obj(i) = RM.GetString("System_FuelSource")
 
 
             getFuelSource(ch, _obj, i, 1)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_ElectricalSource")
+            _obj(i) = RM.GetString("System_ElectricalSource")
 
             getFuelSource(ch, _obj, i, 1)
 
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop")
+            _obj(i) = RM.GetString("System_DesignPressureDrop")
 
             getDesignPressureDrop(ch.DesignPressureDrop, _obj, i, Nothing, ch.Capacity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignFlowDeltaT")
+            _obj(i) = RM.GetString("System_DesignFlowDeltaT")
             getDesignFlowDeltaT(ch.DesignDeltaT, _obj, i)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Setpoint") 'Setpoint
+            _obj(i) = RM.GetString("System_Setpoint") 'Setpoint
             checkForSetpointAndController(ch, _obj, i, 1, TasConv.UnitType.typeTemperature)
 
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
+            _obj(i) = RM.GetString("System_Efficiency")
 
             modifierCheck(ch.Efficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_HeatToPowerRatio")
+            _obj(i) = RM.GetString("System_HeatToPowerRatio")
 
             modifierCheck(ch.HeatPowerRatio, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Duty")
+            _obj(i) = RM.GetString("System_Duty")
 
             reportSizedVariablesWithModifiers(ch.Duty, _obj, i, TasConv.UnitType.typeThermalPower)
             i = i + 1
@@ -1883,23 +1883,23 @@ Partial Class SystemsComponentMethods
             _obj.ComponentGUID = sp.GUID
             _obj.ResultsSummary = True
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignPressureDrop")
+            _obj(i) = RM.GetString("System_DesignPressureDrop")
 
             getDesignPressureDrop(sp.DesignPressureDrop, _obj, i, Nothing, sp.Capacity)
 
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Eta0")
+            _obj(i) = RM.GetString("System_Eta0")
 
             setDoubleValue(sp.EtaZero, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Alpha1")
+            _obj(i) = RM.GetString("System_Alpha1")
 
             setDoubleValue(sp.AlphaOne, _obj, i, TasConv.UnitType.typeThermalConductance)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Alpha2")
+            _obj(i) = RM.GetString("System_Alpha2")
 
             setDoubleValue(sp.AlphaTwo, _obj, i, TasConv.UnitType.typeSecondOrderConductance)
             i = i + 1
@@ -1908,11 +1908,11 @@ Partial Class SystemsComponentMethods
             ' at i as left by the call.
             getGlobalPanelProperties(sp, _obj, i)
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_DesignFlowRate")
+            _obj(i) = RM.GetString("System_DesignFlowRate")
             setDoubleValue(sp.DesignFlowPerM2, _obj, i, TasConv.UnitType.typeLiquidVolumeFlowRatePerArea)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_BypassIfGenerationIsNegative")
+            _obj(i) = RM.GetString("System_BypassIfGenerationIsNegative")
             If sp.NoNegativeLoad = 0 Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_No")
             Else
@@ -1933,7 +1933,7 @@ Partial Class SystemsComponentMethods
             _obj.ComponentGUID = pv.GUID
             _obj.ResultsSummary = True
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_ElectricalSource")
+            _obj(i) = RM.GetString("System_ElectricalSource")
 
             getFuelSource(pv, _obj, i, 1)
             i = i + 1
@@ -1943,27 +1943,27 @@ Partial Class SystemsComponentMethods
             ' below start at different indices in the two cases.
             If pv.UseSTC <> 0 Then
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_OutputAtSTC")
+                _obj(i) = RM.GetString("System_OutputAtSTC")
                 setDoubleValue(pv.OutputAtSTC, _obj, i, TasConv.UnitType.typeThermalPowerSurfaceDensity)
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_DeratingFactor")
+                _obj(i) = RM.GetString("System_DeratingFactor")
                 setDoubleValue(pv.DeratingFactor, _obj, i, TasConv.UnitType.typeDimensionless)
                 i = i + 1
 
             Else
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_SolarConversionEfficiency")
+                _obj(i) = RM.GetString("System_SolarConversionEfficiency")
 
                 modifierCheck(pv.PanelEfficiency, _obj, i, TasConv.UnitType.typePercentage)
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_ACInverterSize")
+                _obj(i) = RM.GetString("System_ACInverterSize")
 
                 reportSizedVariablesWithModifiers(pv.InverterSize, _obj, i, TasConv.UnitType.typeThermalPower, False)
                 i = i + 1
 
-                _obj.ComponentPropertySet(i) = RM.GetString("System_InverterEfficiency")
+                _obj(i) = RM.GetString("System_InverterEfficiency")
 
 
                 modifierCheck(pv.InverterEfficiency, _obj, i, TasConv.UnitType.typePercentage)
@@ -1972,11 +1972,11 @@ Partial Class SystemsComponentMethods
             End If
 
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_MinimumIrradiance")
+            _obj(i) = RM.GetString("System_MinimumIrradiance")
             setDoubleValue(pv.MinIrradiance, _obj, i, TasConv.UnitType.typeThermalPowerSurfaceDensity)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_PowerTemperatureCoefficient")
+            _obj(i) = RM.GetString("System_PowerTemperatureCoefficient")
             setDoubleValue(pv.PowerTempCoeff, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
@@ -1997,32 +1997,32 @@ Partial Class SystemsComponentMethods
             _obj.ComponentGUID = wt.GUID
             _obj.ResultsSummary = True
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_ElectricalSource")
+            _obj(i) = RM.GetString("System_ElectricalSource")
 
             getFuelSource(wt, _obj, i, 1)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_HubHeight")
+            _obj(i) = RM.GetString("System_HubHeight")
             setDoubleValue(wt.HubHeight, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_SweptHeight")
+            _obj(i) = RM.GetString("System_SweptHeight")
             setDoubleValue(wt.Area, _obj, i, TasConv.UnitType.typeArea)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_MinimumWindSpeed")
+            _obj(i) = RM.GetString("System_MinimumWindSpeed")
             setDoubleValue(wt.MinSpeed, _obj, i, TasConv.UnitType.typeSpeed)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_CutOffWindSpeed")
+            _obj(i) = RM.GetString("System_CutOffWindSpeed")
             setDoubleValue(wt.CutOffSpeed, _obj, i, TasConv.UnitType.typeSpeed)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Multiplicity")
+            _obj(i) = RM.GetString("System_Multiplicity")
             setDoubleValue(wt.Multiplicity, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Efficiency")
+            _obj(i) = RM.GetString("System_Efficiency")
 
             modifierCheck(wt.Efficiency, _obj, i, TasConv.UnitType.typeDimensionless)
             i = i + 1
@@ -2044,7 +2044,7 @@ Partial Class SystemsComponentMethods
             ' behaviour.
             getCollectionProperties(hcol, _obj, i)
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_VariableFlowCapacity")
+            _obj(i) = RM.GetString("System_VariableFlowCapacity")
 
             If hcol.VariableFlowCapacity = 0 Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_No")
@@ -2053,7 +2053,7 @@ Partial Class SystemsComponentMethods
             End If
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_MinimumReturnTemperature")
+            _obj(i) = RM.GetString("System_MinimumReturnTemperature")
             setDoubleValue(hcol.MinimumReturnTemp, _obj, i, TasConv.UnitType.typeTemperature)
             i = i + 1
 
@@ -2073,7 +2073,7 @@ Partial Class SystemsComponentMethods
 
             getCollectionProperties(cCol, _obj, i)
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_VariableFlowCapacity")
+            _obj(i) = RM.GetString("System_VariableFlowCapacity")
 
             If cCol.VariableFlowCapacity = 0 Then
                 _obj.ComponentPropertySet(i) = RM.GetString("System_No")
@@ -2082,7 +2082,7 @@ Partial Class SystemsComponentMethods
             End If
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_MaximumReturnTemp")
+            _obj(i) = RM.GetString("System_MaximumReturnTemp")
 
             setDoubleValue(cCol.MaximumReturnTemp, _obj, i, TasConv.UnitType.typeTemperature)
             i = i + 1
@@ -2102,7 +2102,7 @@ Partial Class SystemsComponentMethods
 
             getCollectionProperties(dhw, _obj, i)
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_LoadDistribution")
+            _obj(i) = RM.GetString("System_LoadDistribution")
             ' Uniform distribution is shown with the even text, and any value other than daily or
             ' uniform shows the normal text.
             If dhw.LoadDistribution = TPD.tpdLoadDistribution.tpdLoadDistributionDaily Then
@@ -2114,7 +2114,7 @@ Partial Class SystemsComponentMethods
             End If
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_MinimumReturnTemperature")
+            _obj(i) = RM.GetString("System_MinimumReturnTemperature")
 
             setDoubleValue(dhw.MinimumReturnTemp, _obj, i, TasConv.UnitType.typeTemperature)
             i = i + 1
@@ -2132,7 +2132,7 @@ Partial Class SystemsComponentMethods
             _obj.ComponentGUID = rg.GUID 'TPD.plantcomponent
             _obj.ResultsSummary = True
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_PipeLength")
+            _obj(i) = RM.GetString("System_PipeLength")
 
             modifierCheck(rg.PipeLength, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
@@ -2154,7 +2154,7 @@ Partial Class SystemsComponentMethods
             _obj.ComponentGUID = fc.GUID 'TPD.plantcomponent
             _obj.ResultsSummary = True
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_FuelSource")
+            _obj(i) = RM.GetString("System_FuelSource")
             getFuelSource(fc, _obj, i, 1)
             i = i + 1
 
@@ -2171,12 +2171,12 @@ Partial Class SystemsComponentMethods
             _obj.ComponentGUID = ecol.GUID 'TPD.plantcomponent
             _obj.ResultsSummary = True
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_ElectricalSource")
+            _obj(i) = RM.GetString("System_ElectricalSource")
             getFuelSource(ecol, _obj, i, 1)
 
             i = i + 1
 
-            _obj.ComponentPropertySet(i) = RM.GetString("System_Type")
+            _obj(i) = RM.GetString("System_Type")
             ' A group type matching none of these cases leaves the row with only its label, and i
             ' still advances.
             Select Case ecol.ElectricalGroupType
