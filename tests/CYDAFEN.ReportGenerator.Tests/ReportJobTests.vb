@@ -43,7 +43,7 @@ Public Class ReportJobTests
         Assert.Equal({"Bedroom", "1530", "40", "0"}, bedroom.Take(4))
         Assert.Equal({"Fail", "3285", "32", "52"}, {bedroom(8), bedroom(15), bedroom(16), bedroom(17)})
         Dim living = rows(Array.IndexOf(rows, "[CYDAFEN_ReportGenerator_objDomOverheatMechVent]") + 1).Split(vbTab)
-        Assert.Equal({"Living room/Kitchen", "False", "Fail", "LR kitchen", "137", "4584", "2968"}, living.Take(7))
+        Assert.Equal({"Living room/Kitchen", "False", "Fail", "Living room or kitchen", "137", "4584", "2968"}, living.Take(7))
     End Sub
 
 End Class
