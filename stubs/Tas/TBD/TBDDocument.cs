@@ -96,15 +96,18 @@ namespace TBD
                     var ic = InternalConditionOf(z, dayType);
                     var gain = ic?.GetInternalGain();
                     float area = z.floorArea;
+                    var sensible = gain?.Find(Profiles.InternalGain_Sensible);
+                    var other = gain?.Find(Profiles.OtherEquipmentGain_Sensible);
+                    var ventilation = gain?.Find(Profiles.Ventilation);
+                    var lower = gain?.Find(Profiles.LowerLimit);
+                    var upper = gain?.Find(Profiles.UpperLimit);
                     for (int h = 0; h < 24; h++)
                     {
                         int k = (d - firstDay) * 24 + h;
-                        float occupants = (gain?.Find(Profiles.InternalGain_Sensible)?.At(h) ?? 0) * area;
-                        float equipment = (gain?.Find(Profiles.OtherEquipmentGain_Sensible)?.At(h) ?? 0) * area;
-                        float conductance = G * area + AirHeatPerAch * z.volume * (gain?.Find(Profiles.Ventilation)?.At(h) ?? 0);
+                        float occupants = (sensible?.At(h) ?? 0) * area;
+                        float equipment = (other?.At(h) ?? 0) * area;
+                        float conductance = G * area + AirHeatPerAch * z.volume * (ventilation?.At(h) ?? 0);
                         float t = outside[k] + (occupants + equipment) / conductance;
-                        var lower = gain?.Find(Profiles.LowerLimit);
-                        var upper = gain?.Find(Profiles.UpperLimit);
                         if (lower != null && t < lower.At(h)) { arrays["heatingLoad"][k] = (lower.At(h) - t) * conductance; t = lower.At(h); }
                         if (upper != null && t > upper.At(h)) { arrays["coolingLoad"][k] = (t - upper.At(h)) * conductance; t = upper.At(h); }
                         arrays["dryBulbTemp"][k] = arrays["MRTTemp"][k] = arrays["resultantTemp"][k] = t;
