@@ -49,10 +49,15 @@ namespace CYDAFEN.Controls.Security.Blowfish
             bf.IV = new byte[] { 232, 1, 234, 5, 44, 87, 19, 31 };
 
             var buffer = new byte[8];            
-            while (input.Read(buffer, 0, buffer.Length) > 0)
+            var next = new byte[8];
+            bool hasBlock = input.Read(buffer, 0, buffer.Length) > 0;
+            while (hasBlock)
             {
-                buffer = bf.Decrypt_CBC(buffer, input.Position== input.Length);
-                output.Write(buffer, 0, buffer.Length);
+                hasBlock = input.Read(next, 0, next.Length) > 0;
+                var block = bf.Decrypt_CBC(buffer, !hasBlock);
+                output.Write(block, 0, block.Length);
+                buffer = next;
+                next = new byte[8];
             }
 
             if (output.CanSeek)
