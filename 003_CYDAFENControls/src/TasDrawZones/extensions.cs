@@ -151,6 +151,19 @@ namespace CYDAFEN.Controls.TasDrawZones
             int Nrow = grid.GetLength(0);
             int Ncol = grid.GetLength(1);
 
+            // copy of the original values so each cell is blurred from unmodified neighbours
+            float[,] src = new float[Nrow, Ncol];
+            for (int i = 0; i < Nrow; i++)
+            {
+                for (int j = 0; j < Ncol; j++)
+                {
+                    if (grid[i, j] != null)
+                    {
+                        src[i, j] = grid[i, j].V;
+                    }
+                }
+            }
+
             for (int i=1;i<Nrow-1;i++)
             {
                 for (int j = 1; j < Ncol-1; j++)
@@ -160,10 +173,10 @@ namespace CYDAFEN.Controls.TasDrawZones
                         && grid[i - 1, j - 1] != null && grid[i + 1, j - 1] != null && grid[i - 1, j + 1] != null)
                     {
                         // 3x3 gaussian kernel
-                        grid[i, j].V = (float)((0.0625 * grid[i - 1, j - 1].V) + (0.1250 * grid[i, j - 1].V) +
-                            (0.0625 * grid[i + 1, j - 1].V) + (0.1250 * grid[i - 1, j].V) + (0.2500 * grid[i, j].V) +
-                            (0.1250 * grid[i + 1, j].V) + (0.0625 * grid[i - 1, j + 1].V) + (0.1250 * grid[i, j + 1].V) +
-                            (0.0625 * grid[i + 1, j + 1].V));
+                        grid[i, j].V = (float)((0.0625 * src[i - 1, j - 1]) + (0.1250 * src[i, j - 1]) +
+                            (0.0625 * src[i + 1, j - 1]) + (0.1250 * src[i - 1, j]) + (0.2500 * src[i, j]) +
+                            (0.1250 * src[i + 1, j]) + (0.0625 * src[i - 1, j + 1]) + (0.1250 * src[i, j + 1]) +
+                            (0.0625 * src[i + 1, j + 1]));
                     }
                 }
             }
