@@ -528,9 +528,9 @@ namespace TM59Wizard.Data
                     case VentAirFlowUnit.ACH:
                         return ventFieldACH;
                     default:
-                        // For example, 0.5 ACH with a volume of 40 gives 20000, since it is
-                        // multiplied by volume and 1000 with no division by 3600.
-                        return ventFieldACH * Volume * 1000.0; //LS
+                        // For example, 0.5 ACH with a volume of 40 gives about 5.56, since it is
+                        // multiplied by volume and 1000 and divided by 3600.
+                        return ventFieldACH * Volume * 1000.0 / 3600.0; //LS
                 }
             }
             set 
@@ -547,7 +547,7 @@ namespace TM59Wizard.Data
                     default:
                         // This is the exact inverse of the getter. A zone with zero volume divides
                         // by zero and stores Infinity or NaN.
-                        ventFieldACH = value / (Volume * 1000);
+                        ventFieldACH = value * 3600.0 / (Volume * 1000);
                         break;
                 }
             } 
