@@ -85,6 +85,7 @@ namespace TM59Wizard.Panels
             //Read in and convert the outputted reogrid save back to its respective dictionaries.
             if (File.Exists(MainTBD.ReoGridSavePath))
             {
+                tsVersion.SelectedIndexChanged -= TsVersion_SelectedIndexChanged;
                 try
                 {
                     // The previous save is loaded into a separate control only to fill MainTBD.
@@ -98,6 +99,7 @@ namespace TM59Wizard.Panels
                     MessageBox.Show(Other.RM.FmtStr("pnlGainsSetup_CouldNotImportSaveData", v.Message.ToString()), Other.RM.GetString("Error_Error"), MessageBoxButtons.OK, MessageBoxIcon.Hand);
                 }
 
+                tsVersion.SelectedIndexChanged += TsVersion_SelectedIndexChanged;
                 readInControl.Dispose();
                 // readInControl is null from here on, so Initialise can load a save file only once
                 // per panel.
@@ -279,7 +281,7 @@ namespace TM59Wizard.Panels
 
                                 if (errorMessage != null)
                                 {
-                                    errorList.Add(new ErrorNodes(Other.RM.FmtStr("ReoGridControl1_Validation_Error", errorMessage), IssueType.Error, sheet[i, 1].ToString(), sheet.ColumnHeaders[j].Text.Split('(').First()));
+                                    errorList.Add(new ErrorNodes(Other.RM.FmtStr("ReoGridControl1_Validation_Error", errorMessage), IssueType.Error, Convert.ToString(sheet[i, 1]), sheet.ColumnHeaders[j].Text.Split('(').First()));
                                 }
 
                                 colCount++;

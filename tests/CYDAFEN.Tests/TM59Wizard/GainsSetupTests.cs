@@ -1,5 +1,6 @@
 using System.IO;
 using System.Linq;
+using System.Windows.Forms;
 using TM59Wizard;
 using TM59Wizard.Data;
 using TM59Wizard.Other;
@@ -50,6 +51,27 @@ namespace CYDAFEN.Tests.TM59Wizard
 
 			Assert.False(valid);
 			Assert.Equal(2.0, bedroom.LightingLoad);
+		}
+
+		[Fact]
+		public void ACustomProfileOfA2017SaveIsKeptWhenTheSaveIsLoadedAgain()
+		{
+			WizardModel.OpenHouse();
+			var first = new pnlGainsSetup();
+			WizardModel.DismissingDialogs(() => first.Initialise());
+			((ToolStripComboBox)((ToolStrip)first.Controls.Find("toolStrip1", true)[0]).Items["tsVersion"]).SelectedIndex = 0;
+			MainTBD.ProfilesDict["Mine"] = new Profiles("Mine", ProfileType.Occupancy, Enumerable.Repeat(1f, 24).ToArray(), true);
+			first.RefreshView();
+			bool valid = false;
+			WizardModel.DismissingDialogs(() => valid = first.Validate());
+			Assert.True(valid);
+
+			// The next wizard on the model loads the save, whose version (2017) is not the one first shown.
+			WizardModel.DismissingDialogs(() => new pnlGainsSetup().Initialise());
+
+			Assert.Equal(CYDAFEN.ReportGenerator.Data.Enums.TM59Version.V2017, TM59Config.Version);
+			Assert.True(MainTBD.ProfilesDict["Mine"].CustomProfile);
+			TM59Config.SetVersion(CYDAFEN.ReportGenerator.Data.Enums.TM59Version.V2026);
 		}
 	}
 }
