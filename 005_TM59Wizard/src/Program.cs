@@ -24,9 +24,9 @@ namespace TM59Wizard
             {
                 Application.EnableVisualStyles();
 
-                // When the flag is unset, the shared simulation state in DataStorage is reset, so
+                // When the flag is set, the shared simulation state in DataStorage is reset, so
                 // the run starts with an empty list, zero counters and no recorded failures.
-                if (DataStorage.alreadyRun)
+                if (!DataStorage.alreadyRun)
                 {
                     Application.SetCompatibleTextRenderingDefault(false);
                     DataStorage.alreadyRun = true;

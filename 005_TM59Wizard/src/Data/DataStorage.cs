@@ -9,7 +9,7 @@ namespace TM59Wizard.Data
     public static class DataStorage
     {
         /// <summary>
-        /// Program.Main resets the simulation state while this is false.
+        /// Program.Main sets this on its first run and resets the simulation state on later runs.
         /// </summary>
         public static bool alreadyRun = false;
 
