@@ -91,7 +91,7 @@ namespace TM59Wizard
 
                 // Without reports, a step of 2 jumps from page 3 straight to Finish (5) and skips
                 // the Reports page.
-                if (e.CurrentPage == pgCreationAndSimulation)
+                if (e.Step != 0 && e.CurrentPage == pgCreationAndSimulation)
                 {
                     if (!DataStorage.optionsArgs.produceReports)
                     {

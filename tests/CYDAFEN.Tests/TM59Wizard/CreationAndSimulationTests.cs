@@ -1,6 +1,8 @@
 using System.IO;
 using System.Linq;
 using System.Windows.Forms;
+using CYDAFEN.Controls.Wizard;
+using TM59Wizard;
 using TM59Wizard.Data;
 using TM59Wizard.Panels;
 using Xunit;
@@ -82,6 +84,25 @@ namespace CYDAFEN.Tests.TM59Wizard
 			Assert.Contains("At hour 21 zone Corridor", page.Controls.Find("lblStatus", true)[0].Text);
 			Assert.False(Directory.Exists(Path.Combine(Path.GetDirectoryName(model), "TM59Runs")));
 			Assert.False(page.Validate());
+		}
+
+		[Fact]
+		public void NextStaysOnThePageUntilARunHasResultsAlsoWithoutReports()
+		{
+			WizardModel.OpenHouse();
+			WizardModel.SetUpZones();
+			Start(removeBlinds: false);
+			DataStorage.optionsArgs.selectedWeatherfiles.Clear();
+			DataStorage.optionsArgs.produceReports = false;
+			var host = new frmHost();
+			host.Show();
+			var wizard = (WizardForm)host.Controls.Find("wzdTM59", true)[0];
+			wizard.PageIndex = 3;
+
+			((Button)wizard.Controls.Find("btnNext", true)[0]).PerformClick();
+
+			Assert.Equal(3, wizard.PageIndex);
+			host.Close();
 		}
 	}
 }
