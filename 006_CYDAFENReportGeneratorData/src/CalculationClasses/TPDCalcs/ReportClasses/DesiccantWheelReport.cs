@@ -27,7 +27,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
                 { RM.GetString("Component_HeatExSensEff"), TPDSummary.SummariseProfileData(this.SensibleHEEfficiency, TasConv.UnitType.typeDimensionless) },
                 { RM.GetString("Component_HeatExLatEff"), TPDSummary.SummariseProfileData(this.LatentHEEfficiency, TasConv.UnitType.typeDimensionless) },
                 { RM.GetString("Component_ElectricalCollection"), TPDSummary.SummarisePlantGroup(this.GetPrimaryCollection()) },
-                { RM.GetString("Component_ElectricalLoad"), TPDSummary.SummariseProfileData(this.ElectricalLoad, TasConv.UnitType.typeThermalPower) }
+                { RM.GetString("Component_ElectricalLoad"), TPDSummary.SummariseProfileData(this.ElectricalLoad, TasConv.UnitType.typeElectricalPower) }
             };
             // Exactly one heat exchanger setpoint row is added: the profile when the setpoint
             // method is on, otherwise the resource text for off.

@@ -20,7 +20,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
             {
                 {GetString("Component_Schedule"), TPDSummary.SummariseSchedule(Schedule)},  //Schedule name
                 {GetString("Component_ElectricalCollection"), TPDSummary.SummarisePlantGroup(GetPrimaryCollection())},
-                {GetString("Component_ElectricalLoad"), TPDSummary.SummariseProfileData(ElectricalLoad, UnitType.typeThermalPower)}, // Maximum excahnger electrical load
+                {GetString("Component_ElectricalLoad"), TPDSummary.SummariseProfileData(ElectricalLoad, UnitType.typeElectricalPower)}, // Maximum excahnger electrical load
                 {GetString("Component_HeatingOnly"), TPDSummary.ReportStringYesNo(HeatingOnly) },
                 {GetString("Component_AdjustSetpointForEconomiser"), TPDSummary.ReportStringYesNo(AdjustForOptimiser)}
             };
