@@ -61,10 +61,10 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TPDCalcs.ReportClasses
                     TPDSummary.ConvertDoubleForReport(GroundDensity, TasConv.UnitType.typeDensity);
 
                 // A value of exactly -1000 marks the ground temperature as following ground water.
-                // Any other value is printed raw via ToString, with no unit conversion.
+                // Any other value is converted to the report's temperature units.
                 string groundTempString = GroundTemp == -1000
                     ? RM.GetString("Component_AsGroundWaterTemp")
-                    : GroundTemp.ToString();
+                    : TPDSummary.ConvertDoubleForReport(GroundTemp, TasConv.UnitType.typeTemperature);
 
                 propertyDict[RM.GetString("Component_UndisturbedGroundTemperature")]
                      = groundTempString;
