@@ -30,14 +30,14 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.ZoneCalcClass
             // the loop reads as indexes 24 to 71.
             int startHour = (period.Item1 * 24) - 23;
             int endHour = period.Item2 * 24;
-            // Only one end is clipped. If the simulation starts later and also ends earlier than
-            // the period, the end is not shortened.
+            // Both ends are clipped. If the simulation starts later and also ends earlier than
+            // the period, the end is shortened as well.
             if (TSDSimStartDay > period.Item1)
             {
                 startHour = (TSDSimStartDay * 24) - 23;
                 partial = true;
             }
-            else if (TSDSimEndDay < period.Item2)
+            if (TSDSimEndDay < period.Item2)
             {
                 endHour = TSDSimEndDay * 24;
                 partial = true;

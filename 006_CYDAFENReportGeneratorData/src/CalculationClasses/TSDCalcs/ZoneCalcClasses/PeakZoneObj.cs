@@ -25,7 +25,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.ZoneCalcClass
                 return new PeakResultStruct(-1, false, false, -1, -1);
             }
             bool partial = false;
-            // Same day-to-hour conversion and one-sided clipping as in SumResult.
+            // Same day-to-hour conversion and clipping of both ends as in SumResult.
             int startHour = (period.Item1 * 24) - 23;
             int endHour = period.Item2 * 24;
             if (TSDSimStartDay > period.Item1) //Hours need adjusting
@@ -33,7 +33,7 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.ZoneCalcClass
                 startHour = (TSDSimStartDay * 24) - 23;
                 partial = true;
             }
-            else if (TSDSimEndDay < period.Item2) //Hours need adjusting
+            if (TSDSimEndDay < period.Item2) //Hours need adjusting
             {
                 endHour = TSDSimEndDay * 24;
                 partial = true;
