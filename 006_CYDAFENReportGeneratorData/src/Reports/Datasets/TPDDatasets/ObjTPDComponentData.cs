@@ -18,9 +18,9 @@ namespace CYDAFEN.ReportGenerator.Data.Reports.Datasets.TPDDatasets
         public string SystemName => parentObject?.SystemName;
         public string SystemGuid => parentObject?.SystemGUID;
         /// <summary>
-        /// Not null-safe. It throws NullReferenceException when parentObject is null.
+        /// Null-safe when parentObject is missing.
         /// </summary>
-        public string SystemImagePath => parentObject.SystemImagePath;
+        public string SystemImagePath => parentObject?.SystemImagePath;
         public string ComponentType { get; set; }
         public string ComponentGUID { get; set; }
 
