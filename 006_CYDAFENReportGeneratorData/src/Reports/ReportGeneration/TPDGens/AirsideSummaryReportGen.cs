@@ -58,6 +58,7 @@ namespace CYDAFEN.ReportGenerator.Data.Reports.ReportGeneration.TPDGens
                         tempBmpFile = ResizeBitmapForSummaryReport(tempBmpFile, bmg);
                         _tempFileList.Add(tempBmpFile);
                     }
+                    bmg.Dispose();
 
                     // create object;
                     var obj = new ObjTPDSystem(system, tempBmpFile);
