@@ -56,6 +56,7 @@ namespace CYDAFEN.ReportGenerator.Data.Reports.ReportGeneration.TPDGens
                     tempBmpFile = ResizeBitmapForSummaryReport(tempBmpFile, bmg);
                     _tempFileList.Add(tempBmpFile);
                 }
+                bmg.Dispose();
 
                 // create new system for plantroom
                 var obj = new ObjTPDSystem(plantroom, tempBmpFile);
