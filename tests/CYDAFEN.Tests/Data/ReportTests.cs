@@ -86,15 +86,17 @@ namespace CYDAFEN.Tests.Data
         [Fact]
         public void TM59_2017_RowsForNaturalAndMechanicalZones()
         {
-            // Bedroom: one night hour at 26 C a day -> 365 hours > 32 of 3285 -> fails; kitchen (mechanical) at 25 C passes.
+            // Bedroom: one night hour at 26 C a day -> 365 hours > 32 of 3285 -> fails; kitchen and a bedroom (mechanical) at 25 C pass.
             var doc = Tsd(15, Zone("Bed", "zonAirTemp=" + Day(h => h == 23 ? 26 : 24), "zonRadTemp=" + Day(h => h == 23 ? 26 : 24), "zonOccPeople=1")
-                + Zone("Kitchen", "zonAirTemp=25", "zonRadTemp=25", Office));
+                + Zone("Kitchen", "zonAirTemp=25", "zonRadTemp=25", Office) + Zone("MechBed", "zonAirTemp=25", "zonRadTemp=25", "zonOccPeople=1"));
             var z = Zones(doc).Select(d => new ZoneDataAdapter(d)).ToList();
             var text = Render(new TM59ReportGen_2017(doc, new List<TM59Args> { new TM59Args(z[0], TM59RoomUse.Bedroom, TM59SystemType.NatVent),
-                new TM59Args(z[1], TM59RoomUse.Other, TM59SystemType.MechVent) }, "results.tsd"));
+                new TM59Args(z[1], TM59RoomUse.Other, TM59SystemType.MechVent), new TM59Args(z[2], TM59RoomUse.Bedroom, TM59SystemType.MechVent) }, "results.tsd"));
             Assert.StartsWith("True\tBedroom\t3285\t32\t365\tBed\t", Row(text, "True\tBedroom"));
             Assert.Contains("\tFail\t", Row(text, "True\tBedroom"));
             Assert.Contains("\tPass", Row(text, "Kitchen"));
+            // A mechanical bedroom occupied every hour (8760) is set up right.
+            Assert.StartsWith("MechBed\tTrue\tBedroom\t262\t8760\t0\tFalse\t", Row(text, "MechBed"));
         }
 
         [Fact]

@@ -40,6 +40,11 @@ namespace CYDAFEN.ReportGenerator.Data.CalculationClasses.TSDCalcs.ZoneCalcClass
         public bool TM59NatVentBedroomSetupIncorrectly => ((RoomUse == TM59RoomUse.Bedroom) && TM59NatVentBedroomNightOccHours != 3285);
 
         /// <summary>
+        /// Bool that returns true if a mechanically ventilated bedroom is not occupied for all 24 hours of each day
+        /// </summary>
+        public bool TM59MechVentBedroomSetupIncorrectly => ((RoomUse == TM59RoomUse.Bedroom) && TM59MechVentOccHours != 8760);
+
+        /// <summary>
         /// Int of the max exceedable hours in bedrooms
         /// </summary>
         public int TM59NatVentBedroomMaxExceedableHours => (int)Math.Floor(TM59NatVentBedroomNightOccHours * 0.01);

@@ -131,7 +131,7 @@ namespace CYDAFEN.ReportGenerator.Data.Reports.ReportGeneration.TSDGens
                         MaxExceedHours = zoneObj.TM59MechVentMaxExceedableHours,
                         HoursOver26 = zoneObj.TM59MechVentHoursOver26,
                         HasPassed = zoneObj.HasPassed,
-                        IncorrectZoneSetup = zoneObj.TM59NatVentBedroomSetupIncorrectly
+                        IncorrectZoneSetup = zoneObj.TM59MechVentBedroomSetupIncorrectly
                     };
                     mechVentResultsList.Add(mechVentObj);
                 }
