@@ -383,9 +383,10 @@ namespace CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc
             var uComp = (TPD.SystemComponent)upstreamComponent.COMComponent;
             var dComp = (TPD.SystemComponent)downstreamComponent.COMComponent;
 
-            // The null result described in the summary is still passed to the Duct constructor, so
-            // it is not returned as null.
-            return new Duct(COMSystem.AddDuct(uComp, upstreamPort, dComp, downstreamPort));
+            // The null result described in the summary is returned as null instead of being
+            // wrapped, because the Duct constructor throws on null.
+            var duct = COMSystem.AddDuct(uComp, upstreamPort, dComp, downstreamPort);
+            return duct == null ? null : new Duct(duct);
         }
 
     }
