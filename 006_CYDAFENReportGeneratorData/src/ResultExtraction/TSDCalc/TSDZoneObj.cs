@@ -56,9 +56,10 @@ namespace CYDAFEN.ReportGenerator.Data.ResultExtraction.TSDCalc
         {
             // Keys here are positions 0 to count - 1, while AddResultsForDay keys by surfaceNumber
             // - 1. They line up only when surfaces are numbered 1 to n in order. A zone with no
-            // surfaces makes First() throw.
+            // surfaces registers nothing.
             int surfaceCoutn = GetAllSurfaceDatas().Count;
-            Console.WriteLine(GetAllSurfaceDatas().First().surfaceNumber);
+            if (surfaceCoutn > 0)
+                Console.WriteLine(GetAllSurfaceDatas().First().surfaceNumber);
             for (int i = 0; i < surfaceCoutn; i++)
             {
                 if (!_m_surfaceResults.ContainsKey(i))
