@@ -1,7 +1,7 @@
 namespace CYDAFEN.Controls
 {
 	/// <summary>
-	/// Imported by the report generator (reportGlobals.15.vb), which uses none of its members.
+	/// Imported by the report generator (reportGlobals.SystemsPeakLoadsReportAndReportRuns.vb), which uses none of its members.
 	/// </summary>
 	public static class SaveForms
 	{

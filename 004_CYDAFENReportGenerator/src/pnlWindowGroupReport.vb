@@ -1,442 +1,565 @@
-Option Explicit On
-Option Infer Off
+Imports CYDAFEN.Controls.Tree
+Imports System.Xml.Serialization
+Imports System.IO
+Imports System.IO.Directory
 Imports System.Text.RegularExpressions
-Imports System.Drawing.Imaging
-Imports Microsoft.Reporting.WinForms
-Imports CYDAFEN.Controls
-Imports CYDAFEN.ReportGenerator.Data
-
-Friend Module WindowGroupReportMod
-#Region "GET DATA"
-
-    Public Function getWindowGroupDataFromT3D(ByVal theT3D As TAS3D.T3DDocument,
-                                     ByRef listForWindowGroups As List(Of objWindowGroup),
-                                     ByVal userSettingsDict As Dictionary(Of String, pnlWindowGroupReport.WindowItem)) As Object
-
-        'Get the windowGroups
-        Dim intCurWinGroupNum As Integer = 1
-        Dim intCurWindowNum As Integer
-
-        With theT3D.Building
-            While .GetWindowGroup(intCurWinGroupNum) IsNot Nothing
-                Dim curMainWinGroup As TAS3D.WindowGroup = .GetWindowGroup(intCurWinGroupNum)
-                ' Unused groups are skipped before the dictionary check, so they need no entry.
-                If curMainWinGroup.isUsed <> 1 Then
-                    intCurWinGroupNum += 1
-                    Continue While
-                End If
-
-                'Check dictionary says to export this window group.
-                If userSettingsDict.ContainsKey(curMainWinGroup.name) Then
-                    If Not userSettingsDict(curMainWinGroup.name).export Then
-                        intCurWinGroupNum += 1
-                        Continue While
-                    End If
-                Else
-                    ' Every used group must have an entry in the dictionary. A missing name throws
-                    ' instead of being skipped.
-                    Throw New System.Exception(RM.GetString("UnexpectedErrorGettingArgs"))
-                End If
-
-                'Create a window group object for this, updated later to have area and UValue
-                Dim curWindowGroupResultsObj As New objWindowGroup(curMainWinGroup.name, intCurWinGroupNum)
-
-                'For this maingroup goes through everything
-                WindowGroupRecursive(curMainWinGroup, 0, 0, curWindowGroupResultsObj, 1)
-                listForWindowGroups.Add(curWindowGroupResultsObj)
-
-                intCurWinGroupNum += 1
-            End While
-
-            'Get the Windows
-            'Need a window group for it
-            intCurWindowNum = 1
-            ' Windows on their own are numbered after the groups, because intCurWinGroupNum
-            ' carries on from the group loop. Each one becomes a single-window group at offset 0
-            ' with window number 1.
-            While .GetWindow(intCurWindowNum) IsNot Nothing
-                Dim curWindow As TAS3D.window = .GetWindow(intCurWindowNum)
-                If curWindow.isUsed <> 1 Then
-                    intCurWindowNum += 1
-                    Continue While
-                End If
-
-
-                'Used this way so doesn't add windowgroup no. to windows that are not part of a window group
-                'Check if window is in the dictionary of windows...
-                If userSettingsDict.ContainsKey(curWindow.name) Then
-                    If Not userSettingsDict(curWindow.name).export Then
-                        intCurWindowNum += 1
-                        Continue While
-                    End If
-                Else
-                    ' Every used window must have an entry in the dictionary. A missing name
-                    ' throws instead of being skipped.
-                    Throw New System.Exception(RM.GetString("UnexpectedErrorGettingArgs"))
-                End If
-
-                Dim curWindowGroupResultsObj As New objWindowGroup(curWindow.name, intCurWinGroupNum)
-                Dim curResultsWindow As New objWindow(curWindow.name, 0.0, 0.0, curWindow.height, curWindow.width, curWindow.frameWidth, curWindow.transparent, 1, curWindow.colour, New System.Guid(curWindow.paneGUID), New System.Guid(curWindow.frameGUID), CType(curWindow.positionType, objWindow.WindowTypes))
-
-                'Assign the object as the windowgroup's parent
-                curResultsWindow.ParentWindowGroup = curWindowGroupResultsObj
-                curWindowGroupResultsObj.AddWindow(curResultsWindow)
-                ' The window sits at offset 0, so the group's extents are just the window's size.
-                curWindowGroupResultsObj.heightOfWindowGroup = curResultsWindow.Height
-                curWindowGroupResultsObj.widthOfWindowGroup = curResultsWindow.Width
-
-                listForWindowGroups.Add(curWindowGroupResultsObj)
-
-                intCurWinGroupNum += 1
-                intCurWindowNum += 1
-            End While
-
-        End With
-
-        Return True
-
-    End Function
-
-    'This has the window group as current window group
-    Private Sub WindowGroupRecursive(ByVal currentWindowGroup As TAS3D.WindowGroup,
-                                     ByVal currentXOffset As Double,
-                                     ByVal currentYOffset As Double,
-                                     ByRef curWindowGroupResultsObj As objWindowGroup,
-                                     ByRef windowNumber As Integer)
-
-        Dim curChildXOffset As Double
-        Dim curChildYOffset As Double
-
-        'Loops through the windows/windowgroups for the current windowgroup.
-        Dim curChildIndex As Integer = 1
-        Dim objCurChild As Object
-
-        ' The loop ends at the first index that returns Nothing, so children must be numbered from
-        ' 1 with no gaps. The child offsets used below are the ones set by this call.
-        While Not currentWindowGroup.GetChild(curChildIndex, curChildXOffset, curChildYOffset, 0) Is Nothing
-
-            objCurChild = currentWindowGroup.GetChild(curChildIndex, curChildXOffset, curChildYOffset, 0)
-
-            'If the object is a child window then create the window and add it to the windowgroup object
-            If TypeOf objCurChild Is TAS3D.window Then
-                Dim curT3DWindow As TAS3D.window = DirectCast(objCurChild, TAS3D.window)
-                Dim curWindow As New objWindow(curT3DWindow.name, currentXOffset + curChildXOffset, currentYOffset + curChildYOffset, curT3DWindow.height, curT3DWindow.width, curT3DWindow.frameWidth, curT3DWindow.transparent, windowNumber, curT3DWindow.colour, New System.Guid(curT3DWindow.paneGUID), New System.Guid(curT3DWindow.frameGUID), CType(curT3DWindow.positionType, objWindow.WindowTypes))
-
-                'Assign the object as the windowgroup's parent
-                curWindow.ParentWindowGroup = curWindowGroupResultsObj
-                curWindowGroupResultsObj.AddWindow(curWindow)
-
-                If curWindowGroupResultsObj.heightOfWindowGroup < curWindow.YOffset + curWindow.Height Then
-                    curWindowGroupResultsObj.heightOfWindowGroup = curWindow.YOffset + curWindow.Height
-                End If
-                If curWindowGroupResultsObj.widthOfWindowGroup < curWindow.XOffset + curWindow.Width Then
-                    curWindowGroupResultsObj.widthOfWindowGroup = curWindow.XOffset + curWindow.Width
-                End If
-
-                'If windowgroup, then send it straight back in here
-            ElseIf TypeOf objCurChild Is TAS3D.WindowGroup Then
-                WindowGroupRecursive(DirectCast(objCurChild, TAS3D.WindowGroup), currentXOffset + curChildXOffset, currentYOffset + curChildYOffset, curWindowGroupResultsObj, windowNumber)
-
-                ' The recursive call has already given numbers to the subgroup's windows. This
-                ' cancels the increment below so the subgroup itself takes no number. For example,
-                ' window A, subgroup {B, C}, then window D are numbered 1, 2, 3, 4.
-                windowNumber -= 1
-            End If
-
-            windowNumber += 1
-            curChildIndex += 1
-
-        End While
-
-    End Sub
-
-#End Region
-
-#Region "GENERATE WINDOW GROUP BITMAPS"
-
-    Public Sub createWindowGroupBitmaps(ByRef listOfWindowGroups As List(Of objWindowGroup))
-
-        Dim scale As Integer = 100
-
-        For Each curWindowGroup As objWindowGroup In listOfWindowGroups
-            scale = 100
-
-            ' 37.795... is 96 / 2.54, the pixels per cm at 96 DPI. At scale 100 the width in
-            ' pixels is width * 100. For example, width 2.5 gives 250 px, about 6.6 cm.
-            Dim cmWidthOfGroup As Single = CType(curWindowGroup.widthOfWindowGroup * 100 / 37.79527559055118, Single)
-            Dim cmHeightOfGroup As Single = CType(curWindowGroup.heightOfWindowGroup * 100 / 37.79527559055118, Single)
-
-            'Reduce the scale if too big to fit on page
-            If cmWidthOfGroup > 18 Then
-                ' 680.31... is 18 cm at 96 DPI, so the scale is picked to make the diagram 18 cm
-                ' wide. For example, width 10 gives CInt(68.03) = 68, so 680 px.
-                scale = CInt(680.3149606299213 / curWindowGroup.widthOfWindowGroup)
-            End If
-            If cmHeightOfGroup > 18 Then
-                ' Only a smaller scale replaces the current one, so the diagram fits in both
-                ' directions.
-                Dim intTest As Double = 680.3149606299213 / curWindowGroup.heightOfWindowGroup
-                If intTest < scale Then scale = CInt(intTest)   'Use smaller scale if allows down
-            End If
-
-            'Create bitmap area
-            Dim intBitmapWidth As Integer = CInt(Math.Round(curWindowGroup.widthOfWindowGroup * scale, 0))
-            Dim intBitmapHeight As Integer = CInt(Math.Round(curWindowGroup.heightOfWindowGroup * scale, 0))
-
-            Dim myBitMap As System.Drawing.Bitmap = New System.Drawing.Bitmap(intBitmapWidth, intBitmapHeight)
-            Dim myImage As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(myBitMap)
-            Dim myFont As System.Drawing.Font = New System.Drawing.Font("Calibri", 12, System.Drawing.FontStyle.Bold, Drawing.GraphicsUnit.Point)
-            Dim myStrFormat As New System.Drawing.StringFormat
-            myStrFormat.Alignment = StringAlignment.Center
-            myStrFormat.LineAlignment = StringAlignment.Center
-
-            myImage.Clear(System.Drawing.Color.White)
-            myBitMap.SetResolution(96.0F, 96.0F)
-            Dim curWindows As List(Of objWindow) = curWindowGroup.GetWindows
-
-            'Create the rectangles and the text
-            For Each curWindow As objWindow In curWindows
-                Dim myPen As New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(CInt(curWindow.WindowColour)), CSng(curWindow.FrameWidth * scale))
-                ' Inset keeps the frame stroke inside the rectangle, so a frame on the group's
-                ' edge stays within the bitmap.
-                myPen.Alignment = Drawing2D.PenAlignment.Inset
-                ' Model Y offsets grow upward from the group's base, but bitmap Y grows downward,
-                ' so the top edge is flipped. For example, group height 3, window Y 0 and height 1
-                ' at scale 100 gives a top edge of (3 - 0 - 1) * 100 = 200 px.
-                Dim returnMyRectangle As New System.Drawing.Rectangle(CInt(Math.Round(curWindow.XOffset * scale)), CInt(Math.Round((curWindowGroup.heightOfWindowGroup - curWindow.YOffset - curWindow.Height) * scale)), CInt(Math.Round(curWindow.Width * scale)), CInt(Math.Round(curWindow.Height * scale)))
-
-                ' The order is fill, then number, then outline, so the text and frame are drawn
-                ' over the opaque fill.
-                If curWindow.IsTrans = False Then
-                    'Draw filled rectangle first
-                    Dim FillBrush As New System.Drawing.SolidBrush(System.Drawing.ColorTranslator.FromOle(CInt(curWindow.WindowColour)))
-                    myImage.FillRectangle(FillBrush, returnMyRectangle)
-                End If
-
-                'Write out the window number
-                myImage.DrawString(curWindow.WindowNumber.ToString, myFont, System.Drawing.Brushes.Black, returnMyRectangle, myStrFormat)
-
-                'draw outline around inside
-                myImage.DrawRectangle(myPen, returnMyRectangle)
-
-            Next
-
-            ' The resolution was set to 96, so this turns pixels into cm. The padding centres the
-            ' image in 18.25 cm.
-            Dim WidthOfImage As Single = CSng(myBitMap.Width / (myBitMap.HorizontalResolution / 2.54))
-            Dim TotalMarginalPadding As Single = CSng(18.25 - WidthOfImage)
-            Dim SinglePadding As Single = TotalMarginalPadding / 2.0F
-            curWindowGroup.ImagePadding = SinglePadding
-            curWindowGroup.WindowGroupImage = myBitMap
-
-        Next
-    End Sub
-
-#End Region
-
-#Region "CREATE TBD DATA"
-
-
-    Public Sub getWindowDataFromTBD(ByVal theTBD As TBD.TBDDocument,
-                                    ByRef listOfWindowGroups As List(Of objWindowGroup),
-                                    ByRef constrDict As Dictionary(Of String, objConstructionForWindow))
-
-        With theTBD.Building
-            For Each curWinGroupObj As objWindowGroup In listOfWindowGroups
-                For Each curWinObj As objWindow In curWinGroupObj.GetWindows
-                    'Get construction from pane guid
-                    Dim curBE As TBD.buildingElement
-                    curBE = .FindBuildingElement(curWinObj.PaneGUID.ToString)
-
-                    'Only if there is pane area (could be zero if transparent but that transparent part not taken into account (for instance kitchen windows))
-                    If curWinObj.PaneArea = 0 Then
-                        'Check there is a frame then, if not throw exception
-                        If curWinObj.FrameArea = 0 Then Throw New Exception(FmtStr("WindowGroupReport_MissingWindow", curWinObj.Name))
-                    Else
-                        'Pane area >0, so check for a pane construction - throw exception if missing
-                        If curBE.name = vbNullString Then Throw New Exception(FmtStr("WindowGroupReport_MissingWindow", curWinObj.Name))
-                        curWinObj.PaneConstruction = getConstructionData(curBE, constrDict)
-                    End If
-
-                    'Possible that will be no frame if there is only pane for that window.
-                    curBE = .FindBuildingElement(curWinObj.FrameGUID.ToString)
-                    ' With no frame, the frame takes the pane construction. This must come before
-                    ' the line that copies in the other direction.
-                    If curWinObj.FrameArea = 0 Then
-                        curWinObj.FrameConstruction = curWinObj.PaneConstruction
-                    Else
-                        'Frame area >0, so check for frame construction to assign to Frame
-                        If curBE.name = vbNullString Then Throw New Exception(FmtStr("WindowGroupReport_MissingWindow", curWinObj.Name))
-                        curWinObj.FrameConstruction = getConstructionData(curBE, constrDict)
-                    End If
-
-                    ' With no pane, the pane takes the frame construction set just above, so both
-                    ' are always filled.
-                    If curWinObj.PaneArea = 0 Then curWinObj.PaneConstruction = curWinObj.FrameConstruction
-                Next
-            Next
-        End With
-
-    End Sub
-
-    'Gets the construction data
-    Public Function getConstructionData(ByVal BE As TBD.buildingElement, ByRef constrDict As Dictionary(Of String, objConstructionForWindow)) As objConstructionForWindow
-        Dim theConstruction As TBD.Construction = BE.GetConstruction
-        If theConstruction Is Nothing Then Throw New Exception(FmtStr("WindowGroupReport_ConstructionNotAssigned", BE.name))
-
-        ' Constructions are cached by name, so a construction shared by many windows is read once.
-        ' The first entry for a name wins.
-        If constrDict.ContainsKey(theConstruction.name) Then
-            Return constrDict(theConstruction.name)
-        Else
-            Dim [CType] As objConstructionForWindow.ConstructionType
-
-            If theConstruction.type = TBD.ConstructionTypes.tcdTransparentConstruction Then
-                [CType] = objConstructionForWindow.ConstructionType.Transparent
-            Else
-                [CType] = objConstructionForWindow.ConstructionType.Opaque
-            End If
-
-            Dim constrData As New objConstructionForWindow(theConstruction.name, New System.Guid(theConstruction.GUID), [CType])
-
-            'Get the UValues!
-            Dim UValues As Array
-            Try
-                ' A failure inside GetUValue is reported with the construction name.
-                UValues = TryCast(theConstruction.GetUValue(), Array)
-            Catch ex As Exception
-                Throw New Exception(FmtStr("WindowGroupReport_ConstructionNotCreatedCorrectly", theConstruction.name))
-            End Try
-            If UValues Is Nothing Then Throw New Exception(RM.GetString("WindowGroupReport_ObtainingUValueError"))
-
-            If [CType] = objConstructionForWindow.ConstructionType.Transparent Then
-                'Get the glazing values
-                Dim glazingValues As Array = TryCast(theConstruction.GetGlazingValues, Array)
-                If glazingValues Is Nothing Then Throw New Exception(RM.GetString("WindowGroupReport_ObtainingUValueError"))
-
-                With constrData
-                    ' Transparent constructions use only index 7 of the U-value array. Opaque ones
-                    ' use indices 1 to 3.
-                    .UValueTrans = CDbl(UValues(7))
-                    .LightTrans = CSng(glazingValues(1)) 'non directional transmittance
-                    .LightReflectance = CSng(glazingValues(2))    'non directional light reflectance
-
-                    'solar transmittances/abs these are not directional - not used for opaque
-                    .SolarDirectTrans = CSng(glazingValues(3)) 'non directional transmittance of glazing treated as solar here
-                    .DirectReflectance = CSng(glazingValues(4))    'non directional solar reflectance
-                    .DirectSolarAbsorptance = CSng(glazingValues(5))
-                    .GValue = CSng(glazingValues(6))
-
-                End With
-            ElseIf [CType] = 0 Then
-                'Get opaque UValues
-                With constrData
-                    .UValueOpaqueHorFlow = CSng(UValues(1))
-                    .UValueOpaqueUpFlow = CSng(UValues(2))
-                    .UValueOpaqueDownFlow = CSng(UValues(3))
-                End With
-            End If
-
-            constrDict.Add(theConstruction.name, constrData)
-            Return constrData
-        End If
-    End Function
-
-#End Region
-
-
-    ''' <summary>
-    ''' For example, a pane of 2 m² at 1.4 and a frame of 0.5 m² at 2.0 give (2.8 + 1.0) / 2.5 =
-    ''' 1.52.
-    ''' </summary>
-    Public Sub CalculateAreaWeightedUValue(ByRef listOfWindowGroups As List(Of objWindowGroup))
-        'Calculate area-weighted U value for each window group
-        For Each curWinGroupObj As objWindowGroup In listOfWindowGroups
-            Dim totalArea As Single = 0
-            Dim totalUxA As Single = 0
-
-            For Each curWinObj As objWindow In curWinGroupObj.GetWindows
-                totalArea += curWinObj.PaneArea + curWinObj.FrameArea
-                totalUxA += (curWinObj.PaneArea * curWinObj.PaneUValue) + (curWinObj.FrameArea * curWinObj.FrameUValue)
-            Next
-
-            curWinGroupObj.TotalWindowArea = totalArea
-            curWinGroupObj.AreaWeightedUValue = totalUxA / totalArea
-        Next
-    End Sub
-
-End Module
 
 ''' <summary>
-''' Sorts strings by text and digit runs. For example, "W9" comes before "W10" because 9 and 10 are
-''' compared as numbers.
+''' Each used window sits in exactly one of two trees: under its model's node in the available tree,
+''' or under node2 in the report tree. The export flag records which one, and every move must update
+''' the tree and the flag together.
 ''' </summary>
-Public Class NaturalComparer
-    Inherits Comparer(Of String)
-    Implements IDisposable
+Public Class pnlWindowGroupReport
+    ''' <summary>
+    ''' Populate puts one T3DItem here, and IsValid reads model.First.
+    ''' </summary>
+    Public model As New List(Of T3DItem)
+    Private zonesModel As New TreeModel
+    Private reportModel As New TreeModel
 
     ''' <summary>
-    ''' This caches each string's split parts, so repeated compares during a sort don't split again.
-    ''' It grows with every distinct string compared.
+    ''' These hold fresh TreeItem copies built by filterTreeView, not the nodes in zonesModel and
+    ''' reportModel. A drop made while filtering therefore edits the full trees and then rebuilds
+    ''' these.
     ''' </summary>
-    Private table As Dictionary(Of String, String())
+    Dim filteredZonesModel As New TreeModel
+    Dim filteredReportModel As New TreeModel
+
+    Public Enum ModelItemType
+        T3D
+        Window
+    End Enum
+
+    Public Class TreeItem
+        Inherits Node
+
+        Public ModelItem As ModelItem
+        Public Sub New(name As String, img As Image, item As ModelItem)
+            Text = name
+            Me.Image = img
+            ModelItem = item
+        End Sub
+    End Class
+
+    Public Class ModelItem
+
+        <XmlElement("Name")> Public name As String
+
+        Public Overridable ReadOnly Property Type As ModelItemType
+            Get
+                Return ModelItemType.T3D
+            End Get
+        End Property
+    End Class
+
+    Public Class T3DItem
+        Inherits ModelItem
+
+        ''' <summary>
+        ''' node is the model's parent in the available tree, and node2 its parent in the report
+        ''' tree.
+        ''' </summary>
+        Public node As TreeItem
+        Public node2 As TreeItem
+
+        ''' <summary>
+        ''' Keyed by name. Populate throws on a repeated name, so a name identifies one window.
+        ''' </summary>
+        Public windows As New Dictionary(Of String, WindowItem)
+
+        Public Overrides ReadOnly Property Type As ModelItemType
+            Get
+                Return ModelItemType.T3D
+            End Get
+        End Property
+    End Class
+
+    Public Class WindowItem
+        Inherits ModelItem
+
+        ''' <summary>
+        ''' The back reference is not written to the XML. Only Name and Export are written.
+        ''' </summary>
+        <XmlIgnore> Public t3d As T3DItem
+
+        <XmlElement("Export")> Public export As Boolean
+
+        <XmlIgnore> Public Overrides ReadOnly Property Type As ModelItemType
+            Get
+                Return ModelItemType.Window
+            End Get
+        End Property
+    End Class
 
     Public Sub New()
-        table = New Dictionary(Of String, String())()
+        InitializeComponent()
+
+        lblDesc.Text = RM.GetString("pnlWindowGroupReport_lblDesc")
+        grpWindows.Text = RM.GetString("pnlWindowGroupReport_grpWindows")
+        grpReportWindows.Text = RM.GetString("pnlWindowGroupReport_grpReportWindows")
+
+        tvwWindows.Columns(0).Header = RM.GetString("pnlWindowGroupReport_Window")
+        tvwReportWindows.Columns(0).Header = RM.GetString("pnlWindowGroupReport_Window")
+
+        lblFilter.Text = RM.GetString("pnlWindowGroupReport_lblFilter")
     End Sub
 
-    Public Overloads Sub Dispose() Implements IDisposable.Dispose
-        table.Clear()
-        table = Nothing
-    End Sub
+    Function Populate(ByVal tbdfiles As List(Of String)) As Boolean
+        Try
+            model.Clear()
+            zonesModel.Nodes.Clear()
+            reportModel.Nodes.Clear()
 
-    Public Overrides Function Compare(ByVal x As String, ByVal y As String) As Integer
-        If x = y Then
-            Return 0
-        End If
+            Dim obt3d As TAS3D.T3DDocument = Nothing
+            Dim tbdDoc As TBD.TBDDocument = reportGlobals.tbdDoc
+            Dim tbdFile As String = Nothing
 
-        Dim x1 As String() = Nothing
-        If Not table.TryGetValue(x, x1) Then
-            ' The capturing group keeps the digit runs in the result. "W10" splits into "W", "10",
-            ' "".
-            x1 = Regex.Split(x.Replace(" ", " "), "([0-9]+)")
-            table.Add(x, x1)
-        End If
-        Dim y1 As String() = Nothing
-        If Not table.TryGetValue(y, y1) Then
-            y1 = Regex.Split(y.Replace(" ", " "), "([0-9]+)")
-            table.Add(y, y1)
-        End If
-
-        Dim i As Integer = 0
-        While i < x1.Length AndAlso i < y1.Length
-            If x1(i) <> y1(i) Then
-                Return PartCompare(x1(i), y1(i))
+            ' The first file is used when any are given, otherwise FilePath.
+            If tbdfiles.Count > 0 Then
+                tbdFile = tbdfiles(0)
+            Else tbdFile = FilePath
             End If
-            i += 1
-        End While
-        ' When one list of parts is a prefix of the other, the string with more parts sorts first.
-        If y1.Length > x1.Length Then
-            Return 1
-        ElseIf x1.Length > y1.Length Then
-            Return -1
+
+            ' A new document is opened only when reportGlobals has none. Only a document opened
+            ' here is released further down.
+            If tbdDoc Is Nothing Then
+                tbdDoc = Nothing
+                CYDAFEN.Controls.Retry.RetryAction(Sub()
+                                                    tbdDoc = New TBD.TBDDocumentClass
+                                                End Sub, 5, 100)
+                ' A return of 0 from openReadOnly is treated as a failed open.
+                If tbdDoc.openReadOnly(tbdFile) = 0 Then
+                    Throw New Exception(FmtStr("TBDOpenError", tbdFile))
+                End If
+            End If
+
+            If obt3d Is Nothing Then
+                If String.IsNullOrEmpty(tbdDoc.Building.path3DFile) Then
+                    Throw New Exception(RM.GetString("WindowGroupReport_T3DFileNotFound"))
+                ElseIf Dir(tbdDoc.Building.path3DFile, FileAttribute.Normal) = "" Then
+                    Throw New Exception(RM.GetString("WindowGroupReport_T3DFileNotFound"))
+                End If
+                CYDAFEN.Controls.Retry.RetryAction(Sub()
+                                                    obt3d = New TAS3D.T3DDocumentClass
+                                                End Sub, 5, 100)
+                If obt3d.Open(tbdDoc.Building.path3DFile) = False Then
+                    Throw New Exception(RM.GetString("WindowGroupReport_T3DFileNotFound"))
+                End If
+            End If
+
+            Dim t3dz As New T3DItem
+            ' Only the file name is kept, with either separator accepted. For example,
+            ' "C:\proj\a.tbd" gives "a.tbd".
+            t3dz.name = tbdFile.Replace("/", "\").Split("\").Last
+            model.Add(t3dz)
+
+            Dim i As Integer = 1
+
+            ' Window groups are numbered from 1. The loop ends at the first index that returns
+            ' Nothing.
+            While obt3d.Building.GetWindowGroup(i) IsNot Nothing
+                Dim windowgroup As TAS3D.WindowGroup = obt3d.Building.GetWindowGroup(i)
+                ' Groups are read before windows, so a window that shares a group's name throws at
+                ' the duplicate check. An unused entry is skipped, but its name still throws if it
+                ' is already present.
+                If Not t3dz.windows.ContainsKey(windowgroup.name) And windowgroup.isUsed = TAS3D.TasBoolean.TRUE Then
+                    Dim windowitem As New WindowItem
+                    windowitem.name = windowgroup.name
+                    windowitem.t3d = t3dz
+                    t3dz.windows.Add(windowgroup.name, windowitem)
+                ElseIf t3dz.windows.ContainsKey(windowgroup.name) Then
+                    Throw New Exception(RM.GetString("pnlWindowGroupReport_TwoWindowsSameNameError"))
+                End If
+                i = i + 1
+            End While
+
+            i = 1
+            While obt3d.Building.GetWindow(i) IsNot Nothing
+                Dim window As TAS3D.window = obt3d.Building.GetWindow(i)
+                If Not t3dz.windows.ContainsKey(window.name) AndAlso window.isUsed = TAS3D.TasBoolean.TRUE Then
+                    Dim windowitem As New WindowItem
+                    windowitem.name = window.name
+                    windowitem.t3d = t3dz
+                    ' Windows with a variable global position are rejected outright.
+                    If window.positionType = TAS3D.WINDOW_TYPES.W_VARIABLE_GLOBAL Then
+                        Throw New Exception(RM.GetString("WindowGroupReport_gbXMLError"))
+                    End If
+                    t3dz.windows.Add(windowitem.name, windowitem)
+                ElseIf t3dz.windows.ContainsKey(window.name) Then
+                    Throw New Exception(RM.GetString("pnlWindowGroupReport_TwoWindowsSameNameError"))
+                End If
+                i = i + 1
+            End While
+
+            If obt3d IsNot t3dDoc Then
+                CYDAFEN.Controls.FileAccess.ClearCOMObject(obt3d)
+            End If
+            obt3d = Nothing
+
+            If tbdDoc IsNot reportGlobals.tbdDoc Then
+                CYDAFEN.Controls.FileAccess.ClearCOMObject(tbdDoc)
+            End If
+            tbdDoc = Nothing
+
+
+            ' A model with no used windows or groups cannot be reported on.
+            If t3dz.windows.Count = 0 Then
+                Throw New Exception(RM.GetString("pnlWindowGroupReport_NoWindowsInModel"))
+            End If
+
+            ' The report tree starts empty. node2 is added to reportModel only once it has a
+            ' child.
+            For Each item In model
+                Dim nd As New TreeItem(item.name, imgs.Images("t3dIcon"), item)
+                Dim nd2 As New TreeItem(item.name, imgs.Images("t3dIcon"), item)
+                item.node = nd
+                item.node2 = nd2
+
+                zonesModel.Nodes.Add(nd)
+
+                For Each window In item.windows.Values
+
+                    Dim zi As New TreeItem(window.name, imgs.Images("Window"), window)
+                    nd.Nodes.Add(zi)
+                Next
+            Next
+
+            tvwWindows.Model = zonesModel
+            tvwReportWindows.Model = reportModel
+
+            Try
+                ' Worked example: "C:\proj\a.tbd" gives xmlPath "C:\proj\Report XMLs" and xmlNAme
+                ' "aWGR.xml". Only a lower-case ".tbd" is replaced. A path with no backslash makes
+                ' Substring throw, which lands in the catch below.
+                Dim idx As Integer = tbdFile.LastIndexOf("\")
+                Dim xmlPath As String = tbdFile.Substring(0, idx).Insert(idx, "\Report XMLs")
+
+                Dim xmlNAme As String = tbdFile.Replace("\", "/").Split("/").Last.Replace(".tbd", "WGR.xml")
+
+                If File.Exists(xmlPath.Insert(xmlPath.Length, "\" & xmlNAme)) Then
+                    Dim xmlString As New StreamReader(xmlPath.Insert(xmlPath.Length, "\" & xmlNAme))
+                    Dim serializer As New XmlSerializer(GetType(WindowGroupReportXMLItem))
+                    Dim xmlImport As WindowGroupReportXMLItem = CType(serializer.Deserialize(xmlString), WindowGroupReportXMLItem)
+
+                    xmlString.Close()
+
+                    Dim windowItemDict As New Dictionary(Of String, WindowItem)
+
+                    ' A name repeated in the XML makes Add throw, which is handled by the catch
+                    ' below.
+                    For Each windowItem In xmlImport.WindowReportWindowItemList
+                        windowItemDict.Add(windowItem.name, windowItem)
+                    Next
+
+                    Dim windowItemsToAdd As New List(Of WindowItem)
+
+                    ' Windows are matched by name only. The Export value stored in the XML is not
+                    ' consulted, and saved names that are no longer in the model are ignored.
+                    For Each item In tvwWindows.AllNodes
+                        Dim tviModelItem As ModelItem = CType(item.Tag, TreeItem).ModelItem
+                        If tviModelItem.Type = ModelItemType.Window Then
+                            Dim tviWindowItem As WindowItem = CType(tviModelItem, WindowItem)
+
+                            If windowItemDict.ContainsKey(tviWindowItem.name) And windowItemsToAdd.Contains(tviWindowItem) = False Then
+                                tviWindowItem.export = True
+                                windowItemsToAdd.Add(tviWindowItem)
+                            End If
+
+                        End If
+                    Next
+
+                    For Each item In windowItemsToAdd
+                        Dim tItem As TreeItem = Nothing
+
+                        ' Remove needs the exact TreeItem, so it is found by reference to its
+                        ' model item.
+                        For Each child As TreeItem In item.t3d.node.Nodes
+                            If child.ModelItem Is item Then
+                                tItem = child
+                                Exit For
+                            End If
+                        Next
+                        item.t3d.node.Nodes.Remove(tItem)
+
+                        ' The report tree gets a new TreeItem rather than the removed node.
+                        Dim ti As New TreeItem(item.name, imgs.Images("Window"), item)
+
+                        item.t3d.node2.Nodes.Add(ti)
+
+                        item.export = True
+
+                        If Not reportModel.Nodes.Contains(item.t3d.node2) Then
+                            reportModel.Nodes.Add(item.t3d.node2)
+                        End If
+                    Next
+                End If
+            Catch ex As Exception
+                ' The trees are already filled at this point, but any failure while reading the
+                ' saved selection still makes Populate return False.
+                MessageBox.Show(RM.GetString("Error_XMLT3D"), RM.GetString("Error_Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return False
+            End Try
+
+            For Each item As TreeNodeAdv In tvwWindows.AllNodes
+                If item.Level = 1 Then item.IsExpanded = True
+            Next
+
+            If reportModel.Nodes.Count > 0 Then tvwReportWindows.ExpandAll()
+
+            Return True
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, RM.GetString("Error_Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' At least one window must be in the report. The whole windows dictionary is passed on, so the
+    ''' receiver must check export to find the chosen ones.
+    ''' </summary>
+    Function IsValid() As Boolean
+        If reportModel.Nodes.Count = 0 Then
+            MessageBox.Show(RM.GetString("pnlWindowGroupReport_NoWindows"), RM.GetString("Error_Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
+        End If
+
+        args = New pnlWindowGroupReportArgClass With {
+            .model = model.First.windows
+        }
+
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Set on ItemDrag. DragOver allows a Move only when the drag comes from the other tree, so
+    ''' dropping onto the same tree does nothing.
+    ''' </summary>
+    Dim dragSource As TreeViewAdv
+
+    ''' <summary>
+    ''' The dropped items are taken from the report tree's current selection, not from the drag
+    ''' data.
+    ''' </summary>
+    Private Sub tvwWindows_DragDrop(sender As Object, e As DragEventArgs) Handles tvwWindows.DragDrop
+        Dim windowsList As New List(Of WindowItem)
+
+        'get dragged items
+        For Each node As TreeNodeAdv In tvwReportWindows.SelectedNodes
+            Dim item As ModelItem = CType(node.Tag, TreeItem).ModelItem
+
+            Select Case item.Type
+                Case ModelItemType.T3D
+                    ' With no filter, a selected model node brings all its windows. Windows
+                    ' already on this side are skipped by the export check below. With a filter,
+                    ' only the children shown in the filtered tree are taken.
+                    If txtFilter.Text = "" Then
+                        Dim t3dItem As T3DItem = CType(item, T3DItem)
+                        For Each window In t3dItem.windows.Values
+                            If Not windowsList.Contains(window) Then windowsList.Add(window)
+                        Next
+                    Else
+                        For Each child As TreeNodeAdv In node.Children
+                            Dim windowItem As WindowItem = CType(CType(child.Tag, TreeItem).ModelItem, WindowItem)
+                            If Not windowsList.Contains(windowItem) Then windowsList.Add(windowItem)
+                        Next
+
+                    End If
+                Case ModelItemType.Window
+                    Dim windowItem As WindowItem = CType(item, WindowItem)
+                    If Not windowsList.Contains(windowItem) Then windowsList.Add(windowItem)
+            End Select
+        Next
+
+        For Each windowitem In windowsList
+            ' Only windows currently in the report are moved back. Others in the list are left as
+            ' they are.
+            If windowitem.export Then
+                Dim ti As New TreeItem(windowitem.name, imgs.Images("Window"), windowitem)
+                windowitem.t3d.node.Nodes.Add(ti)
+
+                Dim toRemove As TreeItem = Nothing
+
+                For Each child As TreeItem In windowitem.t3d.node2.Nodes
+                    If child.ModelItem Is windowitem Then
+                        toRemove = child
+                        Exit For
+                    End If
+                Next
+                windowitem.t3d.node2.Nodes.Remove(toRemove)
+
+                windowitem.export = False
+
+                ' An emptied model node is taken out of the report tree, so IsValid sees no
+                ' selection once the last window leaves.
+                If windowitem.t3d.node2.Nodes.Count = 0 Then reportModel.Nodes.Remove(windowitem.t3d.node2)
+            End If
+        Next
+
+        ' The filtered trees are copies, so they are rebuilt to show the move.
+        If txtFilter.Text <> "" Then
+            filterTreeView(filterUsingString(txtFilter.Text))
+        End If
+    End Sub
+
+    Private Sub tvwWindows_DragOver(sender As Object, e As DragEventArgs) Handles tvwWindows.DragOver
+        If dragSource Is tvwReportWindows Then
+            e.Effect = DragDropEffects.Move
+        End If
+    End Sub
+
+    Private Sub tvwWindows_ItemDrag(sender As Object, e As ItemDragEventArgs) Handles tvwWindows.ItemDrag
+        dragSource = tvwWindows
+        tvwWindows.DoDragDropSelectedNodes(DragDropEffects.Move)
+    End Sub
+
+    Private Sub tvwReportWindows_DragDrop(sender As Object, e As DragEventArgs) Handles tvwReportWindows.DragDrop
+        Dim windowsList As New List(Of WindowItem)
+
+        'get dragged items
+        For Each node As TreeNodeAdv In tvwWindows.SelectedNodes
+            Dim item As ModelItem = CType(node.Tag, TreeItem).ModelItem
+
+            Select Case item.Type
+                Case ModelItemType.T3D
+                    If txtFilter.Text = "" Then
+                        Dim t3dItem As T3DItem = CType(item, T3DItem)
+                        For Each window In t3dItem.windows.Values
+                            If Not windowsList.Contains(window) Then windowsList.Add(window)
+                        Next
+                    Else
+                        For Each child As TreeNodeAdv In node.Children
+                            Dim windowItem As WindowItem = CType(CType(child.Tag, TreeItem).ModelItem, WindowItem)
+                            If Not windowsList.Contains(windowItem) Then windowsList.Add(windowItem)
+                        Next
+                    End If
+                Case ModelItemType.Window
+                    Dim windowItem As WindowItem = CType(item, WindowItem)
+                    If Not windowsList.Contains(windowItem) Then windowsList.Add(windowItem)
+            End Select
+        Next
+
+        For Each windowItem In windowsList
+            If Not windowItem.export Then
+                Dim toRemove As TreeItem = Nothing
+                For Each child As TreeItem In windowItem.t3d.node.Nodes
+                    If child.ModelItem Is windowItem Then
+                        toRemove = child
+                        Exit For
+                    End If
+                Next
+
+                windowItem.t3d.node.Nodes.Remove(toRemove)
+
+                Dim ti As New TreeItem(windowItem.name, imgs.Images("Window"), windowItem)
+
+                windowItem.t3d.node2.Nodes.Add(ti)
+                windowItem.export = True
+
+                If Not reportModel.Nodes.Contains(windowItem.t3d.node2) Then
+                    reportModel.Nodes.Add(windowItem.t3d.node2)
+                End If
+            End If
+        Next
+        If txtFilter.Text <> "" Then
+            filterTreeView(filterUsingString(txtFilter.Text))
+        End If
+        tvwReportWindows.ExpandAll()
+    End Sub
+
+    Private Sub tvwReportWindows_DragOver(sender As Object, e As DragEventArgs) Handles tvwReportWindows.DragOver
+        If dragSource Is tvwWindows Then
+            e.Effect = DragDropEffects.Move
+        End If
+    End Sub
+
+    Private Sub tvwReportWindows_ItemDrag(sender As Object, e As ItemDragEventArgs) Handles tvwReportWindows.ItemDrag
+        dragSource = tvwReportWindows
+        tvwReportWindows.DoDragDropSelectedNodes(DragDropEffects.Move)
+    End Sub
+
+    Private Sub txtFilter_TextChanged(sender As Object, e As EventArgs) Handles txtFilter.TextChanged
+
+        ' Clearing the filter shows the full models again. Drops made while filtering have already
+        ' kept them current.
+        If txtFilter.Text = "" Then
+
+            tvwWindows.Model = zonesModel
+            tvwReportWindows.Model = reportModel
+            tvwReportWindows.ExpandAll()
+            For Each item As TreeNodeAdv In tvwWindows.AllNodes
+                If item.Level = 1 Then item.IsExpanded = True
+            Next
+
         Else
-            Return 0
+            filterTreeView(filterUsingString(txtFilter.Text))
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Returns the matching WindowItem objects in a Collection. The text is escaped, so it matches
+    ''' as a literal, case-insensitive substring. For example, "w1" matches "North_W1".
+    ''' </summary>
+    Function filterUsingString(str As String) As Collection
+        Dim filterText As String = str
+
+        ' Clear collection of found nodes  
+        Dim foundZoneNodes As New Collection
+
+        For Each item In model
+            For Each window In item.windows.Values
+                Dim regEx As New Regex(Regex.Escape(filterText), RegexOptions.IgnoreCase)
+
+                If regEx.IsMatch(window.name) Then
+                    ' Add find node in collection.  
+                    foundZoneNodes.Add(window)
+                End If
+            Next
+        Next
+
+        Return foundZoneNodes
     End Function
 
-    Private Shared Function PartCompare(ByVal left As String, ByVal right As String) As Integer
-        Dim x As Integer
-        Dim y As Integer
-        ' Digit runs too large for Integer fail TryParse and fall back to an ordinal-style text
-        ' compare.
-        If Not Integer.TryParse(left, x) Then
-            Return left.CompareTo(right)
-        End If
-        If Not Integer.TryParse(right, y) Then
-            Return left.CompareTo(right)
-        End If
-        Return x.CompareTo(y)
-    End Function
+    ''' <summary>
+    ''' Every model node is added to both filtered trees, even when nothing under it matches.
+    ''' </summary>
+    Sub filterTreeView(foundZoneNodes As Collection)
 
+        ' Clear nodes.  
+        filteredReportModel.Nodes.Clear()
+        filteredZonesModel.Nodes.Clear()
+
+        For Each item In model
+
+            Dim name As String = item.name.Replace("/", "\").Split("\").Last
+
+            Dim nd As New TreeItem(item.name, imgs.Images("t3dIcon"), item)
+            Dim nd2 As New TreeItem(item.name, imgs.Images("t3dIcon"), item)
+
+            ' Add the names to the tree.  
+            For Each orderItem As WindowItem In foundZoneNodes
+                Dim zi As New TreeItem(orderItem.name, imgs.Images("Window"), orderItem)
+
+                ' Each window is placed on the side given by its export flag.
+                If orderItem.t3d.name = name Then
+                    If orderItem.export Then
+                        nd2.Nodes.Add(zi)
+                    Else
+                        nd.Nodes.Add(zi)
+                    End If
+                End If
+            Next
+
+            filteredReportModel.Nodes.Add(nd2)
+            filteredZonesModel.Nodes.Add(nd)
+        Next
+
+
+        ' The filtered tree is shown only when the full model has nodes. With nothing selected,
+        ' the report tree stays on the empty reportModel, so no bare model node appears there.
+        If zonesModel.Nodes.Count > 0 Then tvwWindows.Model = filteredZonesModel
+        If reportModel.Nodes.Count > 0 Then tvwReportWindows.Model = filteredReportModel
+
+        tvwWindows.ExpandAll()
+        tvwReportWindows.ExpandAll()
+    End Sub
 End Class
