@@ -89,7 +89,7 @@ Module DomOverheat
         ' Only a whole-year run is accepted: a run covering days 1 to 300 throws with both day
         ' numbers in the message.
         If firstday > 1 Or lastday < 365 Then
-            FileAccess.ClearCOMObject(reportGlobals.tsdDoc)
+            FileAccess.ClearCOMObject(tsdDoc)
             reportGlobals.tsdDoc = Nothing
             Throw New Exception(FmtStr("DomOverheat_TSDNotWholeYearError", firstday.ToString, lastday.ToString))
         End If
@@ -207,6 +207,10 @@ Module DomOverheat
             For Each DOkvp As KeyValuePair(Of String, DFESLoadsStorage) In DOResults
                 ' An exported zone whose GUID is missing from the simulation file throws here
                 ' rather than being skipped.
+                If Not TSDzoneData.ContainsKey(DOkvp.Key) Then
+                    FileAccess.ClearCOMObject(TBDDoc)
+                    If reportGlobals.tsdDoc Is Nothing Then FileAccess.ClearCOMObject(tsdDoc)
+                End If
                 Dim tsdzone As TSD.ZoneData = TSDzoneData(DOkvp.Key)
                 Dim zoneStorage As DFESLoadsStorage
                 zoneStorage = DOkvp.Value
@@ -429,6 +433,10 @@ Module DomOverheat
 
         ' Throws when no exported zone matched a zone in the simulation file.
         If modernArgs.Count = 0 Then
+            If reportGlobals.tsdDoc Is Nothing Then
+                FileAccess.ClearCOMObject(tsdDoc)
+                tsdDoc = Nothing
+            End If
             Throw New ArgumentException("No valid/exported zones found for TM59:2026.")
         End If
 
