@@ -34,7 +34,7 @@ Public Class SolarGenerator
                     boundary = surf.GetConstruction
                     ' Only constructions of type 2 add light; every other type still counts in
                     ' boundAreaTotal.
-                    If boundary.type = 2 Then
+                    If boundary IsNot Nothing AndAlso boundary.type = 2 Then
                         Dim Ctrans, surfArea, surfGrad As Single
                         Dim transArea, surfTransArea, surfHoriz As Double
                         Ctrans = boundary.lightTransmittance
@@ -116,9 +116,9 @@ Public Class SolarGenerator
                     End If
                 ElseIf surface.type = 3 Then
                     Dim linkZone = surface.linkSurface.zone
-                    ' Link surfaces add roof area only under this test on the zone's own
+                    ' Link surfaces add roof area only under this test on the linked zone's
                     ' facadeLength.
-                    If tbdZone.facadeLength = -1 Then
+                    If linkZone.facadeLength = -1 Then
                         If surface.inclination < 70.0 Then
                             totAreaOfExposedRoof += surface.area
                         End If
@@ -129,10 +129,13 @@ Public Class SolarGenerator
                 If Not building.ghost Then
                     Dim construction = building.GetConstruction
                     ' Only the first material of the construction is checked for a blind.
-                    Dim material = construction.materials(1)
-                    If material.type = 3 Then
-                        If material.isBlind Then
-                            blnRoofHasBlinds = True
+                    Dim material As Object = Nothing
+                    If construction IsNot Nothing Then
+                        material = construction.materials(1)
+                        If material.type = 3 Then
+                            If material.isBlind Then
+                                blnRoofHasBlinds = True
+                            End If
                         End If
                     End If
                     ' Once a blind is found the flag stays True for every later surface, and the
@@ -253,7 +256,7 @@ Public Class SolarGenerator
                     End If
                 ElseIf surface.type = TBD.SurfaceType.tbdLink Then
                     Dim linkZone As TBD.zone = surface.linkSurface.zone
-                    If tbdZone.facadeLength = -1 Then
+                    If linkZone.facadeLength = -1 Then
                         If surface.inclination < 70.0 Then
                             totAreaOfExposedRoof += surface.area
                         End If
