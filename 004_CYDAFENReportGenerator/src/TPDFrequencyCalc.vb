@@ -58,8 +58,13 @@ Public Class TPDFrequencyCalc
         ' The missing-file check comes first, so a missing path never reaches openReadOnly. A
         ' return of 0 is treated as failure.
         If IO.File.Exists(tbdPath) = False OrElse tbd.openReadOnly(tbdPath) = 0 Then
+            CYDAFEN.Controls.FileAccess.ClearCOMObject(tbd)
+            tbd = Nothing
             Throw New TBDAccessException(String.Format("Couldn't open TBD at: {0}", tbdPath))
         End If
+        tbd.close()
+        CYDAFEN.Controls.FileAccess.ClearCOMObject(tbd)
+        tbd = Nothing
         PrepareResultsField()
 
         Dim ztCache As New Dictionary(Of Data.ResultExtraction.TPDCalc.Components.IComponent, Data.ResultExtraction.TPDCalc.Components.AirSide.SystemZone)
@@ -254,11 +259,11 @@ Public Class TPDFrequencyCalc
                     Dim downstreamComponent = New wrPipeOrDuct(wrPip).GetDownstreamComponent
 
                     If components.Find(Function(x) x.GUID = upstreamComponent.GUID) Is Nothing Then
-                        components.Add(component)
+                        components.Add(upstreamComponent)
                         getConnectedComponents(upstreamComponent, components)
                     End If
                     If components.Find(Function(x) x.GUID = downstreamComponent.GUID) Is Nothing Then
-                        components.Add(component)
+                        components.Add(downstreamComponent)
                         getConnectedComponents(downstreamComponent, components)
                     End If
                 End If
