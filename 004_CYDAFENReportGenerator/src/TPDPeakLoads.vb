@@ -310,7 +310,7 @@ Public Module TPDPeakLoads
         End While
 
         For Each rs As objZoneLoadResult In converted
-            For Each s As Tas3DStoryInfo In stories.OrderBy(Function(x) x.Level)
+            For Each s As Tas3DStoryInfo In stories.OrderByDescending(Function(x) x.Level)
                 If rs.FloorLevel >= s.Level Then
                     rs.Storey = s.Name
                     Exit For
@@ -381,11 +381,14 @@ Public Module TPDPeakLoads
                     Dim bitmapNew As New Bitmap(newWidth, newHeight)
                     Dim g As Graphics = Graphics.FromImage(bitmapNew)
                     g.DrawImage(originalImage, 0, 0, bitmapNew.Width + 1, bitmapNew.Height + 1)
+                    g.Dispose()
 
                     'resize the image and save it in a temp folder
                     path = path & "_resized.bmp"
                     bitmapNew.Save(path)
+                    bitmapNew.Dispose()
                 End If
+                originalImage.Dispose()
 
                 ' The DiagramPathURI setter also fills DiagramPath.
                 airsideSystemSummaries.Add(New rptAirsideSystemSummary With {.Name = systemName, .Description = systemDesctiption, .DiagramPathURI = New Uri(path)})
