@@ -31,25 +31,29 @@ Friend Class TSDDataCache
 
     Private Sub ReadZoneData(zone As AirSide.SystemZone, gain As ConnectedZoneOption)
         If tsddoc Is Nothing Then
-            tsddoc = New TSD.TSDDocument
-            If Not tsddoc.openReadOnly(tSDPath) Then
+            Dim doc = New TSD.TSDDocument
+            If Not doc.openReadOnly(tSDPath) Then
+                CYDAFEN.Controls.FileAccess.ClearCOMObject(doc)
                 Throw New Exception("Couldnt open TSD file")
             End If
+            tsddoc = doc
         End If
         Dim base1 = 1
         Dim buildData = tsddoc.SimulationData.GetBuildingData
 
         ' Map of zone name to 1-based TSD index, built once per cache. GetZoneData returns
-        ' Nothing past the last zone. A duplicate zone name makes Add throw.
+        ' Nothing past the last zone. A duplicate zone name keeps the first zone's index.
         If zoneLookup.Count = 0 Then
+            Dim built As New Dictionary(Of String, Integer)
             Do
                 Dim zoneData = buildData.GetZoneData(base1)
                 If zoneData Is Nothing Then
                     Exit Do
                 End If
-                zoneLookup.Add(zoneData.name, base1)
+                If Not built.ContainsKey(zoneData.name) Then built.Add(zoneData.name, base1)
                 base1 += 1
             Loop
+            zoneLookup = built
         End If
         Dim tsdZoneType = getZoneArrInt(gain)
         ' The first zone load's name must match a TSD zone name, or the lookup throws.
