@@ -134,6 +134,7 @@ Public Module TSDDetailedZoneLoadBreakdown
 		ReportGlobals.AddParameter("SensibleLoad", String.Format(My.Resources.tsdldbrkdn_SensibleLoad, Tunit))
 		ReportGlobals.AddParameter("DescriptionOfTerms", My.Resources.tsdldbrkdn_DescriptionOfTerms)
 
+		Return True
 	End Function
 
 	''' <summary>
