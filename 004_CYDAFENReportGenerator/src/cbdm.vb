@@ -293,7 +293,9 @@ Public MustInherit Class objCBDMResult
             newHeight = imgHeight
         End If
 
-        zoneImageField = imgToByte(resizeImage(zoneImg, newWidth, newHeight))
+        Using resized As Bitmap = DirectCast(resizeImage(zoneImg, newWidth, newHeight), Bitmap)
+            zoneImageField = imgToByte(resized)
+        End Using
     End Sub
 
     ''' <summary>
