@@ -208,7 +208,7 @@ Public Class ctrlEditSchedules
         Next
 
         For Each eS In existingSchedules.Where(Function(x) x.Modified)
-            ' Looked up by the name the schedule had when read, so a rename still finds its
+            ' Looked up by the name the schedule had when read or last applied, so a rename still finds its
             ' document schedule. A missing key throws KeyNotFoundException.
             Dim sch = schedules(eS.OriginalName)
             sch.name = eS.Name
@@ -217,22 +217,28 @@ Public Class ctrlEditSchedules
                 sch.values(h + 1) = eS.getValue(h)
             Next
         Next
+        existingSchedules = existingSchedules.Select(Function(x) If(x.Modified, New TBDScheduleModFlag(x, True), x)).ToList()
 
         ' Saved new schedules become existing ones keyed by their current name, so later edits
         ' update the schedule just written.
         For Each n In newSchedules
-            Dim c = New TBDScheduleModFlag(n, True)
-            n.Modified = False
-            existingSchedules.Add(c)
+            If Not schedules.ContainsKey(n.Name) Then
+                Dim c = New TBDScheduleModFlag(n, True)
+                n.Modified = False
+                existingSchedules.Add(c)
+            End If
         Next
 
         ' Read before the combo is cleared, because clearing drops the selection.
         Dim selName As String = cmbSelectedSched.SelectedItem.Name
 
-        newSchedules.Clear()
+        newSchedules.RemoveAll(Function(x) Not schedules.ContainsKey(x.Name))
 
         cmbSelectedSched.Items.Clear()
         For Each c In existingSchedules
+            cmbSelectedSched.Items.Add(c)
+        Next
+        For Each c In newSchedules
             cmbSelectedSched.Items.Add(c)
         Next
         ' Find returns Nothing when no schedule has that name, which leaves nothing selected.
