@@ -29,6 +29,10 @@ Public Class frmPreviewImage
         If Not (img Is Nothing) Then Me.myImageField = Me.GetImageFromByteArray(img)
         standardSettings()
         Me.pbox.Image = Me.myImageField
+        AddHandler Me.FormClosed, Sub(sender As Object, e As FormClosedEventArgs)
+                                      Me.pbox.Image = Nothing
+                                      If Me.myImageField IsNot Nothing Then Me.myImageField.Dispose()
+                                  End Sub
     End Sub
 
     ''' <summary>
@@ -53,6 +57,10 @@ Public Class frmPreviewImage
         ' the image is disposed.
         Me.myImageField = Image.FromFile(imgPath)
         Me.pbox.Image = Me.myImageField
+        AddHandler Me.FormClosed, Sub(sender As Object, e As FormClosedEventArgs)
+                                      Me.pbox.Image = Nothing
+                                      Me.myImageField.Dispose()
+                                  End Sub
     End Sub
 
     Private Sub pbox_Click(sender As Object, e As EventArgs) Handles pbox.Click
