@@ -54,7 +54,7 @@ Public Class DLCalculation 'simpleist version of an object that holds up the res
             ' There is one row per lux result point. Each point's first four values are
             ' copied, and GetValue throws if the source array is not two-dimensional with at
             ' least four columns.
-            Dim vals As Double(,) = New Double(luxResults.GetUpperBound(0), 4) {}
+            Dim vals As Double(,) = New Double(luxResults.GetUpperBound(0), 3) {}
             For j = 0 To luxResults.GetUpperBound(0)
                 For k = 0 To 3
                     vals(j, k) = CDbl(luxResults.GetValue(j, k))
