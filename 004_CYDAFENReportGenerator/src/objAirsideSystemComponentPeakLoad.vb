@@ -151,12 +151,12 @@ Public Class objAirsideSystemComponentPeakLoad
     End Property
 
     ''' <summary>
-    ''' Both cooling series must be present whenever either one is, because each reads the other's
-    ''' peak hour.
+    ''' Each reads its own series at the combined peak hour, and gives -1 when its own series is
+    ''' absent.
     ''' </summary>
     Public ReadOnly Property CoolingSensibleValueDuringPeak As Double
         Get
-            If Me.SimutaneousPeakCoolingValue Is Nothing Then Return -1
+            If Me.SimutaneousPeakCoolingValue Is Nothing OrElse PeakCoolingSensible Is Nothing Then Return -1
             ' Day 2, hour 7 gives 31, read as element 30.
             Dim hourInYear = (SimutaneousPeakCoolingValue.Day - 1) * 24 + SimutaneousPeakCoolingValue.Hour
             Return PeakCoolingSensible.HourlyValues(hourInYear - 1)
@@ -164,7 +164,7 @@ Public Class objAirsideSystemComponentPeakLoad
     End Property
     Public ReadOnly Property CoolingLatentValueDuringPeak As Double
         Get
-            If Me.SimutaneousPeakCoolingValue Is Nothing Then Return -1
+            If Me.SimutaneousPeakCoolingValue Is Nothing OrElse PeakCoolingLatent Is Nothing Then Return -1
             Dim hourInYear = (SimutaneousPeakCoolingValue.Day - 1) * 24 + SimutaneousPeakCoolingValue.Hour
             Return PeakCoolingLatent.HourlyValues(hourInYear - 1)
         End Get
