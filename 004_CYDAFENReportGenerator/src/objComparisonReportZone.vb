@@ -80,8 +80,8 @@ Public Class objComparisonReportZone
     ''' <summary>
     ''' Every ventilation getter below reads through this field on each call rather than keeping a
     ''' copy. Assign it before the report reads those properties, and expect them to reflect any
-    ''' later change to the linked object. It starts as Nothing, and the getters use ?. so that a
-    ''' missing calculation does not throw a null-reference error in the getter itself.
+    ''' later change to the linked object. It starts as Nothing, and the getters use ?. and give 0
+    ''' (SystemType: Nothing) when no calculation is linked.
     ''' </summary>
     Public AuxReportObject As objAuxCalc2021 = Nothing
     ''' <summary>
@@ -99,147 +99,147 @@ Public Class objComparisonReportZone
     ''' </summary>
     Public ReadOnly Property ActualPPD As Double
         Get
-            Return Me.AuxReportObject?.ActualPPD
+            Return If(Me.AuxReportObject?.ActualPPD, 0.0)
         End Get
     End Property
     Public ReadOnly Property ActualHours As Double
         Get
-            Return Me.AuxReportObject?.ActualHours
+            Return If(Me.AuxReportObject?.ActualHours, 0.0)
         End Get
     End Property
     Public ReadOnly Property ActualFPS As Double
         Get
-            Return Me.AuxReportObject?.ActualFPS
+            Return If(Me.AuxReportObject?.ActualFPS, 0.0)
         End Get
     End Property
     Public ReadOnly Property NotionalPPD As Double
         Get
-            Return Me.AuxReportObject?.NotionalPPD
+            Return If(Me.AuxReportObject?.NotionalPPD, 0.0)
         End Get
     End Property
     Public ReadOnly Property NotionalHours As Double
         Get
-            Return Me.AuxReportObject?.NotionalHours
+            Return If(Me.AuxReportObject?.NotionalHours, 0.0)
         End Get
     End Property
     Public ReadOnly Property NotionalFPS As Double
         Get
-            Return Me.AuxReportObject?.NotionalFPS
+            Return If(Me.AuxReportObject?.NotionalFPS, 0.0)
         End Get
     End Property
     Public ReadOnly Property ReferencePPD As Double
         Get
-            Return Me.AuxReportObject?.ReferencePPD
+            Return If(Me.AuxReportObject?.ReferencePPD, 0.0)
         End Get
     End Property
     Public ReadOnly Property ReferenceFPS As Double
         Get
-            Return Me.AuxReportObject?.ReferenceFPS
+            Return If(Me.AuxReportObject?.ReferenceFPS, 0.0)
         End Get
     End Property
     Public ReadOnly Property ActualAdditionalExtractFPS As Double
         Get
-            Return Me.AuxReportObject?.ActualAdditionalExtractFPS
+            Return If(Me.AuxReportObject?.ActualAdditionalExtractFPS, 0.0)
         End Get
     End Property
     Public ReadOnly Property NotionalAdditionalExtractFPS As Double
         Get
-            Return Me.AuxReportObject?.NotionalAdditionalExtractFPS
+            Return If(Me.AuxReportObject?.NotionalAdditionalExtractFPS, 0.0)
         End Get
     End Property
     Public ReadOnly Property ReferenceAdditionalExtractFPS As Double
         Get
-            Return Me.AuxReportObject?.ReferenceAdditionalExtractFPS
+            Return If(Me.AuxReportObject?.ReferenceAdditionalExtractFPS, 0.0)
         End Get
     End Property
     Public ReadOnly Property ActualIntegralFanRatio As Double
         Get
-            Return Me.AuxReportObject?.ActualIntegralFanRatio
+            Return If(Me.AuxReportObject?.ActualIntegralFanRatio, 0.0)
         End Get
     End Property
     Public ReadOnly Property NotionalIntegralFanRatio As Double
         Get
-            Return Me.AuxReportObject?.NotionalIntegralFanRatio
+            Return If(Me.AuxReportObject?.NotionalIntegralFanRatio, 0.0)
         End Get
     End Property
     Public ReadOnly Property ReferenceIntegralFanRatio As Double
         Get
-            Return Me.AuxReportObject?.ReferenceIntegralFanRatio
+            Return If(Me.AuxReportObject?.ReferenceIntegralFanRatio, 0.0)
         End Get
     End Property
     Public ReadOnly Property ActualAdditionalExtractSFP As Double
         Get
-            Return Me.AuxReportObject?.ActualAdditionalExtractSFP
+            Return If(Me.AuxReportObject?.ActualAdditionalExtractSFP, 0.0)
         End Get
     End Property
     Public ReadOnly Property NotionalAdditionalExtractSFP As Double
         Get
-            Return Me.AuxReportObject?.NotionalAdditionalExtractSFP
+            Return If(Me.AuxReportObject?.NotionalAdditionalExtractSFP, 0.0)
         End Get
     End Property
     Public ReadOnly Property ReferenceAdditionalExtractSFP As Double
         Get
-            Return Me.AuxReportObject?.ReferenceAdditionalExtractSFP
+            Return If(Me.AuxReportObject?.ReferenceAdditionalExtractSFP, 0.0)
         End Get
     End Property
     Public ReadOnly Property ActualSystemSFP As Double
         Get
-            Return Me.AuxReportObject?.ActualSystemSFP
+            Return If(Me.AuxReportObject?.ActualSystemSFP, 0.0)
         End Get
     End Property
     Public ReadOnly Property NotionalSystemSFP As Double
         Get
-            Return Me.AuxReportObject?.NotionalSystemSFP
+            Return If(Me.AuxReportObject?.NotionalSystemSFP, 0.0)
         End Get
     End Property
     Public ReadOnly Property ReferenceSystemSFP As Double
         Get
-            Return Me.AuxReportObject?.ReferenceSystemSFP
+            Return If(Me.AuxReportObject?.ReferenceSystemSFP, 0.0)
         End Get
     End Property
     Public ReadOnly Property ActualFAR As Double
         Get
-            Return Me.AuxReportObject?.ActualFAR
+            Return If(Me.AuxReportObject?.ActualFAR, 0.0)
         End Get
     End Property
     Public ReadOnly Property NotionalFAR As Double
         Get
-            Return Me.AuxReportObject?.NotionalFAR
+            Return If(Me.AuxReportObject?.NotionalFAR, 0.0)
         End Get
     End Property
     Public ReadOnly Property ReferenceFAR As Double
         Get
-            Return Me.AuxReportObject?.ReferenceFAR
+            Return If(Me.AuxReportObject?.ReferenceFAR, 0.0)
         End Get
     End Property
     Public ReadOnly Property ActualSCR As Double
         Get
-            Return Me.AuxReportObject?.ActualSCR
+            Return If(Me.AuxReportObject?.ActualSCR, 0.0)
         End Get
     End Property
     Public ReadOnly Property NotionalSCR As Double
         Get
-            Return Me.AuxReportObject?.NotionalSCR
+            Return If(Me.AuxReportObject?.NotionalSCR, 0.0)
         End Get
     End Property
     Public ReadOnly Property ReferenceSCR As Double
         Get
-            Return Me.AuxReportObject?.ReferenceSCR
+            Return If(Me.AuxReportObject?.ReferenceSCR, 0.0)
         End Get
     End Property
     Public ReadOnly Property ActualAdditionalExtractFlowRate As Double
         Get
-            Return Me.AuxReportObject?.ActualAdditionalExtractFlowRate
+            Return If(Me.AuxReportObject?.ActualAdditionalExtractFlowRate, 0.0)
         End Get
     End Property
     Public ReadOnly Property NotionalAdditionalExtractFlowRate As Double
         Get
-            Return Me.AuxReportObject?.NotionalAdditionalExtractFlowRate
+            Return If(Me.AuxReportObject?.NotionalAdditionalExtractFlowRate, 0.0)
         End Get
     End Property
     Public ReadOnly Property ReferenceAdditionalExtractFlowRate As Double
         Get
-            Return Me.AuxReportObject?.ReferenceAdditionalExtractFlowRate
+            Return If(Me.AuxReportObject?.ReferenceAdditionalExtractFlowRate, 0.0)
         End Get
     End Property
 End Class
