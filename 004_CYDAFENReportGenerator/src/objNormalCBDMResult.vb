@@ -125,8 +125,8 @@ End Class
         udiaMinOrPointsField = 0
 
         ' This reads the rounded UDIt. Math.Round rounds halves to even, so 54.6 scores 1 but 54.5
-        ' becomes 54 and scores 0. Values from 75 up to 90 leave the score at 0.
-        If UDIt >= 55 And UDIt < 75 Then
+        ' becomes 54 and scores 0. Values from 55 up to 90 score 1.
+        If UDIt >= 55 And UDIt < 90 Then
             udiaMinOrPointsField = 1
         ElseIf UDIt >= 90 Then
             udiaMinOrPointsField = 2
@@ -363,16 +363,19 @@ End Class
 
     Public Property DA() As Single
         Get
-            ' DA is recomputed on every read and overwrites DAField. It is the percentage of rows
+            ' With a native result, DA is recomputed on every read and overwrites DAField; otherwise
+            ' the value set is returned. It is the percentage of rows
             ' whose columns 4 and 5 together reach TimeFraction. With 7 of 10 rows meeting it, DA
             ' is 70. With no rows the division is 0/0.
-            Dim sum As Double
-            For ctr As Integer = 0 To naitiveResultField.GetUpperBound(0)
-                If naitiveResultField(ctr, 4) + naitiveResultField(ctr, 5) >= objCBDMSettings.GetSettings().TimeFraction Then
-                    sum += 1
-                End If
-            Next
-            DAField = sum / (naitiveResultField.GetUpperBound(0) + 1) * 100
+            If naitiveResultField IsNot Nothing Then
+                Dim sum As Double
+                For ctr As Integer = 0 To naitiveResultField.GetUpperBound(0)
+                    If naitiveResultField(ctr, 4) + naitiveResultField(ctr, 5) >= objCBDMSettings.GetSettings().TimeFraction Then
+                        sum += 1
+                    End If
+                Next
+                DAField = sum / (naitiveResultField.GetUpperBound(0) + 1) * 100
+            End If
 
             Return Math.Round(DAField, resultPrecision)
         End Get
@@ -438,6 +441,9 @@ End Class
         Dim randomGenerator As New System.Random
 
         setZoneImage(imglist(randomGenerator.Next(imglist.Count)))
+        For Each img As Image In imglist
+            img.Dispose()
+        Next
 
         zoneSurfacePropertiesField = New Generic.List(Of objZoneSurfaceProperties)
 
