@@ -45,6 +45,7 @@ Public Class objTBDGen
             ' Passing the watcher's handle to ExportNew routes the completion to T3DCompleteEvent.
             ' A handle of zero keeps the export synchronous.
             hwnd = watcher.Handle
+            RemoveHandler watcher.T3DCompleteEvent, AddressOf asyncGenFinished
             AddHandler watcher.T3DCompleteEvent, AddressOf asyncGenFinished
         Else
             hwnd = 0
@@ -110,6 +111,7 @@ Public Class objTBDGen
     End Sub
 
     Private Sub asyncGenFinished(result As TasExportResult)
+        RemoveHandler watcher.T3DCompleteEvent, AddressOf asyncGenFinished
         ' Only the first completion with no open document is handled. A non-zero result counts as
         ' a failed export.
         If tbddoc Is Nothing Then
@@ -126,10 +128,12 @@ Public Class objTBDGen
             If modeField = openMode.tReadOnly Then
                 If tbddoc.openReadOnly(tbdPath) = 0 Then
                     isErrored = True
+                    Exit Sub
                 End If
             Else
                 If tbddoc.open(tbdPath) = 0 Then
                     isErrored = True
+                    Exit Sub
                 End If
             End If
             isGenerated = True
