@@ -73,9 +73,10 @@ Public MustInherit Class objrptZoneSurfaceProperties
             If parentCBDMResultField.zoneImage IsNot Nothing Then
                 Return parentCBDMResultField.zoneImage
             Else
-                Dim emptyImage = New Drawing.Bitmap(1, 1)
-                emptyImage.SetPixel(0, 0, Drawing.Color.Transparent)
-                Return objCBDMResult.imgToByte(emptyImage)
+                Using emptyImage = New Drawing.Bitmap(1, 1)
+                    emptyImage.SetPixel(0, 0, Drawing.Color.Transparent)
+                    Return objCBDMResult.imgToByte(emptyImage)
+                End Using
             End If
         End Get
     End Property
