@@ -153,6 +153,7 @@ Public Class pnlBB101
                                           tsdDoc = New TSDDocument
                                       End Sub, 5, 100)
                     If Not tsdDoc.openReadOnly(tsdfile) Then
+                        FileAccess.ClearCOMObject(tsdDoc)
                         Throw New Exception(reportGlobals.FmtStr("TSDOpenError", tsdfile))
                     End If
                 End If
@@ -160,14 +161,14 @@ Public Class pnlBB101
                 ' check TBD location
                 If Dir(tsdDoc.SimulationData.buildingPath) = "" Then
                     MsgBox("The TBD file associated with this TSD has been moved or deleted.")
-                    FileAccess.ClearCOMObject(tsdDoc)
+                    If tsdDoc IsNot reportGlobals.tsdDoc Then FileAccess.ClearCOMObject(tsdDoc)
                     tsdDoc = Nothing
                     Return False
                 End If
                 ' check TBD open
                 If FileAccess.IsFileOpenReadOnly(tsdDoc.SimulationData.buildingPath) Then
                     MsgBox("The TBD file associated with this TSD is already open.")
-                    FileAccess.ClearCOMObject(tsdDoc)
+                    If tsdDoc IsNot reportGlobals.tsdDoc Then FileAccess.ClearCOMObject(tsdDoc)
                     tsdDoc = Nothing
                     Return False
                 End If
@@ -184,7 +185,7 @@ Public Class pnlBB101
                     MsgBox("Selected file does not use the 'standard' calendar")
                     FileAccess.ClearCOMObject(tbdDoc)
                     tbdDoc = Nothing
-                    FileAccess.ClearCOMObject(tsdDoc)
+                    If tsdDoc IsNot reportGlobals.tsdDoc Then FileAccess.ClearCOMObject(tsdDoc)
                     tsdDoc = Nothing
                     Return False
                 End If
@@ -192,7 +193,7 @@ Public Class pnlBB101
                     MsgBox("Selected file does not use a 'TRY' weather year")
                     FileAccess.ClearCOMObject(tbdDoc)
                     tbdDoc = Nothing
-                    FileAccess.ClearCOMObject(tsdDoc)
+                    If tsdDoc IsNot reportGlobals.tsdDoc Then FileAccess.ClearCOMObject(tsdDoc)
                     tsdDoc = Nothing
                     Return False
                 End If
@@ -204,13 +205,13 @@ Public Class pnlBB101
                 ' of 365 passes; a first day of 150 fails.
                 If (tsdDoc.SimulationData).firstDay > 121 Or (tsdDoc.SimulationData).lastDay < 273 Then
                     MsgBox("Simulation results do not contain all required days (121 - 273).")
+                    If tsdDoc IsNot reportGlobals.tsdDoc Then FileAccess.ClearCOMObject(tsdDoc)
                     Return False
                 End If
 
                 ' now we have the tsd
                 Dim tsdEntry As TSDItem = New TSDItem
-                ' Only the file name is kept. "C:/proj/b.tsd" becomes "b.tsd". filterTreeView
-                ' matches zones to their file by this name.
+                ' Only the file name is kept, for the tree labels. "C:/proj/b.tsd" becomes "b.tsd".
                 tsdEntry.name = tsdfile.Replace("/", "\").Split("\"c).Last
                 model.Add(tsdEntry)
 
@@ -335,8 +336,12 @@ Public Class pnlBB101
                 If File.Exists(XMLpath.Insert(XMLpath.Length, "\" + tsdname)) Then
                     Dim fileReader As StreamReader = New StreamReader(XMLpath.Insert(XMLpath.Length, "\" + tsdname))
                     Dim ser As XmlSerializer = New XmlSerializer(GetType(BB101ZoneItemXmlList))
-                    Dim reader As BB101ZoneItemXmlList = DirectCast(ser.Deserialize(fileReader), BB101ZoneItemXmlList)
-                    fileReader.Close()
+                    Dim reader As BB101ZoneItemXmlList
+                    Try
+                        reader = DirectCast(ser.Deserialize(fileReader), BB101ZoneItemXmlList)
+                    Finally
+                        fileReader.Close()
+                    End Try
 
                     Dim zoneitemTSD As Dictionary(Of String, pnlBB101.ZoneItem) = New Dictionary(Of String, pnlBB101.ZoneItem)()
 
@@ -651,7 +656,6 @@ Public Class pnlBB101
 
         'Add the filtered nodes to the appropriate Filtered Model
         For Each tsdEntry As TSDItem In model
-            Dim parentName As String = tsdEntry.name.Replace("/", "\").Split("\"c).Last
             ' ImageList key lookup ignores case, so "TSDDoc" and "Zone" find the "tsddoc" and
             ' "zone" images.
             Dim ParentTSD As TreeItem = New TreeItem(tsdEntry.name, imgs.Images.Item("TSDDoc"), tsdEntry)
@@ -661,8 +665,8 @@ Public Class pnlBB101
                 Dim zone As ZoneItem = DirectCast(itm, ZoneItem)
                 Dim ZoneNode As TreeItem = New TreeItem(zone.name, imgs.Images.Item("Zone"), zone)
 
-                ' Zones are assigned to a file node by file name, not by reference.
-                If zone.tsd.name = parentName Then
+                ' Zones are assigned to a file node by reference, not by file name.
+                If zone.tsd Is tsdEntry Then
                     If zone.export = True Then
                         ParentTSD2.Nodes.Add(ZoneNode)
                     Else
