@@ -116,21 +116,22 @@ Public Class pnlBB101_2016
                     ' TBD openReadOnly reports failure as 0, while the TSD call returns a Boolean.
                     If tbdDoc.openReadOnly(tbdfile) = 0 Then
                         CYDAFEN.Controls.FileAccess.ClearCOMObject(tbdDoc)
-                        CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
+                        If tsdDoc IsNot reportGlobals.tsdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
                         Throw New Exception(RM.GetString("pnlBB101_2016_TBDFileNotFound"))
                     End If
                 End If
 
                 'Check if DSY file is used in tbd.
                 If Not tbdDoc.Building.GetWeatherYear.name.Contains("DSY") Then
-                    CYDAFEN.Controls.FileAccess.ClearCOMObject(tbdDoc)
-                    CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
+                    If tbdDoc IsNot reportGlobals.tbdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tbdDoc)
+                    If tsdDoc IsNot reportGlobals.tsdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
                     Throw New Exception(RM.GetString("pnlBB101_2016_DSYNotUsed"))
                 End If
 
                 ' This failure returns False without a message and skips the outer Catch.
                 If Not CYDAFEN.Controls.FileAccess.TryOpenFileReadOnly(tbdfile, False) Then
-                    CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
+                    If tbdDoc IsNot reportGlobals.tbdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tbdDoc)
+                    If tsdDoc IsNot reportGlobals.tsdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
                     tsdDoc = Nothing
                     Return False
                 End If
@@ -139,7 +140,8 @@ Public Class pnlBB101_2016
                 ' passes, while 122..300 or 100..272 fails.
                 If tsdDoc.SimulationData.firstDay > 121 Or tsdDoc.SimulationData.lastDay < 273 Then
                     MsgBox("Simulation results do not contain all required days (121 - 273).")
-                    CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
+                    If tbdDoc IsNot reportGlobals.tbdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tbdDoc)
+                    If tsdDoc IsNot reportGlobals.tsdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
                     tsdDoc = Nothing
                     Return False
                 End If
@@ -235,13 +237,17 @@ Public Class pnlBB101_2016
                 If noGroupModel.zones.Count > 0 Then
                     tsdModel.groups.Add(noGroupModel.name, noGroupModel)
                 End If
-                ' Only documents opened in this loop are released. The shared one stays with
+                ' Only documents opened in this loop are released. The shared ones stay with
                 ' reportGlobals.
                 If tsdDoc IsNot reportGlobals.tsdDoc Then
                     CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
                 End If
+                If tbdDoc IsNot reportGlobals.tbdDoc Then
+                    CYDAFEN.Controls.FileAccess.ClearCOMObject(tbdDoc)
+                End If
 
                 tsdDoc = Nothing
+                tbdDoc = Nothing
             Next
             For Each tsdModel As TSDItem In Me.model
                 ' node is the file's node in the available tree. node2 is its node in the report
@@ -274,18 +280,19 @@ Public Class pnlBB101_2016
 
             Try
                 ' The saved XML is looked up from the first file only. For example, "C:\p\job.tsd"
-                ' gives "C:\p\Report XMLs\jobBB101_2016.xml". A path with no backslash makes
+                ' gives "C:\p\Report XMLs\jobBB101_2016.xml". A path with no slash makes
                 ' Substring throw, which the Catch below handles. Only a lower-case ".tsd"
                 ' extension is replaced.
-                Dim lastIndx As Integer = tsdfiles.First.LastIndexOf("\")
-                Dim xmlPath As String = tsdfiles.First.Substring(0, lastIndx).Insert(lastIndx, "\Report XMLs")
+                Dim lastIndx As Integer = tsdfiles.First.Replace("/", "\").LastIndexOf("\")
+                Dim xmlPath As String = tsdfiles.First.Replace("/", "\").Substring(0, lastIndx).Insert(lastIndx, "\Report XMLs")
                 Dim xmlName As String = tsdfiles.First.Replace("\", "/").Split("/"c).Last.Replace(".tsd", "BB101_2016.xml")
                 Dim xmlFile As String = xmlPath.Insert(xmlPath.Length, "\" + xmlName)
                 If File.Exists(xmlFile) Then
-                    Dim xmlReader As New StreamReader(xmlFile)
-                    Dim deSerial As XmlSerializer = New XmlSerializer(GetType(BB101_2016XMLItem))
-                    Dim BB101_2016Item As BB101_2016XMLItem = CType(deSerial.Deserialize(xmlReader), BB101_2016XMLItem)
-                    xmlReader.Close()
+                    Dim BB101_2016Item As BB101_2016XMLItem
+                    Using xmlReader As New StreamReader(xmlFile)
+                        Dim deSerial As XmlSerializer = New XmlSerializer(GetType(BB101_2016XMLItem))
+                        BB101_2016Item = CType(deSerial.Deserialize(xmlReader), BB101_2016XMLItem)
+                    End Using
 
                     Dim zoneDictionary As New Dictionary(Of String, ZoneItem)
                     For Each z As ZoneItem In BB101_2016Item.BB101_2016ZoneItemList
