@@ -52,13 +52,13 @@ Public Class pnlDFES
         tvwReportZones.Columns(2).Header = String.Format("Wind Speed ({0})", convUnit.GetUnitString)
         tvwReportZones.Columns(2).IsVisible = False
 
+        Dim tsd As TSDDocument = Nothing
         Try
 
             model.Clear()
             zonesModel.Nodes.Clear()
             reportModel.Nodes.Clear()
 
-            Dim tsd As TSDDocument
             tsd = reportGlobals.tsdDoc
 
             ' An empty list falls back to FilePath. This adds it to the caller's list.
@@ -83,7 +83,7 @@ Public Class pnlDFES
                 ' If the simulation's building file cannot be opened read-only, the load stops and
                 ' returns False.
                 If CYDAFEN.Controls.FileAccess.TryOpenFileReadOnly(tsd.SimulationData.buildingPath, False) = False Then
-                    CYDAFEN.Controls.FileAccess.ClearCOMObject(tsd)
+                    If tsd IsNot reportGlobals.tsdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tsd)
                     tsd = Nothing
                     Return False
                 End If
@@ -93,7 +93,7 @@ Public Class pnlDFES
                 ' Populate returns False.
                 If tsd.SimulationData.firstDay > 121 Or tsd.SimulationData.lastDay < 273 Then
                     MsgBox("Simulation results do not contain all required days (121 - 273).")
-                    CYDAFEN.Controls.FileAccess.ClearCOMObject(tsd)
+                    If tsd IsNot reportGlobals.tsdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tsd)
                     tsd = Nothing
                     Return False
                 End If
@@ -226,9 +226,12 @@ Public Class pnlDFES
 
                     Dim sr As StreamReader = New StreamReader(tsdfolder.Insert(tsdfolder.Length, String.Format("\{0}", xmlname)))
                     Dim xs As XmlSerializer = New XmlSerializer(GetType(DFESXMLItem))
-                    Dim xmlIn As DFESXMLItem = xs.Deserialize(CType(sr, TextReader))
-
-                    sr.Close()
+                    Dim xmlIn As DFESXMLItem = Nothing
+                    Try
+                        xmlIn = xs.Deserialize(CType(sr, TextReader))
+                    Finally
+                        sr.Close()
+                    End Try
                     'Saving the items that were selected before.
                     Dim zonedict As New Dictionary(Of String, ZoneItem)
                     For Each z As ZoneItem In xmlIn.DFESZoneItemList
@@ -309,6 +312,10 @@ Public Class pnlDFES
 
             Return True
         Catch ex As Exception
+            If tsd IsNot Nothing AndAlso tsd IsNot reportGlobals.tsdDoc Then
+                CYDAFEN.Controls.FileAccess.ClearCOMObject(tsd)
+            End If
+            tsd = Nothing
             MessageBox.Show(ex.Message.ToString, RM.GetString("Error_Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
