@@ -120,10 +120,12 @@ Public Class pnlDirectShading
 
     End Sub
     Public Function Populate(ByVal tbdfiles As List(Of String)) As Boolean
+        Dim tbdDoc_temp As TBD.TBDDocument = Nothing
         Try
             model.Clear()
             zonesModel.Nodes.Clear()
             reportModel.Nodes.Clear()
+            cmbShadingDay.Items.Clear()
 
             ' With no file given, FilePath is used and added to the caller's list. Only the first
             ' file is read.
@@ -131,7 +133,6 @@ Public Class pnlDirectShading
 
             Dim tbdfile As String = tbdfiles.First
 
-            Dim tbdDoc_temp As TBD.TBDDocument
             tbdDoc_temp = tbdDoc
             tbdDoc_temp = Nothing
             Retry.RetryAction(Sub() tbdDoc_temp = New TBD.TBDDocumentClass(), 5, 100)
@@ -284,15 +285,17 @@ Public Class pnlDirectShading
             ' "DS.xml". For example "C:\p\a.tbd" gives "C:\p\Report XMLs\aDS.xml". Any error here
             ' is swallowed, the restore stops where it failed, and the panel still loads.
             Try
-                Dim sep As Integer = tbdfiles.First.LastIndexOf("\")
-                Dim xmlPath As String = tbdfiles.First.Substring(0, sep).Insert(sep, "\" + "Report XMLs")
+                Dim sep As Integer = tbdfiles.First.Replace("/", "\").LastIndexOf("\")
+                Dim xmlPath As String = tbdfiles.First.Replace("/", "\").Substring(0, sep).Insert(sep, "\" + "Report XMLs")
                 Dim xmlFile As String = tbdfiles.First.Replace("\", "/").Split("/").Last.Replace(".tbd", "DS.xml")
                 If File.Exists(xmlPath.Insert(xmlPath.Length, "\" + xmlFile)) Then
-                    Dim reader As New StreamReader(CStr(xmlPath.Insert(xmlPath.Length, "\" + xmlFile)))
-                    Dim serializer As New XmlSerializer(GetType(DirectShadingXMLItem))
-                    Dim xmlSrcItem As DirectShadingXMLItem = serializer.Deserialize(reader)
+                    Dim xmlSrcItem As DirectShadingXMLItem = Nothing
+                    Using reader As New StreamReader(CStr(xmlPath.Insert(xmlPath.Length, "\" + xmlFile)))
+                        Dim serializer As New XmlSerializer(GetType(DirectShadingXMLItem))
+                        xmlSrcItem = serializer.Deserialize(reader)
 
-                    reader.Close()
+                        reader.Close()
+                    End Using
 
                     'Create a dictionary for DB import items
                     Dim dirShadeItemDict As New Dictionary(Of String, ZoneItem)
@@ -373,6 +376,8 @@ Public Class pnlDirectShading
             Return True
 
         Catch ex As Exception
+            If tbdDoc_temp IsNot Nothing AndAlso tbdDoc_temp IsNot tbdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tbdDoc_temp)
+            tbdDoc_temp = Nothing
             MessageBox.Show(ex.Message, RM.GetString("Error_Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
