@@ -90,7 +90,7 @@ Partial Public Class pnlDomOverheat
                     ' to 10 bounds are in the user's chosen unit, not in metres per second.
                     convWindSpeed.SetDisplayVal(number)
                     WindSpeedField = convWindSpeed.GetSIVal()
-                    DirectCast(ModelItem, ZoneItem).windspeed = WindSpeedField
+                    If Me.ModelItem IsNot Nothing AndAlso Me.ModelItem.Type = ModelItemType.Zone Then DirectCast(ModelItem, ZoneItem).windspeed = WindSpeedField
 
                 End If
             End Set
@@ -361,11 +361,14 @@ Partial Public Class pnlDomOverheat
                     tsdDoc = Nothing
                     'opens the tsd file for this loop using the tas API
                     CYDAFEN.Controls.Retry.RetryAction(Sub() tsdDoc = New TSD.TSDDocumentClass, 5, 100)
-                    If Not tsdDoc.openReadOnly(file) Then Throw New Exception(reportGlobals.FmtStr("TSDOpenError", file))
+                    If Not tsdDoc.openReadOnly(file) Then
+                        CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
+                        Throw New Exception(reportGlobals.FmtStr("TSDOpenError", file))
+                    End If
                 End If
 
                 If CYDAFEN.Controls.FileAccess.TryOpenFileReadOnly(tsdDoc.SimulationData.buildingPath, False) = False Then
-                    CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
+                    If tsdDoc IsNot reportGlobals.tsdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
                     tsdDoc = Nothing
                     Return False
                 End If
@@ -377,7 +380,7 @@ Partial Public Class pnlDomOverheat
                     ' The report needs a whole-year simulation: day 1 through day 365. Anything
                     ' shorter stops loading.
                     MessageBox.Show(reportGlobals.FmtStr("DomOverheat_TSDNotWholeYearError", tsdDoc.SimulationData.firstDay.ToString, tsdDoc.SimulationData.lastDay.ToString), reportGlobals.RM.GetString("Error1"), MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
+                    If tsdDoc IsNot reportGlobals.tsdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
                     tsdDoc = Nothing
                     Return False
                 End If
@@ -530,10 +533,12 @@ Partial Public Class pnlDomOverheat
                     fileExists = File.Exists(path.Insert(path.Length, "\" + xmlfilename))
                 End If
                 If fileExists Then
-                    Dim reader As New StreamReader(path.Insert(path.Length, "\" + xmlfilename))
-                    Dim xmlserializer1 As New XmlSerializer(GetType(DomOverheatXMLItem))
-                    Dim result1 As DomOverheatXMLItem = xmlserializer1.Deserialize(reader)
-                    reader.Close()
+                    Dim result1 As DomOverheatXMLItem
+                    Using reader As New StreamReader(path.Insert(path.Length, "\" + xmlfilename))
+                        Dim xmlserializer1 As New XmlSerializer(GetType(DomOverheatXMLItem))
+                        result1 = xmlserializer1.Deserialize(reader)
+                        reader.Close()
+                    End Using
                     Dim dictionary1 As New Dictionary(Of String, ZoneItem)
                     For Each item As ZoneItem In result1.DomOverheatZoneList
                         ' A GUID repeated in the saved file makes Add throw, and loading then
@@ -565,6 +570,7 @@ Partial Public Class pnlDomOverheat
                                 zoneItem.roomUse = dictionary1.Item(zoneItem.guid).roomUse
                                 zoneItem.systemType = dictionary1.Item(zoneItem.guid).systemType
                                 zoneItem.windspeed = dictionary1.Item(zoneItem.guid).windspeed
+                                zoneItem.CeilingFanSpeed = dictionary1.Item(zoneItem.guid).CeilingFanSpeed
                                 selectedZones.Add(zoneItem)
                             End If
                         End If
