@@ -94,6 +94,7 @@ Public Class pnlPercentileLoads
         End Property
     End Class
     Public Function Populate(ByVal tsdfiles As List(Of String)) As Boolean
+        Dim tsdDocument As TSD.TSDDocument = Nothing
         Try
             model.Clear()
             zonesModel.Nodes.Clear()
@@ -101,7 +102,7 @@ Public Class pnlPercentileLoads
             ' When tsdDoc is set, the first entry reads from it instead of opening tsdPath. Every
             ' later entry opens its own document, because tsdDocument is reset to Nothing at the
             ' end of each pass.
-            Dim tsdDocument As TSD.TSDDocument = tsdDoc
+            tsdDocument = tsdDoc
             ' An empty list falls back to the global file path. This adds to the caller's list.
             If tsdfiles.Count = 0 Then
                 tsdfiles.Add(reportGlobals.FilePath)
@@ -232,10 +233,12 @@ Public Class pnlPercentileLoads
             ' The trees keep whatever was already moved, and the expansion below is skipped.
             Try
                 If xmlExists Then
-                    Dim reader As New StreamReader(tsdFolder.Insert(tsdFolder.Length, "\" & xmlPath))
-                    Dim serializer As XmlSerializer = New XmlSerializer(GetType(PercentileLoadsXMLItem))
-                    Dim saveHolder As PercentileLoadsXMLItem = CType(serializer.Deserialize(reader), PercentileLoadsXMLItem)
-                    reader.Close()
+                    Dim saveHolder As PercentileLoadsXMLItem
+                    Using reader As New StreamReader(tsdFolder.Insert(tsdFolder.Length, "\" & xmlPath))
+                        Dim serializer As XmlSerializer = New XmlSerializer(GetType(PercentileLoadsXMLItem))
+                        saveHolder = CType(serializer.Deserialize(reader), PercentileLoadsXMLItem)
+                        reader.Close()
+                    End Using
                     ' A GUID that appears twice in the file makes Add throw, which lands in the
                     ' catch below.
                     Dim zoneGUIDs As New Dictionary(Of String, ZoneItem)
@@ -310,6 +313,10 @@ Public Class pnlPercentileLoads
             End If
             Return True
         Catch ex As Exception
+            If tsdDocument IsNot Nothing AndAlso Not tsdDocument Is tsdDoc Then
+                CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDocument)
+            End If
+            tsdDocument = Nothing
             MessageBox.Show(ex.Message.ToString, RM.GetString("Error_Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -563,13 +570,12 @@ Public Class pnlPercentileLoads
         filteredReportModel.Nodes.Clear()
         filteredZonesModel.Nodes.Clear()
         For Each tsdEntry In model
-            Dim tsdDocName As String = tsdEntry.name.Replace("/", "\").Split("\").Last
             ' ImageList key lookup is case-insensitive, so "TSDDoc" finds the "tsddoc" image.
             Dim tsdTreeItem As New TreeItem(tsdEntry.name, imgs.Images("TSDDoc"), tsdEntry)
             Dim tsdTreeItem2 As New TreeItem(tsdEntry.name, imgs.Images("TSDDoc"), tsdEntry)
             For Each item As ZoneItem In foundZoneNodes
                 Dim zoneTreeItem As New TreeItem(item.name, imgs.Images("Zone"), item)
-                If item.tsd.name = tsdDocName Then
+                If item.tsd Is tsdEntry Then
                     If item.export Then
                         tsdTreeItem2.Nodes.Add(zoneTreeItem)
                     Else
