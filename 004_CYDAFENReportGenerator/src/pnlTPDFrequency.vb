@@ -49,8 +49,18 @@ Public Class pnlTPDFrequency
         args.Band = _band
         args.GroupingOption = groupingOptionField
         args.OutputPeakData = ckbxOutputPeakData.Checked
-        args.StartDay = Int32.Parse(tbStartDay.Text)
-        args.EndDay = Int32.Parse(tbEndDay.Text)
+        Dim _startDay As Integer
+        Dim _endDay As Integer
+        If Not Int32.TryParse(tbStartDay.Text, _startDay) Then
+            MessageBox.Show("Please ensure the start day value is numeric")
+            Return False
+        End If
+        If Not Int32.TryParse(tbEndDay.Text, _endDay) Then
+            MessageBox.Show("Please ensure the end day value is numeric")
+            Return False
+        End If
+        args.StartDay = _startDay
+        args.EndDay = _endDay
         args.TBDScheduleOption = tbdScheduleField
         args.ScheduleType = IIf(rbTBDSchedules.Checked, TPDFrequencyScheduleOption.TBD, TPDFrequencyScheduleOption.ConnectedZone)
         If args.ScheduleType = TPDFrequencyScheduleOption.TBD Then
@@ -424,7 +434,7 @@ Public Class pnlTPDFrequency
             End If
         End If
 
-        SetEnableZoneOptions(True)
+        If selectedNodes.Count = 0 Then SetEnableZoneOptions(True)
 
     End Sub
     ''' <summary>
