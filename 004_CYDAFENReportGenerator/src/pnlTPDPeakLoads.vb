@@ -124,6 +124,7 @@ Public Class pnlTPDPeakLoads
 
         dragSource = DirectCast(sender, Controls.Tree.TreeViewAdv)
         dragSource.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
 
     Private Sub tv_DragOver(sender As Object, e As DragEventArgs) Handles tvExcluded.DragOver, tvIncluded.DragOver
@@ -181,6 +182,7 @@ Public Class pnlTPDPeakLoads
         For Each i As Controls.Tree.Node In matchedNodes
             If _hiddenExcluded.Contains(i) Then
                 _model.Nodes.Add(i)
+                _hiddenExcluded.Remove(i)
             End If
         Next
 
@@ -323,9 +325,12 @@ Public Class pnlTPDPeakLoads
     Private Function LoadReportOptions(path As String) As rptTPDPeakLoadOptions
         Dim x As New Xml.Serialization.XmlSerializer(GetType(rptTPDPeakLoadOptions))
         Dim reader As New IO.StreamReader(path)
-        Dim o As rptTPDPeakLoadOptions = x.Deserialize(reader)
-        reader.Close()
-        Return o
+        Try
+            Dim o As rptTPDPeakLoadOptions = x.Deserialize(reader)
+            Return o
+        Finally
+            reader.Close()
+        End Try
     End Function
 
     Private Sub RefreshUIFromReportObject()
