@@ -125,6 +125,7 @@ Public Class pnlTSDAnnualLoads
                 tsdfiles.Add(FilePath)
             End If
             For Each tsdfile As String In tsdfiles
+                Try
                 If _tsdDoc Is Nothing Then
                     _tsdDoc = Nothing
                     Retry.RetryAction(Sub() _tsdDoc = New TSDDocumentClass(), 5, 100)
@@ -208,12 +209,14 @@ Public Class pnlTSDAnnualLoads
                 If zoneGroupItem.zones.Count > 0 Then
                     theTsdItem.groups.Add(zoneGroupItem.name, zoneGroupItem)
                 End If
+                Finally
                 ' Only a document opened in this loop is released. The shared tsdDoc is left
                 ' alone.
-                If _tsdDoc IsNot tsdDoc Then
+                If _tsdDoc IsNot Nothing AndAlso _tsdDoc IsNot tsdDoc Then
                     CYDAFEN.Controls.FileAccess.ClearCOMObject(_tsdDoc)
                 End If
                 _tsdDoc = Nothing
+                End Try
             Next
             For Each theTsdItem In model
 
@@ -263,9 +266,13 @@ Public Class pnlTSDAnnualLoads
                         'intialize item serializer
                         Dim alFileSerializer As New XmlSerializer(GetType(ALXMLItem))
                         'get things from serializer, cast as an item
-                        Dim alItem As ALXMLItem = CType(alFileSerializer.Deserialize(alFileStream), ALXMLItem)
-                        'close filestream
-                        alFileStream.Close()
+                        Dim alItem As ALXMLItem
+                        Try
+                            alItem = CType(alFileSerializer.Deserialize(alFileStream), ALXMLItem)
+                        Finally
+                            'close filestream
+                            alFileStream.Close()
+                        End Try
                         'extract key values
                         Dim GUIDAndFactors As New Dictionary(Of String, ZoneItem)
                         ' GUIDAndFactors is keyed by GUID alone. A GUID listed twice in the XML
@@ -755,13 +762,12 @@ Public Class pnlTSDAnnualLoads
         filteredReportModel.Nodes.Clear()
         filteredZonesModel.Nodes.Clear()
         For Each tsdEntry As TSDItem In model
-            Dim tsdName As String = tsdEntry.name.Replace("/", "\").Split("\"c).Last
             Dim tsdZoneItemNode As New TreeItem(tsdEntry.name, imgs.Images.Item("TSDDoc"), tsdEntry)
             Dim tsdZoneItemNode2 As New TreeItem(tsdEntry.name, imgs.Images.Item("TSDDoc"), tsdEntry)
 
             For Each zoneEntry As ZoneItem In foundZoneNodes
                 Dim zoneNode As New TreeItem(zoneEntry.name, imgs.Images.Item("Zone"), zoneEntry)
-                If zoneEntry.tsd.name = tsdName Then
+                If zoneEntry.tsd Is tsdEntry Then
                     If zoneEntry.export Then
                         tsdZoneItemNode2.Nodes.Add(zoneNode)
                     Else
