@@ -162,6 +162,7 @@ Public Class pnlTSDPeakLoads
             ' The first pass reads from tsdDoc when it is set; rb is cleared at the end of every
             ' pass, so each later file is opened as a new document.
             For Each f In tsdfiles
+                Try
                 'opening a TSD several times in a row sometimes results in access denied error in TSDServer
                 'so, release TSDServer first to ensure it is reopened every time, then reconnect
                 If rb Is Nothing Then
@@ -256,11 +257,13 @@ Public Class pnlTSDPeakLoads
                 If othergroup.zones.Count > 0 Then
                     tsdItem.groups.Add(othergroup.name, othergroup)
                 End If
+                Finally
                 ' Only documents created here are released; tsdDoc is left to its owner.
-                If rb IsNot tsdDoc Then
+                If rb IsNot Nothing AndAlso rb IsNot tsdDoc Then
                     CYDAFEN.Controls.FileAccess.ClearCOMObject(rb)
                 End If
                 rb = Nothing
+                End Try
             Next
             'now create model items
             For Each tsdItem In model
@@ -287,7 +290,7 @@ Public Class pnlTSDPeakLoads
             'Import previously saved report
             Try
                 For Each tsdItem In model
-                    Dim xmlFileName As String = tsdItem.filepath.Substring(0, tsdItem.filepath.LastIndexOf("\")).Insert(tsdItem.filepath.LastIndexOf("\"), "\Report XMLs")
+                    Dim xmlFileName As String = tsdItem.filepath.Replace("/", "\").Substring(0, tsdItem.filepath.Replace("/", "\").LastIndexOf("\")).Insert(tsdItem.filepath.Replace("/", "\").LastIndexOf("\"), "\Report XMLs")
                     Dim xmlFile As String
                     If TypeField = reportEnums.ReportType.PeakLoads Then
                         xmlFile = tsdItem.filepath.Replace("\", "/").Split("/").Last.Replace(".tsd", "PL.xml")
@@ -299,9 +302,13 @@ Public Class pnlTSDPeakLoads
 
                     If File.Exists(xmlFileName.Insert(xmlFileName.Length, "\" + xmlFile)) = True Then
                         Dim sr As StreamReader = New StreamReader(xmlFileName.Insert(xmlFileName.Length, "\" + xmlFile))
-                        Dim xmlNwSerializer As XmlSerializer = New XmlSerializer(GetType(PeakLoadsXMLItem))
-                        Dim savedReport As PeakLoadsXMLItem = CType(xmlNwSerializer.Deserialize(sr), PeakLoadsXMLItem)
-                        sr.Close()
+                        Dim savedReport As PeakLoadsXMLItem = Nothing
+                        Try
+                            Dim xmlNwSerializer As XmlSerializer = New XmlSerializer(GetType(PeakLoadsXMLItem))
+                            savedReport = CType(xmlNwSerializer.Deserialize(sr), PeakLoadsXMLItem)
+                        Finally
+                            sr.Close()
+                        End Try
                         ' Import settings from XML file
                         Dim previousZones As New Dictionary(Of String, ZoneItem)
 
@@ -721,7 +728,7 @@ Public Class pnlTSDPeakLoads
         filteredReportModel.Nodes.Clear()
         filteredZonesModel.Nodes.Clear()
         For Each tsdItem In model
-            ' Zones are matched to a file by its name, not by its full path.
+            ' Zones are matched to the file item they were read from.
             Dim name As String = tsdItem.name.Replace("/", "\").Split("\").Last
             Dim toAddFiltered As New TreeItem(tsdItem.name, imgs.Images.Item("TSDDoc"), tsdItem)
             Dim toAddCurrent As New TreeItem(tsdItem.name, imgs.Images.Item("TSDDoc"), tsdItem)
@@ -729,7 +736,7 @@ Public Class pnlTSDPeakLoads
             ' directly under its file, on the side given by its export flag.
             For Each zone As ZoneItem In foundZoneNodes
                 Dim toAdd As New TreeItem(zone.name, imgs.Images.Item("Zone"), zone)
-                If zone.tsd.name = name Then
+                If zone.tsd Is tsdItem Then
                     If zone.export = True Then
                         toAddCurrent.Nodes.Add(toAdd)
                     Else
