@@ -29,6 +29,7 @@ Public Class pnlTSDZoneLoadBreakdown
 
     Private _filepath As String = String.Empty
     Private _tbdPath As String = String.Empty
+    Private _dragSource As Object = Nothing
 
     ''' <summary>
     ''' Holds the error when Populate returns False, because Populate does not rethrow.
@@ -657,11 +658,13 @@ Public Class pnlTSDZoneLoadBreakdown
             tbPrecondDays.Text = data.PresimulationDays.ToString()
             cbFullYear.Checked = data.FullYearSimulation
 
-            For Each zoneName In data.IncludedZoneNames
-                If ZoneInclusionState.ContainsKey(zoneName) Then
-                    ZoneInclusionState(zoneName) = True 'Move the zone to the 'included' model next time the treeview is populated
-                End If
-            Next
+            If Not data.IncludedZoneNames Is Nothing Then
+                For Each zoneName In data.IncludedZoneNames
+                    If ZoneInclusionState.ContainsKey(zoneName) Then
+                        ZoneInclusionState(zoneName) = True 'Move the zone to the 'included' model next time the treeview is populated
+                    End If
+                Next
+            End If
 
             If Not data.ZoneSelections Is Nothing Then
                 For Each sel In data.ZoneSelections
@@ -871,6 +874,7 @@ Public Class pnlTSDZoneLoadBreakdown
     Private Sub tvIncluded_DragDrop(sender As Object, e As DragEventArgs) Handles tvIncluded.DragDrop, tvExcluded.DragDrop
         ' The drop target sets the direction. The moved items are read from the other tree's
         ' selection, not from the drag data.
+        If sender Is _dragSource Then Return
         Dim includeItems = sender Is tvIncluded
         Dim selection = If(sender Is tvIncluded, tvExcluded, tvIncluded).SelectedNodes.Cast(Of Tree.TreeNodeAdv).ToList()
 
@@ -907,7 +911,9 @@ Public Class pnlTSDZoneLoadBreakdown
     Private Sub tvwItemDrag(sender As Object, e As ItemDragEventArgs) Handles tvIncluded.ItemDrag, tvExcluded.ItemDrag
         Dim tv As Tree.TreeViewAdv = TryCast(sender, Tree.TreeViewAdv)
         If Not tv Is Nothing Then
+            _dragSource = tv
             tv.DoDragDropSelectedNodes(DragDropEffects.Move)
+            _dragSource = Nothing
         End If
     End Sub
 
