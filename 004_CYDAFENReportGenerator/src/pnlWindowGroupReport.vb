@@ -129,10 +129,13 @@ Public Class pnlWindowGroupReport
                                                 End Sub, 5, 100)
                 ' A return of 0 from openReadOnly is treated as a failed open.
                 If tbdDoc.openReadOnly(tbdFile) = 0 Then
+                    CYDAFEN.Controls.FileAccess.ClearCOMObject(tbdDoc)
                     Throw New Exception(FmtStr("TBDOpenError", tbdFile))
                 End If
             End If
 
+            Dim t3dz As New T3DItem
+            Try
             If obt3d Is Nothing Then
                 If String.IsNullOrEmpty(tbdDoc.Building.path3DFile) Then
                     Throw New Exception(RM.GetString("WindowGroupReport_T3DFileNotFound"))
@@ -147,7 +150,6 @@ Public Class pnlWindowGroupReport
                 End If
             End If
 
-            Dim t3dz As New T3DItem
             ' Only the file name is kept, with either separator accepted. For example,
             ' "C:\proj\a.tbd" gives "a.tbd".
             t3dz.name = tbdFile.Replace("/", "\").Split("\").Last
@@ -191,7 +193,8 @@ Public Class pnlWindowGroupReport
                 i = i + 1
             End While
 
-            If obt3d IsNot t3dDoc Then
+            Finally
+            If obt3d IsNot Nothing AndAlso obt3d IsNot t3dDoc Then
                 CYDAFEN.Controls.FileAccess.ClearCOMObject(obt3d)
             End If
             obt3d = Nothing
@@ -200,6 +203,7 @@ Public Class pnlWindowGroupReport
                 CYDAFEN.Controls.FileAccess.ClearCOMObject(tbdDoc)
             End If
             tbdDoc = Nothing
+            End Try
 
 
             ' A model with no used windows or groups cannot be reported on.
@@ -237,11 +241,12 @@ Public Class pnlWindowGroupReport
                 Dim xmlNAme As String = tbdFile.Replace("\", "/").Split("/").Last.Replace(".tbd", "WGR.xml")
 
                 If File.Exists(xmlPath.Insert(xmlPath.Length, "\" & xmlNAme)) Then
-                    Dim xmlString As New StreamReader(xmlPath.Insert(xmlPath.Length, "\" & xmlNAme))
+                    Dim xmlImport As WindowGroupReportXMLItem
+                    Using xmlString As New StreamReader(xmlPath.Insert(xmlPath.Length, "\" & xmlNAme))
                     Dim serializer As New XmlSerializer(GetType(WindowGroupReportXMLItem))
-                    Dim xmlImport As WindowGroupReportXMLItem = CType(serializer.Deserialize(xmlString), WindowGroupReportXMLItem)
+                    xmlImport = CType(serializer.Deserialize(xmlString), WindowGroupReportXMLItem)
 
-                    xmlString.Close()
+                    End Using
 
                     Dim windowItemDict As New Dictionary(Of String, WindowItem)
 
@@ -557,7 +562,7 @@ Public Class pnlWindowGroupReport
         ' The filtered tree is shown only when the full model has nodes. With nothing selected,
         ' the report tree stays on the empty reportModel, so no bare model node appears there.
         If zonesModel.Nodes.Count > 0 Then tvwWindows.Model = filteredZonesModel
-        If reportModel.Nodes.Count > 0 Then tvwReportWindows.Model = filteredReportModel
+        If reportModel.Nodes.Count > 0 Then tvwReportWindows.Model = filteredReportModel Else tvwReportWindows.Model = reportModel
 
         tvwWindows.ExpandAll()
         tvwReportWindows.ExpandAll()
