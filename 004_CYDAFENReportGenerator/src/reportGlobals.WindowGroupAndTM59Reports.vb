@@ -33,6 +33,8 @@ Partial Public Module reportGlobals
 
         'open the TBD and T3D
         Dim openTbd As TBD.TBDDocument = tbdDoc
+        Dim openT3d As TAS3D.T3DDocument = t3dDoc
+        Try
         ' An already loaded TBD document is reused. Otherwise a new one is opened from filepath;
         ' only the object creation is retried (5, 100), not the open.
         If tbdDoc Is Nothing Then
@@ -43,7 +45,6 @@ Partial Public Module reportGlobals
             openTbd.open(filepath)
         End If
 
-        Dim openT3d As TAS3D.T3DDocument = t3dDoc
         If t3dDoc Is Nothing Then
             openT3d = Nothing
             Retry.RetryAction(New Action(Sub()
@@ -177,6 +178,15 @@ Partial Public Module reportGlobals
             genThread.ReportProgress(progressPct)
             CreateWindowGroupReport = True
         End If
+        Finally
+            ' Documents opened here are closed again; loaded documents are left open.
+            If tbdDoc Is Nothing AndAlso openTbd IsNot Nothing Then
+                openTbd.close()
+            End If
+            If t3dDoc Is Nothing AndAlso openT3d IsNot Nothing Then
+                openT3d.Close()
+            End If
+        End Try
 
     End Function
 
