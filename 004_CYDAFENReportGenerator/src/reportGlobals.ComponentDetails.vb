@@ -327,7 +327,7 @@ Partial Public Module reportGlobals
                             AddDataSourceItem(1, New objTPDSystem(sys, imgPath, steam, RM.GetString("SystemReport_WaterSupplyTemp"), steam.WaterSupplyTemp.ToString))
                             AddDataSourceItem(1, New objTPDSystem(sys, imgPath, steam, RM.GetString("SystemReport_RHSetpoint"), steam.Setpoint.ToString))
 
-                            Select Case steam.WaterFlowCapacityType
+                            Select Case steam.DutyType
                                 Case tpdSizedVariable.tpdSizedVariableNone
                                     AddDataSourceItem(1, New objTPDSystem(sys, imgPath, steam, RM.GetString("SystemReport_Duty"), RM.GetString("SystemReport_NotUsed")))
 

@@ -1172,6 +1172,7 @@ namespace TPD
     {
         public object Duty { get => Any("Duty"); }
         public object DutyFraction { get => Any("DutyFraction"); }
+        public object DutyType { get => Any("DutyType"); }
         public DesignConditionLoad GetDesignCondition(object a0) => (DesignConditionLoad)DesignOwner().Nth(typeof(DesignConditionLoad), a0);
         public int GetDesignConditionCount() => DesignOwner().Count(typeof(DesignConditionLoad));
         public ElectricalGroup GetElectricalGroup() => Obj<ElectricalGroup>("ElectricalGroup");
