@@ -311,7 +311,7 @@ Partial Public Module reportGlobals
 
             ' Cooling tower rows use umc, so they are shown in the flow rate unit rather than the
             ' duty unit.
-            CType(umc, TasConv.ITasUnit).SetSIVal(pcCT.MainAirFlowRate.Method)
+            CType(umc, TasConv.ITasUnit).SetSIVal(pcCT.MainAirFlowRate.Value)
             ' The Type of the main air flow rate picks the label: calculated gives flow rate,
             ' specified or sized gives sized flow rate, and unknown adds no row.
             Select Case pcCT.MainAirFlowRate.Type
@@ -342,7 +342,7 @@ Partial Public Module reportGlobals
             Dim pcDC As TPD.DryCooler = CType(pc, TPD.DryCooler)
 
             ' Dry coolers use umc and the same flow rate label mapping as cooling towers.
-            CType(umc, TasConv.ITasUnit).SetSIVal(pcDC.MaxFlowRate.Method)
+            CType(umc, TasConv.ITasUnit).SetSIVal(pcDC.MaxFlowRate.Value)
 
             Select Case pcDC.MaxFlowRate.Type
                Case TPD.tpdSizedVariable.tpdSizedVariableValue
