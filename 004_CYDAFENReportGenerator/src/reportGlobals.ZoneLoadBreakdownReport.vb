@@ -34,7 +34,7 @@ Partial Public Module reportGlobals ' Purposefully not an object
                     FilePath = FilesList.First
                     CreatePercentileLoadsReport(FilePath)
                     PDFLayout = PDFReportLayoutType.Landscape
-                Case ReportType.Frequency
+                Case ReportType.Frequency, ReportType.FrequencyLscp, ReportType.FrequencyExcel
                     FilePath = FilesList.First
                     'sets filepath global var
                     If CreateFrequencyReport(FilePath) = False Then
@@ -63,7 +63,7 @@ Partial Public Module reportGlobals ' Purposefully not an object
                 Case ReportType.PeakLoads
                     FilePath = FilesList.First
                     CreatePeakLoadsReport(FilePath)
-                Case ReportType.AnnualLoads
+                Case ReportType.AnnualLoads, ReportType.AnnualLoadsLscp
                     FilePath = FilesList.First
                     CreateAnnualLoadsReport(FilePath)
                     If TypeField = ReportType.AnnualLoadsLscp Then PDFLayout = PDFReportLayoutType.Landscape
@@ -430,6 +430,20 @@ Partial Public Module reportGlobals ' Purposefully not an object
             ' Every failure, including a file that cannot be opened or an empty FilesList, ends
             ' here: the message is shown and the run is marked cancelled, so no export happens and
             ' progress never reaches 100.
+            If ClientField = LaunchClient.TasManager Then
+                If tbdDoc IsNot Nothing Then
+                    CYDAFEN.Controls.FileAccess.ClearCOMObject(tbdDoc)
+                    tbdDoc = Nothing
+                End If
+                If t3dDoc IsNot Nothing Then
+                    CYDAFEN.Controls.FileAccess.ClearCOMObject(t3dDoc)
+                    t3dDoc = Nothing
+                End If
+                If tpdDoc IsNot Nothing Then
+                    CYDAFEN.Controls.FileAccess.ClearCOMObject(tpdDoc)
+                    tpdDoc = Nothing
+                End If
+            End If
             MsgBox(ex.Message)
             e.Cancel = True
         End Try
