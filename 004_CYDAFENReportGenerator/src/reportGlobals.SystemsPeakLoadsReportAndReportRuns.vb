@@ -81,9 +81,14 @@ Partial Public Module reportGlobals
             ' stay Nothing.
             Dim tbdDoc As TBDDocument = openTBDDocument(tbdPath)
 
-            TPDPeakLoads.AddTBDInfo(tbdDoc, ReportObjs)
-            t3dPath = tbdDoc.Building.path3DFile
-            tmyFilePath = tbdDoc.Building.GetWeatherYear.name
+            Try
+                TPDPeakLoads.AddTBDInfo(tbdDoc, ReportObjs)
+                t3dPath = tbdDoc.Building.path3DFile
+                tmyFilePath = tbdDoc.Building.GetWeatherYear.name
+            Finally
+                tbdDoc.close()
+                CYDAFEN.Controls.FileAccess.ClearCOMObject(tbdDoc)
+            End Try
         Else
             MessageBox.Show(RM.GetString("TBDFileNotFoundSomeInfoMissing"))
             tbdError = True
@@ -99,7 +104,12 @@ Partial Public Module reportGlobals
 
                 Dim t3dDoc As T3DDocument = openT3DDocument(t3dPath)
 
-                TPDPeakLoads.AddT3DInfo(t3dDoc, ReportObjs)
+                Try
+                    TPDPeakLoads.AddT3DInfo(t3dDoc, ReportObjs)
+                Finally
+                    t3dDoc.Close()
+                    CYDAFEN.Controls.FileAccess.ClearCOMObject(t3dDoc)
+                End Try
 
             ElseIf Not tbdError Then
                 MessageBox.Show(RM.GetString("Tas3DFileNotFoundSomeInformationWillBeMissingFromTheReport"))
@@ -179,7 +189,7 @@ Partial Public Module reportGlobals
 
         AddParameter("includeAirsideSchematics", options.AirsideDiagrams)
         ' In a custom date format, "/" is replaced by the current culture's date separator.
-        AddParameter("ReportGeneratedDate", Date.Now.ToString("yyyy/MM/dd HH: mm"))
+        AddParameter("ReportGeneratedDate", Date.Now.ToString("yyyy/MM/dd HH:mm"))
         AddParameter("T3DPath", t3dPath)
         AddParameter("TBDPath", tbdPath)
         AddParameter("TSDPath", tsdPath)
@@ -602,6 +612,7 @@ Partial Public Module reportGlobals
             Dim regLanguage As RegistryKey = My.Computer.Registry.CurrentUser.CreateSubKey("Software\CYDAFEN\TasManager\Language")
             If regLanguage IsNot Nothing Then
                 charSetToUse = CInt(regLanguage.GetValue("Language", 0))
+                regLanguage.Close()
             End If
 
             ' Only the low byte is used, so &H407 And 255 = &H7 gives de-DE. A missing value (0)
@@ -694,10 +705,11 @@ Partial Public Module reportGlobals
 
                 Dim FileString As String = filefolderString.Insert(filefolderString.Length, "\" + filenameString)
                 ' An existing file of the same name is overwritten.
-                Dim sw As New StreamWriter(FileString)
-                Dim Xs As New XmlSerializer(_XMLItemType, New XmlRootAttribute(_XMLItemTypeString))
-                Xs.Serialize(sw, _XMLItem)
-                sw.Close()
+                Using sw As New StreamWriter(FileString)
+                    Dim Xs As New XmlSerializer(_XMLItemType, New XmlRootAttribute(_XMLItemTypeString))
+                    Xs.Serialize(sw, _XMLItem)
+                    sw.Close()
+                End Using
             End If
 
             Return True
