@@ -243,8 +243,10 @@ Partial Public Module reportGlobals
                 genThread.ReportProgress(ii)
             Next
         Else
-            ProgBarProportion = (1.0 / DFESStorageConstructDict.Count) * 24
-            ii += ProgBarProportion
+            If DFESStorageConstructDict.Count > 0 Then
+                ProgBarProportion = (1.0 / DFESStorageConstructDict.Count) * 24
+                ii += ProgBarProportion
+            End If
             genThread.ReportProgress(ii)
         End If
 
@@ -264,6 +266,8 @@ Partial Public Module reportGlobals
         ' This check runs before the hide flags are looked at, so even a CO2-only report needs
         ' weather in the building file.
         If ThisWeatherYear Is Nothing Then
+            Controls.FileAccess.ClearCOMObject(tbdDocument)
+            If tsdDocument IsNot tsdDoc Then Controls.FileAccess.ClearCOMObject(tsdDocument)
             Throw New Exception("The source TBD file does Not contain any weather.")
         End If
 
@@ -285,8 +289,10 @@ Partial Public Module reportGlobals
                 Next
             End If
 
-            ProgBarProportion = (1.0 / DFESStorageConstructDict.Count) * 5.0
-            ii += ProgBarProportion
+            If DFESStorageConstructDict.Count > 0 Then
+                ProgBarProportion = (1.0 / DFESStorageConstructDict.Count) * 5.0
+                ii += ProgBarProportion
+            End If
             genThread.ReportProgress(ii)
 
             TM52Mod.calculateTM52Results(DFESObjDFESDict, DFESStorageConstructDict, TM52Hours, ii, MatchingZoneNameList, 2, OutputDayByDay, TM52TotalResults, genThread)
@@ -309,8 +315,10 @@ Partial Public Module reportGlobals
                 Next
             End If
         Else
-            ProgBarProportion = (1.0 / DFESStorageConstructDict.Count) * 29.0
-            ii += ProgBarProportion
+            If DFESStorageConstructDict.Count > 0 Then
+                ProgBarProportion = (1.0 / DFESStorageConstructDict.Count) * 29.0
+                ii += ProgBarProportion
+            End If
             genThread.ReportProgress(ii)
         End If
 
@@ -412,8 +420,10 @@ Partial Public Module reportGlobals
         Dim xmlitem As New BB101_2016XMLItem() With {.BB101_2016Args = TryCast(args, pnlBB101_2016ArgClass),
                                                    .BB101_2016ZoneItemList = MatchingZoneList}
 
-        ' If the XML can't be written, the function returns before releasing the documents below.
+        ' If the XML can't be written, the documents are released and the function returns.
         If Not CreateXML(xmlitem, GetType(BB101_2016XMLItem), "BB101_2016XMLItem", FilePath, "BB101_2016.xml", ".tsd") Then
+            Controls.FileAccess.ClearCOMObject(tbdDocument)
+            If tsdDocument IsNot tsdDoc Then Controls.FileAccess.ClearCOMObject(tsdDocument)
             c = False
             Return c
         End If
@@ -424,9 +434,10 @@ Partial Public Module reportGlobals
         ' into report items.
         Controls.FileAccess.ClearCOMObject(tbdDocument)
         tbdDocument = Nothing
-        Controls.FileAccess.ClearCOMObject(tsdDocument)
+        If tsdDocument IsNot tsdDoc Then Controls.FileAccess.ClearCOMObject(tsdDocument)
         tsdDocument = Nothing
 
+        c = True
         Return c
     End Function
 
