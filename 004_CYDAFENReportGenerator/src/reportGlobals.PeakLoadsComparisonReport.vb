@@ -338,8 +338,8 @@ Partial Public Module reportGlobals
             Case 152 To 181 : Return 6
             Case 182 To 212 : Return 7
             Case 213 To 243 : Return 8
-            Case 244 To 274 : Return 9
-            Case 275 To 304 : Return 10
+            Case 244 To 273 : Return 9
+            Case 274 To 304 : Return 10
             Case 305 To 334 : Return 11
             Case 335 To 365 : Return 12
 
