@@ -177,12 +177,15 @@ Partial Public Module reportGlobals
                         Dim new_image = New Bitmap(width, height)
                         Dim canvas = System.Drawing.Graphics.FromImage(new_image)
                         canvas.DrawImage(bimg, 0, 0, new_image.Width + 1, new_image.Height + 1)
+                        canvas.Dispose()
                         ' The resized file name extends the png path, and both files are recorded
                         ' in tempFileList.
                         bitmapFilePath += "_resized.bmp"
                         tempFileList.Add(bitmapFilePath, )
                         new_image.Save(bitmapFilePath)
+                        new_image.Dispose()
                     End If
+                    bimg.Dispose()
                     Dim Obj = New objTPDSystem(tpdSystem, bitmapFilePath)
                     For k = 1 To tpdSystem.GetComponentCount()
                         Dim component = tpdSystem.GetComponent(k)
@@ -222,6 +225,9 @@ Partial Public Module reportGlobals
             For i = 1 To tpdDoc.EnergyCentre.GetPlantRoomCount
                 Dim pl = tpdDoc.EnergyCentre.GetPlantRoom(i)
                 Dim plName As String = pl.Name
+                For Each Ch As Char In System.IO.Path.GetInvalidFileNameChars()
+                    plName = plName.Replace(Ch, "")
+                Next
                 Dim bitmapFilePath As String = plName.Replace(":", "") + ".png"
                 bitmapFilePath = Path.GetTempPath() + "/" + bitmapFilePath
                 tempFileList.Add(bitmapFilePath, )
@@ -238,10 +244,13 @@ Partial Public Module reportGlobals
                     Dim new_image = New Bitmap(width, height)
                     Dim canvas = System.Drawing.Graphics.FromImage(new_image)
                     canvas.DrawImage(bimg, 0, 0, new_image.Width + 1, new_image.Height + 1)
+                    canvas.Dispose()
                     bitmapFilePath += "_resized.bmp"
                     tempFileList.Add(bitmapFilePath, )
                     new_image.Save(bitmapFilePath)
+                    new_image.Dispose()
                 End If
+                bimg.Dispose()
                 Dim Obj = New objTPDSystem(pl, bitmapFilePath, i)
                 For j = 1 To pl.GetComponentCount()
                     Dim component As TPD.PlantComponent = pl.GetComponent(j)
@@ -436,6 +445,7 @@ Partial Public Module reportGlobals
 
                 allData.Add(reader.ReadLine())
             End While
+            reader.Close()
             For Each j In allData
                 Dim k = j.Split(vbTab)
                 Dim item As New objTPDCompare()
