@@ -108,8 +108,8 @@ Partial Public Module reportGlobals
                 dbEquipment = 0
                 dbLighting = 0
             Else
-                ' The totals accumulate across every comparison file: heating of 100 in one file
-                ' and 120 in another gives CP_Heating 220.
+                ' The totals accumulate across every comparison file and are averaged below: heating
+                ' of 100 in one file and 120 in another gives CP_Heating 110.
                 For Each tpdc In AllFile.Last
                     dbHeating += tpdc.Heating
                     dbCooling += tpdc.Cooling
@@ -123,6 +123,11 @@ Partial Public Module reportGlobals
         'add defualts for extra column data
         If count > 2 Then
             AddParameter("FileName2", "90.1 Baseline Average")
+            dbHeating /= (count - 1)
+            dbCooling /= (count - 1)
+            dbAuxiliary /= (count - 1)
+            dbEquipment /= (count - 1)
+            dbLighting /= (count - 1)
         Else
             ' Backslashes are turned into slashes so the split keeps only the text after the last
             ' separator.
