@@ -77,7 +77,7 @@ Partial Public Module reportGlobals
             If file.EndsWith(".tsd") Then
                 If Controls.FileAccess.TryOpenFileReadOnly(file, False) = False Then
                     For Each doc As TSD.TSDDocument In TsdList
-                        CYDAFEN.Controls.FileAccess.ClearCOMObject(doc)
+                        If Not doc Is tsdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(doc)
                     Next
                     Return False
                 Else
@@ -120,11 +120,17 @@ Partial Public Module reportGlobals
             If AnnualFirstDay = -1 Then
                 AnnualFirstDay = tsdItem.SimulationData.firstDay
             ElseIf Not AnnualFirstDay = tsdItem.SimulationData.firstDay Then
+                For Each doc As TSD.TSDDocument In TsdList
+                    If Not doc Is tsdDoc Then Controls.FileAccess.ClearCOMObject(doc)
+                Next
                 Throw New System.Exception(RM.GetString("Error10_TSDFilesDifferentTimePeriod"))
             End If
             If AnnualLastDay = -1 Then
                 AnnualLastDay = tsdItem.SimulationData.lastDay
             ElseIf Not AnnualLastDay = tsdItem.SimulationData.lastDay Then
+                For Each doc As TSD.TSDDocument In TsdList
+                    If Not doc Is tsdDoc Then Controls.FileAccess.ClearCOMObject(doc)
+                Next
                 Throw New System.Exception(RM.GetString("Error10_TSDFilesDifferentTimePeriod"))
             End If
             'find all zones that the object model requires
@@ -219,7 +225,7 @@ Partial Public Module reportGlobals
             Dim zone As ZoneAnnualLoads = kvp.Value
             Dim annualZone As New objAnnual
             AnnualLoadsMod.ALSetInformation(annualZone, zone, AnnualFirstDay, AnnualLastDay, objAnnual.LoadPeriod.Annual, ZoneNames)
-            If AnnualFirstDay > 1 Or AnnualLastDay > 365 Then
+            If AnnualFirstDay > 1 Or AnnualLastDay <> 365 Then
                 annualZone.partialData = True
             End If
             If MonthlyVal Then
