@@ -111,11 +111,17 @@ Partial Public Module reportGlobals
                 If firstDayVal = -1 Then
                     firstDayVal = .SimulationData.firstDay
                 ElseIf firstDayVal <> .SimulationData.firstDay Then
+                    For Each doc As KeyValuePair(Of S, TSD.TSDDocument) In tsdDocs
+                        If Not doc.Value Is reportGlobals.tsdDoc Then FileAccess.ClearCOMObject(doc.Value)
+                    Next
                     Throw (New Exception(RM.GetString("Error10_TSDFilesDifferentTimePeriod")))
                 End If
                 If lastDayVal = -1 Then
                     lastDayVal = .SimulationData.lastDay
                 ElseIf lastDayVal <> .SimulationData.lastDay Then
+                    For Each doc As KeyValuePair(Of S, TSD.TSDDocument) In tsdDocs
+                        If Not doc.Value Is reportGlobals.tsdDoc Then FileAccess.ClearCOMObject(doc.Value)
+                    Next
                     Throw (New Exception(RM.GetString("Error10_TSDFilesDifferentTimePeriod")))
                 End If
 
@@ -179,9 +185,9 @@ Partial Public Module reportGlobals
 
                     AnnualLoadsMod.ALSetInformation(datasource, Item.Value, firstDayVal, lastDayVal, objAnnual.LoadPeriod.Annual, ZoneNames)
 
-                    ' A period that starts after day 1 or ends past day 365 is flagged as partial
+                    ' A period that starts after day 1 or ends before day 365 is flagged as partial
                     ' data.
-                    If (firstDayVal > 1) Or (lastDayVal > 365) Then
+                    If (firstDayVal > 1) Or (lastDayVal < 365) Then
                         datasource.partialData = True
                     End If
 
@@ -407,6 +413,8 @@ Partial Public Module reportGlobals
             totalProgress += 1 / (endDay + 1 - startDay) * 50
             genThread.ReportProgress(totalProgress)
         Next
+
+        If Not tsdFile Is reportGlobals.tsdDoc Then FileAccess.ClearCOMObject(tsdFile)
 
         ' Initialise a new collection for result compilation.
         Dim rptList As New Collection
