@@ -235,9 +235,10 @@ Partial Public Module reportGlobals
             ' the export failed.
             bytes = ReportViewer.LocalReport.Render(mimeType, deviceInfo, encoding, fileNameExtension, streamids, streams, warnings)
             ' FileMode.Create replaces any existing file at this path.
-            Dim myFileStream As New System.IO.FileStream(path, IO.FileMode.Create)
-            myFileStream.Write(bytes, 0, bytes.Length)
-            myFileStream.Close()
+            Using myFileStream As New System.IO.FileStream(path, IO.FileMode.Create)
+                myFileStream.Write(bytes, 0, bytes.Length)
+                myFileStream.Close()
+            End Using
 
             ' A file that TryOpenFile cannot open is reported with the same message as a failed
             ' write.
@@ -266,9 +267,10 @@ Partial Public Module reportGlobals
         Try
             bytes = ReportViewer.LocalReport.Render(mimeType, Nothing, encoding, fileNameExtension, streamids, streams, warnings)
             ' FileMode.Create replaces any existing workbook at this path.
-            Dim myFileStream As New System.IO.FileStream(path, IO.FileMode.Create)
-            myFileStream.Write(bytes, 0, bytes.Length)
-            myFileStream.Close()
+            Using myFileStream As New System.IO.FileStream(path, IO.FileMode.Create)
+                myFileStream.Write(bytes, 0, bytes.Length)
+                myFileStream.Close()
+            End Using
 
             If CYDAFEN.Controls.FileAccess.TryOpenFile(path) = False Then
                 Throw New System.Exception(RM.GetString("Error5_ReportWriteFail"))
