@@ -127,6 +127,7 @@ Partial Public Module reportGlobals
             datLast = oRead.SimulationData.lastDay
 
             'check start and end date in range
+            If (startDay < datFirst OrElse endDay > datLast) AndAlso tsdDoc Is Nothing Then CYDAFEN.Controls.FileAccess.ClearCOMObject(oRead)
             If startDay < datFirst Then Throw New Exception(reportGlobals.RM.GetString("Error7_StartDayOutOfRange"))
             If endDay > datLast Then Throw New Exception(reportGlobals.RM.GetString("Error8_EndDayOutOfRange"))
 
@@ -1178,6 +1179,7 @@ Partial Public Module reportGlobals
                     End If
 
                     For Each objFreqData As objFrequency In vZones.Values
+                        StartVar = tmp
                         Dim ivar As Integer = var
                         While StartVar <= tmp1
                             unit.SetSIVal(StartVar)
@@ -1192,6 +1194,7 @@ Partial Public Module reportGlobals
                     For Each vMonth As Dictionary(Of String, objFrequency) In vMonths
                         StartVar = tmp
                         For Each objFreqData As objFrequency In vMonth.Values
+                            StartVar = tmp
                             Dim ivar As Integer = var
                             While StartVar <= tmp1
                                 unit.SetSIVal(StartVar)
@@ -1267,12 +1270,13 @@ Partial Public Module reportGlobals
 
                     Dim compText As String
                     If .iComp = 0 Then
-                        compText = ">"
-                    Else
                         compText = "≥"
+                    Else
+                        compText = ">"
                     End If
 
                     For Each objFreqData As objFrequency In vZones.Values
+                        StartVar = tmp
                         Dim ivar As Integer = var
                         While StartVar <= tmp1
                             unit.SetSIVal(StartVar)
@@ -1285,6 +1289,7 @@ Partial Public Module reportGlobals
                     For Each vMonth As Dictionary(Of String, objFrequency) In vMonths
                         StartVar = tmp
                         For Each objFreqData As objFrequency In vMonth.Values
+                            StartVar = tmp
                             Dim ivar As Integer = var
                             While StartVar <= tmp1
                                 unit.SetSIVal(StartVar)
@@ -1576,7 +1581,7 @@ Partial Public Module reportGlobals
 
 
             'Code for AioXML generator
-            CYDAFEN.Controls.FileAccess.ClearCOMObject(oRead)
+            If tsdDoc Is Nothing Then CYDAFEN.Controls.FileAccess.ClearCOMObject(oRead)
             oRead = Nothing
 
             Dim FreqItem As New FreqXMLItem
