@@ -36,6 +36,7 @@ Public Class rptAirsideSystemSummary
             ' For a 650 px wide diagram: 13.635435 - 0.5 * 650 * 0.0264583333 = 5.036477 cm. The
             ' padding goes negative for images wider than about 1031 px.
             Dim padding As Double = 0.5 * pageWidth - 0.5 * image.Width * scalingFactor
+            image.Dispose()
 
             Return padding & "cm"
         End Get
@@ -52,6 +53,7 @@ Public Class rptAirsideSystemSummary
             ' For a 200 px high diagram: 3.42317 - 2.645833 = 0.777337 cm. The padding goes
             ' negative for images taller than about 259 px.
             Dim padding As Double = 0.5 * pageHeight - 0.5 * image.Height * scalingFactor
+            image.Dispose()
 
             Return padding & "cm"
         End Get
