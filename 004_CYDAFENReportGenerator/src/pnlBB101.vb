@@ -327,8 +327,8 @@ Public Class pnlBB101
 
             Try
                 'Import the settings to the dialog
-                Dim findcharacter As Integer = tsdfiles.First.LastIndexOf("\")
-                Dim tsdpath = tsdfiles.First.Substring(0, findcharacter)
+                Dim findcharacter As Integer = tsdfiles.First.Replace("/", "\").LastIndexOf("\")
+                Dim tsdpath = tsdfiles.First.Replace("/", "\").Substring(0, findcharacter)
                 Dim XMLpath = tsdpath.Insert(findcharacter, ("\Report XMLs"))
                 Dim tsdname = tsdfiles.First.Replace("\", "/").Split("/"c).LastOrDefault.Replace(".tsd", "BB101.xml")
 

@@ -217,10 +217,9 @@ Public Class pnlDFES
             'Try to load an xml containing information for reports using our format.
             Try
                 ' The saved selection comes only from the first file. For "C:\p\x.tsd" the path is
-                ' "C:\p\Report XMLs\xDFES.xml". A path with no backslash makes Substring throw,
-                ' and that is reported below as an XML error.
-                Dim index As Integer = tsdfiles.First.LastIndexOf("\")
-                Dim tsdfolder As String = tsdfiles.First.Substring(0, index).Insert(index, "\Report XMLs")
+                ' "C:\p\Report XMLs\xDFES.xml".
+                Dim index As Integer = tsdfiles.First.Replace("/", "\").LastIndexOf("\")
+                Dim tsdfolder As String = tsdfiles.First.Replace("/", "\").Substring(0, index).Insert(index, "\Report XMLs")
                 Dim xmlname As String = tsdfiles.First.Replace("\", "/").Split("/").Last.Replace(".tsd", "DFES.xml")
                 If IO.File.Exists(tsdfolder.Insert(tsdfolder.Length, String.Format("\{0}", xmlname))) = True Then
 

@@ -520,10 +520,9 @@ Partial Public Class pnlDomOverheat
             ' even though both trees have already been built.
             Try
                 'We need to check if there is and Report XMLs folder. For the case where there are multiple tsd files, we use only the first one
-                Dim locationTSD = tsdfiles(0).LastIndexOf("\")
+                Dim locationTSD = tsdfiles(0).Replace("/", "\").LastIndexOf("\")
                 ' For example, "C:\proj\run.tsd" gives "C:\proj\Report XMLs" and "runDomOv2.xml".
-                ' A path with no backslash makes Substring throw, which lands in the catch below.
-                Dim path = tsdfiles(0).Substring(0, locationTSD).Insert(locationTSD, "\Report XMLs")
+                Dim path = tsdfiles(0).Replace("/", "\").Substring(0, locationTSD).Insert(locationTSD, "\Report XMLs")
                 Dim xmlfilename = tsdfiles(0).Replace("\", "/").Split("/"c).Last.Replace(".tsd", "DomOv2.xml")
                 Dim fileExists = File.Exists(path.Insert(path.Length, "\" + xmlfilename))
                 ' The DomOv2 file name is tried first. The DomOv name is used only when that file

@@ -223,10 +223,9 @@ Public Class pnlPercentileLoads
             ntxtStartDay.Text = tsdStartDay
             ntxtEndDay.Text = tsdEndDay
             ' The saved selection is looked up next to the first file only. For "C:\runs\a.tsd"
-            ' the path is "C:\runs\Report XMLs\aPCL.xml". A path with no backslash gives -1 here,
-            ' so Substring throws and the outer handler returns False.
-            Dim lastSlash As Integer = tsdfiles.First.LastIndexOf("\")
-            Dim tsdFolder As String = tsdfiles.First.Substring(0, lastSlash).Insert(lastSlash, "\Report XMLs")
+            ' the path is "C:\runs\Report XMLs\aPCL.xml".
+            Dim lastSlash As Integer = tsdfiles.First.Replace("/", "\").LastIndexOf("\")
+            Dim tsdFolder As String = tsdfiles.First.Replace("/", "\").Substring(0, lastSlash).Insert(lastSlash, "\Report XMLs")
             Dim xmlPath As String = tsdfiles.First.Replace("\", "/").Split("/").Last.Replace(".tsd", "PCL.xml")
             Dim xmlExists As Boolean = File.Exists(tsdFolder.Insert(tsdFolder.Length, "\" & xmlPath))
             ' A failure while reading the saved XML shows the populate error and returns False.

@@ -647,9 +647,9 @@ Public Class pnlTPDFrequency
 
     Private Sub LoadInputsFromXML()
         ' E.g. a FilePath of C:\Models\Office.tpd gives directory C:\Models\Report XMLs and file
-        ' OfficeTPDFreq.xml. A path with no "\" makes Substring throw.
-        Dim lastSlashIndex As Integer = reportGlobals.FilePath.LastIndexOf("\")
-        Dim directoryPath As String = reportGlobals.FilePath.Substring(0, lastSlashIndex).Insert(lastSlashIndex, "\Report XMLs")
+        ' OfficeTPDFreq.xml.
+        Dim lastSlashIndex As Integer = reportGlobals.FilePath.Replace("/", "\").LastIndexOf("\")
+        Dim directoryPath As String = reportGlobals.FilePath.Replace("/", "\").Substring(0, lastSlashIndex).Insert(lastSlashIndex, "\Report XMLs")
 
         '' string split based on rule that the file name can have no front slashes
         Dim fileName As String = reportGlobals.FilePath.Replace("\", "/").Split("/").Last.Replace(".tpd", "TPDFreq.xml")

@@ -248,12 +248,11 @@ Public Class pnlTSDAnnualLoads
                 For Each tsdEntry As TSDItem In model
                     Dim idx As Integer
 
-                    idx = tsdEntry.filepath.LastIndexOf("\")
+                    idx = tsdEntry.filepath.Replace("/", "\").LastIndexOf("\")
 
                     ' Example: "C:\p\b.tsd" is looked up as "C:\p\Report XMLs\bAL.xml", or
-                    ' "bALC.xml" for the comparison report. A path with no backslash gives idx -1,
-                    ' so Substring throws and the inner catch handles it.
-                    Dim xmlDirectory As String = tsdEntry.filepath.Substring(0, idx).Insert(idx, "\Report XMLs")
+                    ' "bALC.xml" for the comparison report.
+                    Dim xmlDirectory As String = tsdEntry.filepath.Replace("/", "\").Substring(0, idx).Insert(idx, "\Report XMLs")
                     Dim xmlFile As String
                     If TypeField = ReportType.AnnualLoads Then
                         xmlFile = tsdEntry.filepath.Replace("\", "/").Split("/"c).Last.Replace(".tsd", "AL.xml")

@@ -373,8 +373,8 @@ Public Class pnlTSDFrequency
             ' repeated GUID, schedule name or day type, since Dictionary.Add throws on a repeat.
             Try
                 'pull in xml config (only 1)
-                Dim startPos As Integer = tsdfiles.First.LastIndexOf("\")
-                Dim xmlDirectory As String = tsdfiles.First.Substring(0, startPos).Insert(startPos, "\Report XMLs")
+                Dim startPos As Integer = tsdfiles.First.Replace("/", "\").LastIndexOf("\")
+                Dim xmlDirectory As String = tsdfiles.First.Replace("/", "\").Substring(0, startPos).Insert(startPos, "\Report XMLs")
                 Dim xmlFile As String = tsdfiles.First.Replace("\", "/").Split("/"c).Last.Replace(".tsd", "Freq.xml") 'only reading file for one TSD
                 If System.IO.File.Exists(xmlDirectory.Insert(xmlDirectory.Length, "\" + xmlFile)) Then
                     Dim reader As New System.IO.StreamReader(xmlDirectory.Insert(xmlDirectory.Length, "\" + xmlFile))

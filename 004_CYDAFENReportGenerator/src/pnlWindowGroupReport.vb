@@ -233,10 +233,9 @@ Public Class pnlWindowGroupReport
 
             Try
                 ' Worked example: "C:\proj\a.tbd" gives xmlPath "C:\proj\Report XMLs" and xmlNAme
-                ' "aWGR.xml". Only a lower-case ".tbd" is replaced. A path with no backslash makes
-                ' Substring throw, which lands in the catch below.
-                Dim idx As Integer = tbdFile.LastIndexOf("\")
-                Dim xmlPath As String = tbdFile.Substring(0, idx).Insert(idx, "\Report XMLs")
+                ' "aWGR.xml". Only a lower-case ".tbd" is replaced.
+                Dim idx As Integer = tbdFile.Replace("/", "\").LastIndexOf("\")
+                Dim xmlPath As String = tbdFile.Replace("/", "\").Substring(0, idx).Insert(idx, "\Report XMLs")
 
                 Dim xmlNAme As String = tbdFile.Replace("\", "/").Split("/").Last.Replace(".tbd", "WGR.xml")
 

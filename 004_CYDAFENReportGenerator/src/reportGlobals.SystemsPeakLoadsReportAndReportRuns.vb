@@ -688,12 +688,10 @@ Partial Public Module reportGlobals
             ' True.
             If Not filepath.ToLowerInvariant.Equals("unsaved file") Then
 
-                Dim lastslash As Integer = filepath.LastIndexOf("\")
+                Dim lastslash As Integer = filepath.Replace("/", "\").LastIndexOf("\")
                 ' For C:\Proj\model.tpd with originalFileExtension ".tpd" and ShortHandName
-                ' "_PL.xml", the folder is C:\Proj\Report XMLs and the file is model_PL.xml. A
-                ' path with no backslash makes Substring throw, which ends in the error message
-                ' and False.
-                Dim filefolderString As String = filepath.Substring(0, lastslash).Insert(lastslash, "\Report XMLs")
+                ' "_PL.xml", the folder is C:\Proj\Report XMLs and the file is model_PL.xml.
+                Dim filefolderString As String = filepath.Replace("/", "\").Substring(0, lastslash).Insert(lastslash, "\Report XMLs")
 
                 ' Replace swaps every occurrence of the extension text in the name, not just the
                 ' trailing one.
