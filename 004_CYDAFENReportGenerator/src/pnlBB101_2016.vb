@@ -737,8 +737,6 @@ Public Class pnlBB101_2016
         filteredReportModel.Nodes.Clear()
         filteredZonesModel.Nodes.Clear()
         For Each tsdModel As TSDItem In model
-            ' model names are already bare file names, so this compares like with like.
-            Dim tsdName As String = tsdModel.name.Replace("/", "\").Split(New [Char]() {"\"c}).Last
 
             ' ImageList keys are matched without regard to case, so "TSDDoc" finds the "tsddoc"
             ' image.
@@ -748,7 +746,7 @@ Public Class pnlBB101_2016
             For Each zoneModel As ZoneItem In foundZoneNodes
                 Dim zoneNode As New TreeItem(zoneModel.name, imgs.Images("Zone"), zoneModel)
 
-                If zoneModel.tsd.name = tsdName Then
+                If zoneModel.tsd Is tsdModel Then
                     ' The export flag decides which tree the zone appears in.
                     If zoneModel.export Then
                         tsdNode2.Nodes.Add(zoneNode)

@@ -575,7 +575,6 @@ Public Class pnlDFES
         'When filtering, we create another model based on the two to avoid losing the model items.
 
         For Each tsditm In model
-            Dim tsdname As String = tsditm.name.Replace("/", "\").Split("\").Last
             ' ImageList key lookup ignores case, so "TSDDoc" finds the "tsddoc" image.
             Dim tree As New TreeItem(tsditm.name, imgs.Images("TSDDoc"), tsditm)
             Dim tree2 As New TreeItem(tsditm.name, imgs.Images("TSDDoc"), tsditm)
@@ -583,9 +582,8 @@ Public Class pnlDFES
             For Each fzn In foundZoneNodes
                 Dim z As ZoneItem = fzn
                 Dim zitem As New TreeItemZone(z.name, imgs.Images("Zone"), z)
-                ' tsditm.name is already the bare file name, so this comparison matches zones to
-                ' their own document.
-                If z.tsd.name = tsdname Then
+                ' Zones are matched to their own document by reference, not by file name.
+                If z.tsd Is tsditm Then
                     If z.export = True Then
                         tree2.Nodes.Add(zitem)
                     Else

@@ -954,15 +954,13 @@ Partial Public Class pnlDomOverheat
 
 
         For Each nss In model
-            ' Names were already stripped of their path in Populate, so this equals nss.name.
-            Dim tsdNameSimplifier = nss.name.Replace("/", "\").Split("\"c).Last
             ' ImageList key lookup ignores case, so "TSDDoc" and "Zone" find the same images as
             ' "tsddoc" and "zone".
             Dim tsdNode As New TreeItem(nss.name, imgs.Images("TSDDoc"), nss)
             Dim tsdNode2 As New TreeItem(nss.name, imgs.Images("TSDDoc"), nss)
             For Each zoneItem As ZoneItem In foundZoneNodes
                 Dim zoneNode As New TreeItem(zoneItem.name, imgs.Images("Zone"), zoneItem)
-                If zoneItem.tsd.name = tsdNameSimplifier Then
+                If zoneItem.tsd Is nss Then
                     If zoneItem.export Then
                         tsdNode2.Nodes.Add(zoneNode)
                     Else

@@ -1215,12 +1215,11 @@ Public Class pnlTSDFrequency
         filteredZonesModel.Nodes.Clear()
 
         For Each t As TSDItem In model
-            Dim tsdName As String = t.name.Replace("/", "\").Split("\"c).Last
             Dim tsdNode As New TreeItem(t.name, imgs.Images("TSDDoc"), t)
             Dim tsdNode2 As New TreeItem(t.name, imgs.Images("TSDDoc"), t)
             For Each zn As ZoneItem In foundZoneNodes
                 Dim zoneNode As New TreeItem(zn.name, imgs.Images("Zone"), zn)
-                If zn.tsd.name = tsdName Then
+                If zn.tsd Is t Then
                     If zn.export Then
                         tsdNode2.Nodes.Add(zoneNode)
                     Else
