@@ -268,6 +268,7 @@ Public Class objLEEDCBDMResult
         Dim objbm As System.Drawing.Bitmap
         objbm = zoneplan.DrawToImageFile(1500, 1500)
         setZoneImage(objbm)
+        objbm.Dispose()
     End Sub
 
 End Class

@@ -322,6 +322,7 @@ End Class
         bmp = zoneplan.DrawToImageFile(width, height)
 
         setZoneImage(bmp)
+        bmp.Dispose()
 
     End Sub
 

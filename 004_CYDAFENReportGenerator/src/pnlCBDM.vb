@@ -284,7 +284,9 @@ Public Class pnlCBDM
         fileDialog.Filter = "Image files (*.jpg, *.jpeg, *.bmp, *.png) | *.jpg; *.jpeg; *.bmp; *.png"
 
         If (fileDialog.ShowDialog() = DialogResult.OK) Then
-            selectedNodes(0).Result.setZoneImage(New System.Drawing.Bitmap(fileDialog.FileName))
+            Using bmp As New System.Drawing.Bitmap(fileDialog.FileName)
+                selectedNodes(0).Result.setZoneImage(bmp)
+            End Using
 
             tvwReportZones.Invalidate()
 
@@ -305,7 +307,9 @@ Public Class pnlCBDM
                     ' the first match wins. With "zone1.png" and "Zone1.jpg" both present,
                     ' whichever GetFiles lists first is used.
                     If System.String.Compare(IO.Path.GetFileNameWithoutExtension(f), n.Name, True) = 0 Then
-                        CType(n.Result, objNormalCBDMResult).setZoneImage(New System.Drawing.Bitmap(f))
+                        Using bmp As New System.Drawing.Bitmap(f)
+                            CType(n.Result, objNormalCBDMResult).setZoneImage(bmp)
+                        End Using
                         Exit For
                     End If
                 Next

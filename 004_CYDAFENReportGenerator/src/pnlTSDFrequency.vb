@@ -151,6 +151,7 @@ Public Class pnlTSDFrequency
                     ' An open failure throws; the outer Catch shows the message and Populate
                     ' returns False.
                     If Not (tsdDoc.openReadOnly(tsdfile)) Then
+                        FileAccess.ClearCOMObject(tsdDoc)
                         Throw New Exception(reportGlobals.FmtStr("TSDOpenError", tsdfile))
                     End If
                 End If
@@ -377,9 +378,10 @@ Public Class pnlTSDFrequency
                 Dim xmlDirectory As String = tsdfiles.First.Replace("/", "\").Substring(0, startPos).Insert(startPos, "\Report XMLs")
                 Dim xmlFile As String = tsdfiles.First.Replace("\", "/").Split("/"c).Last.Replace(".tsd", "Freq.xml") 'only reading file for one TSD
                 If System.IO.File.Exists(xmlDirectory.Insert(xmlDirectory.Length, "\" + xmlFile)) Then
-                    Dim reader As New System.IO.StreamReader(xmlDirectory.Insert(xmlDirectory.Length, "\" + xmlFile))
-                    Dim freqXML As FreqXMLItem = CType((New System.Xml.Serialization.XmlSerializer(GetType(FreqXMLItem))).Deserialize(reader), FreqXMLItem)
-                    reader.Close()
+                    Dim freqXML As FreqXMLItem
+                    Using reader As New System.IO.StreamReader(xmlDirectory.Insert(xmlDirectory.Length, "\" + xmlFile))
+                        freqXML = CType((New System.Xml.Serialization.XmlSerializer(GetType(FreqXMLItem))).Deserialize(reader), FreqXMLItem)
+                    End Using
                     Dim xmlZones As New Dictionary(Of String, ZoneItem)             'Make dictionary for zones-->use lookups instead of loop
                     For Each trueZone In freqXML.FreqZoneItemList
                         xmlZones.Add(trueZone.guid, trueZone)
