@@ -125,9 +125,9 @@ Public Class pnlBB101
 
     Public Function Populate(tsdfiles As List(Of String)) As Boolean
 
+        Dim tsdDoc As TSDDocument
+        Dim tbdDoc As TBDDocument
         Try
-            Dim tsdDoc As TSDDocument
-            Dim tbdDoc As TBDDocument
 
             model.Clear()
             zonesModel.Nodes.Clear()
@@ -154,6 +154,7 @@ Public Class pnlBB101
                                       End Sub, 5, 100)
                     If Not tsdDoc.openReadOnly(tsdfile) Then
                         FileAccess.ClearCOMObject(tsdDoc)
+                        tsdDoc = Nothing
                         Throw New Exception(reportGlobals.FmtStr("TSDOpenError", tsdfile))
                     End If
                 End If
@@ -412,6 +413,8 @@ Public Class pnlBB101
             Return True
 
         Catch ex As Exception
+            FileAccess.ClearCOMObject(tbdDoc)
+            If tsdDoc IsNot reportGlobals.tsdDoc Then FileAccess.ClearCOMObject(tsdDoc)
             MessageBox.Show(ex.Message.ToString, reportGlobals.RM.GetString("Error_Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try

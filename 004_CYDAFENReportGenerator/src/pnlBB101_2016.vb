@@ -85,14 +85,14 @@ Public Class pnlBB101_2016
     ''' showing a message, or when a file fails its checks.
     ''' </summary>
     Public Function Populate(ByVal tsdfiles As List(Of String)) As Boolean
+        Dim tbdDoc As TBD.TBDDocument = reportGlobals.tbdDoc
+        Dim tsdDoc As TSD.TSDDocument = reportGlobals.tsdDoc
         Try
             Me.model.Clear()
 
             Me.zonesModel.Nodes.Clear()
             Me.reportModel.Nodes.Clear()
 
-            Dim tbdDoc As TBD.TBDDocument = reportGlobals.tbdDoc
-            Dim tsdDoc As TSD.TSDDocument = reportGlobals.tsdDoc
             'Test if tsdfiles is empty
             If tsdfiles.Count = 0 Then tsdfiles.Add(reportGlobals.FilePath)
             For Each tsdfile In tsdfiles
@@ -104,6 +104,7 @@ Public Class pnlBB101_2016
                     Retry.RetryAction(Sub() tsdDoc = New TSD.TSDDocument, 5, 100)
                     If Not tsdDoc.openReadOnly(tsdfile) Then
                         CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
+                        tsdDoc = Nothing
                         Throw New Exception(FmtStr("TSDOpenError", tsdfile))
                     End If
                 End If
@@ -117,6 +118,8 @@ Public Class pnlBB101_2016
                     If tbdDoc.openReadOnly(tbdfile) = 0 Then
                         CYDAFEN.Controls.FileAccess.ClearCOMObject(tbdDoc)
                         If tsdDoc IsNot reportGlobals.tsdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
+                        tbdDoc = Nothing
+                        tsdDoc = Nothing
                         Throw New Exception(RM.GetString("pnlBB101_2016_TBDFileNotFound"))
                     End If
                 End If
@@ -125,6 +128,8 @@ Public Class pnlBB101_2016
                 If Not tbdDoc.Building.GetWeatherYear.name.Contains("DSY") Then
                     If tbdDoc IsNot reportGlobals.tbdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tbdDoc)
                     If tsdDoc IsNot reportGlobals.tsdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
+                    tbdDoc = Nothing
+                    tsdDoc = Nothing
                     Throw New Exception(RM.GetString("pnlBB101_2016_DSYNotUsed"))
                 End If
 
@@ -385,6 +390,8 @@ Public Class pnlBB101_2016
             Return True
 
         Catch ex As Exception
+            If tbdDoc IsNot reportGlobals.tbdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tbdDoc)
+            If tsdDoc IsNot reportGlobals.tsdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
             MessageBox.Show(ex.Message.ToString, RM.GetString("Error_Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
