@@ -522,6 +522,7 @@ Public Class pnlBB101
     Private Sub tvwZones_ItemDrag(sender As Object, e As ItemDragEventArgs) Handles tvwZones.ItemDrag
         dragSource = tvwZones
         tvwZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
     Private Sub tvwReportZones_DragDrop(sender As Object, e As DragEventArgs) Handles tvwReportZones.DragDrop
         ' drop on report zones tree view
@@ -602,6 +603,7 @@ Public Class pnlBB101
     Private Sub tvwReportZones_ItemDrag(sender As Object, e As ItemDragEventArgs) Handles tvwReportZones.ItemDrag
         dragSource = tvwReportZones
         tvwReportZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
 
 #End Region

@@ -407,12 +407,14 @@ Public Class pnlCBDM
 
         dragSource = tvwZones
         tvwZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
 
     Private Sub tvwReportZonesDrag(sender As Object, e As ItemDragEventArgs) Handles tvwReportZones.ItemDrag
         dragSource = tvwReportZones
 
         tvwReportZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
 
     Private Sub tvwReportZones_DragOver(sender As Object, e As DragEventArgs) Handles tvwReportZones.DragOver

@@ -480,6 +480,7 @@ Public Class pnlDirectShading
     Private Sub tvwZones_ItemDrag(sender As Object, e As System.Windows.Forms.ItemDragEventArgs) Handles tvwZones.ItemDrag
         dragSource = tvwZones
         tvwZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
     ''' <summary>
     ''' Moves the zones selected in the available tree into the report tree. The zones come from the
@@ -560,6 +561,7 @@ Public Class pnlDirectShading
     Private Sub tvwReportZones_ItemDrag(sender As Object, e As System.Windows.Forms.ItemDragEventArgs) Handles tvwReportZones.ItemDrag
         dragSource = tvwReportZones
         tvwReportZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
     Private Sub tlpZones_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles tlpZones.Paint
 

@@ -787,6 +787,7 @@ Partial Public Class pnlDomOverheat
     Private Sub tvwZones_ItemDrag(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemDragEventArgs) Handles tvwZones.ItemDrag
         dragSource = Me.tvwZones
         Me.tvwZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
 
     End Sub
 
@@ -900,6 +901,7 @@ Partial Public Class pnlDomOverheat
     Private Sub tvwReportZones_ItemDrag(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemDragEventArgs) Handles tvwReportZones.ItemDrag
         dragSource = Me.tvwReportZones
         Me.tvwReportZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
 
     ''' <summary>

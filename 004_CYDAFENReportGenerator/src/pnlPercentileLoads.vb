@@ -452,6 +452,7 @@ Public Class pnlPercentileLoads
     Private Sub tvwZones_ItemDrag(sender As Object, e As ItemDragEventArgs) Handles tvwZones.ItemDrag
         dragSource = tvwZones
         tvwZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
     Private Sub tvwReportZones_DragDrop(sender As Object, e As DragEventArgs) Handles tvwReportZones.DragDrop
         Dim nodes As New List(Of ZoneItem)
@@ -529,6 +530,7 @@ Public Class pnlPercentileLoads
     Private Sub tvwReportZones_ItemDrag(sender As Object, e As ItemDragEventArgs) Handles tvwReportZones.ItemDrag
         dragSource = tvwReportZones
         tvwReportZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
     Private Sub txtFilter_TextChanged(sender As Object, e As EventArgs) Handles txtFilter.TextChanged
         ' The full models are kept current by the drag handlers, so clearing the filter only swaps

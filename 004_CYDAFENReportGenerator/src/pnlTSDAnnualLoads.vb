@@ -467,6 +467,7 @@ Public Class pnlTSDAnnualLoads
     Private Sub tvwZones_ItemDrag(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemDragEventArgs) Handles tvwZones.ItemDrag
         dragSource = tvwZones
         tvwZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
 
     ''' <summary>
@@ -554,6 +555,7 @@ Public Class pnlTSDAnnualLoads
     Private Sub tvwReportZones_ItemDrag(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemDragEventArgs) Handles tvwReportZones.ItemDrag
         dragSource = tvwReportZones
         tvwReportZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
 
     ''' <summary>

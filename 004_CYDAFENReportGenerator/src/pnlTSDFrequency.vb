@@ -806,6 +806,7 @@ Public Class pnlTSDFrequency
     Private Sub tvwZones_ItemDrag(sender As Object, e As System.Windows.Forms.ItemDragEventArgs) Handles tvwZones.ItemDrag
         dragSource = tvwZones
         tvwZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
 
     ''' <summary>
@@ -889,6 +890,7 @@ Public Class pnlTSDFrequency
     Private Sub tvwReportZones_ItemDrag(sender As Object, e As System.Windows.Forms.ItemDragEventArgs) Handles tvwReportZones.ItemDrag
         dragSource = tvwReportZones
         tvwReportZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
 
     End Sub
 

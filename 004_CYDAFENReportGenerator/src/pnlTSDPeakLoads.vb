@@ -530,6 +530,7 @@ Public Class pnlTSDPeakLoads
         ' choose the effect.
         dragSource = tvwZones
         tvwZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
     Private Sub tvwReportZones_DragDrop(sender As Object, e As DragEventArgs) Handles tvwReportZones.DragDrop
         Dim zonestoAdd As New List(Of ZoneItem)
@@ -616,6 +617,7 @@ Public Class pnlTSDPeakLoads
     Private Sub tvwReportZones_ItemDrag(sender As Object, e As ItemDragEventArgs) Handles tvwReportZones.ItemDrag
         dragSource = tvwReportZones
         tvwReportZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
 #End Region
 

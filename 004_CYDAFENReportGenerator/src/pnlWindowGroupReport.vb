@@ -414,6 +414,7 @@ Public Class pnlWindowGroupReport
     Private Sub tvwWindows_ItemDrag(sender As Object, e As ItemDragEventArgs) Handles tvwWindows.ItemDrag
         dragSource = tvwWindows
         tvwWindows.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
 
     Private Sub tvwReportWindows_DragDrop(sender As Object, e As DragEventArgs) Handles tvwReportWindows.DragDrop
@@ -479,6 +480,7 @@ Public Class pnlWindowGroupReport
     Private Sub tvwReportWindows_ItemDrag(sender As Object, e As ItemDragEventArgs) Handles tvwReportWindows.ItemDrag
         dragSource = tvwReportWindows
         tvwReportWindows.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
 
     Private Sub txtFilter_TextChanged(sender As Object, e As EventArgs) Handles txtFilter.TextChanged
