@@ -39,23 +39,25 @@ Public Class TBDDataCache
     End Sub
     Public Function ScheduleOn(ZoneName As String, gain As ConnectedZoneOption, hourInYear As Integer) As Boolean
         ' The first call opens the document and maps zone names to zones. GetZone counts from
-        ' 0 and returns Nothing past the last zone. A duplicate name makes Add throw.
+        ' 0 and returns Nothing past the last zone. A duplicate name keeps the first zone.
         If docField Is Nothing Then
-            docField = New TBD.TBDDocument
-            If docField.openReadOnly(tbdPathField) = 0 Then
+            Dim doc = New TBD.TBDDocument
+            If doc.openReadOnly(tbdPathField) = 0 Then
+                CYDAFEN.Controls.FileAccess.ClearCOMObject(doc)
                 Throw New Exception($"Couldnt open TBD {tbdPathField}")
             End If
 
             Dim ind = 0
             Dim zone As TBD.zone = Nothing
             Do
-                zone = docField.Building.GetZone(ind)
+                zone = doc.Building.GetZone(ind)
                 If zone Is Nothing Then
                     Exit Do
                 End If
-                zones.Add(zone.name, zone)
+                If Not zones.ContainsKey(zone.name) Then zones.Add(zone.name, zone)
                 ind += 1
             Loop
+            docField = doc
 
 
         End If
