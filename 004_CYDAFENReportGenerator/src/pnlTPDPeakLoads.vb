@@ -316,9 +316,9 @@ Public Class pnlTPDPeakLoads
 
     Private Sub SaveReportOptions(o As rptTPDPeakLoadOptions, path As String)
         Dim x As New Xml.Serialization.XmlSerializer(GetType(rptTPDPeakLoadOptions))
-        Dim writer As New IO.StreamWriter(path)
-        x.Serialize(writer, o)
-        writer.Close()
+        Using writer As New IO.StreamWriter(path)
+            x.Serialize(writer, o)
+        End Using
 
     End Sub
 

@@ -309,7 +309,7 @@ Partial Public Module reportGlobals
 
         FileAccess.ClearCOMObject(tbdDoc)
         tbdDoc = Nothing
-        FileAccess.ClearCOMObject(st)
+        If st IsNot tsdDoc Then FileAccess.ClearCOMObject(st)
         st = Nothing
 
         Return True

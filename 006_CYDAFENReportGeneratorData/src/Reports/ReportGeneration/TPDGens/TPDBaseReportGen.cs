@@ -133,8 +133,10 @@ namespace CYDAFEN.ReportGenerator.Data.Reports.ReportGeneration.TPDGens
             // Drawing one pixel past the target size on each axis stops a blank edge line along
             // the right and bottom of the resized image.
             g.DrawImage(bmp, 0, 0, smallBmp.Width + 1, smallBmp.Height + 1);
+            g.Dispose();
             imgPath += "_resized.bmp";
             smallBmp.Save(imgPath);
+            smallBmp.Dispose();
 
             return imgPath;
         }
