@@ -67,10 +67,13 @@ Public Class ModelDaylightTests
 
     ''' <summary>
     ''' Two 1 m x 1 m windows with 0.125 m frames: pane 0.75 x 0.75 = 0.5625 m2 at 1 W/m2K, frame 0.4375 m2 at 2;
-    ''' the group's 2 m2 weigh (0.5625 + 0.875) / 1 = 1.4375 W/m2K.
+    ''' the group's 2 m2 weigh (0.5625 + 0.875) / 1 = 1.4375 W/m2K. The panel takes the model's path with either
+    ''' separator, as a file dialog here gives forward slashes.
     ''' </summary>
-    <Fact>
-    Public Sub WindowGroupReportWeighsThePaneAndFrameUValuesByArea()
+    <Theory>
+    <InlineData("\")>
+    <InlineData("/")>
+    Public Sub WindowGroupReportWeighsThePaneAndFrameUValuesByArea(separator As String)
         Write("model.t3d", <t3d><building name="b">
                                     <window name="W" paneGUID=<%= Pane %> frameGUID=<%= Frame %> width="1" height="1" frameWidth="0.125" transparent="1" colour="16777215" positionType="0"/>
                                     <windowGroup name="Pair"><child name="W" x="0" y="0"/><child name="W" x="1.2" y="0"/></windowGroup>
@@ -82,7 +85,7 @@ Public Class ModelDaylightTests
                                               <buildingElement name="Frame" GUID=<%= Frame %> construction="Timber"/>
                                           </building></tbd>)
         Dim panel As New pnlWindowGroupReport()
-        Assert.True(panel.Populate(New List(Of String) From {tbd}), shown)
+        Assert.True(panel.Populate(New List(Of String) From {tbd.Replace("\", separator)}), shown)
         panel.model.First().windows("Pair").export = True
         reportGlobals.args = New pnlWindowGroupReportArgClass With {.model = panel.model.First().windows}
 
@@ -139,11 +142,16 @@ Public Class ModelDaylightTests
 
     ''' <summary>
     ''' Two grid points of UDI 80/60/10/10 and 40/20/0/60 %: means 60, 40, 5, 35; with a time fraction of 50 % only
-    ''' the first point (60 + 10) counts for the daylight autonomy: 50 %.
+    ''' the first point (60 + 10) counts for the daylight autonomy: 50 %. With UDIt 80 % at the second point too, its
+    ''' mean of 80 % (55 % or more, below 90 %) scores 1 point, and both points count: 100 %.
     ''' </summary>
-    <Fact>
-    Public Sub ClimateBasedDaylightReportAveragesTheUsefulDaylightBandsOfEachZone()
-        Dim t3d = Write("model.t3d", DaylightModel())
+    <Theory>
+    <InlineData("0.5 0.5 0.85 80 60 10 10 70; 1.5 0.5 0.85 40 20 0 60 30", 40, 50, 0)>
+    <InlineData("0.5 0.5 0.85 80 80 10 10 70; 1.5 0.5 0.85 40 80 0 60 30", 80, 100, 1)>
+    Public Sub ClimateBasedDaylightReportAveragesTheUsefulDaylightBandsOfEachZone(values As String, udit As Integer, autonomy As Integer, points As Integer)
+        Dim model = DaylightModel()
+        model.<cbdm>.<calc>.<zoneResult>.Single().@values = values
+        Dim t3d = Write("model.t3d", model)
         Dim doc As New TAS3D.T3DDocument()
         Assert.True(doc.Open(t3d))
         Dim settings = CBDMSettings(doc, New CBDMData(doc.GetCBDMData(0), doc).Calcs.Single())
@@ -153,7 +161,7 @@ Public Class ModelDaylightTests
 
         Dim surfaces = rows.SkipWhile(Function(r) r <> "[CYDAFEN_ReportGenerator_objrptNormalZoneSurfaceProperties]").Skip(1).ToList()
         Assert.Equal(2, surfaces.Count)
-        Assert.All(surfaces, Sub(r) Assert.StartsWith(Row(5, 60, 40, 35, 50, 0, 300, 1000, 3000, ""), r))
+        Assert.All(surfaces, Sub(r) Assert.StartsWith(Row(5, 60, udit, 35, autonomy, points, 300, 1000, 3000, ""), r))
         Assert.All(surfaces, Sub(r) Assert.Contains(Row("", "Office", "System.Byte[]", ""), r))
     End Sub
 

@@ -122,6 +122,23 @@ Public Class ZoneLoadsTests
                      annual.Select(Function(r) $"{r(4)}|{r(0)}|{Math.Round(CDbl(r(9)), 6)}|{Math.Round(CDbl(r(10)), 6)}"))
     End Sub
 
+    ''' <summary>Results of days 1 to 181 only are marked as partial data, alone and compared.</summary>
+    <Fact>
+    Public Sub AnnualLoadsOfAHalfYearAreMarkedPartial()
+        Dim tsd = WriteResults("a.tsd")
+        Dim b = WriteResults("b.tsd", 2, Path.GetDirectoryName(tsd.Replace("\", "/")))
+        For Each f In {tsd, b}
+            File.WriteAllText(f.Replace("\", "/"), File.ReadAllText(f.Replace("\", "/")).Replace("lastDay=""365""", "lastDay=""181"""))
+        Next
+        UsePanelWithAllZones(New pnlTSDAnnualLoads(ReportType.AnnualLoads), ReportType.AnnualLoads, {tsd})
+        Dim annual = Rows(ReportType.AnnualLoads, OutputType.PDF, "CYDAFEN_ReportGenerator_objAnnual", tsd)
+        Assert.Equal({"Bedroom True", "Living room/Kitchen True"}, annual.Select(Function(r) r(0) & " " & r(6)))
+
+        UsePanelWithAllZones(New pnlTSDAnnualLoads(ReportType.AnnualLoadsComparison), ReportType.AnnualLoadsComparison, {tsd, b})
+        Dim comparison = Rows(ReportType.AnnualLoadsComparison, OutputType.XLS, "CYDAFEN_ReportGenerator_objAnnual", tsd, b)
+        Assert.All(comparison, Sub(r) Assert.Equal("True", r(6)))
+    End Sub
+
     ''' <summary>Peaks (kW) with their day and hour: Bedroom heating 0.6 at hour 6, cooling 2 at hour 13; Living room heating 0.5 at hour 1.</summary>
     <Fact>
     Public Sub PeakLoadsAreEachZonesLargestHourlyLoad()
@@ -188,6 +205,27 @@ Public Class ZoneLoadsTests
 
         ' Zone, then hours below 18, 18-20, 20-22 and from 22
         Assert.Equal({"Bedroom 2190 2190 2190 2190", "Living room/Kitchen 0 8760 0 0"}, bands.Select(Function(r) String.Join(" ", {r(0), r(3), r(4), r(5), r(6)})))
+    End Sub
+
+    ''' <summary>
+    ''' Days with an hour at or above 18, 20 and 22 °C: every day for the Bedroom, none above 18 for
+    ''' the Living room; each zone's row names its thresholds.
+    ''' </summary>
+    <Fact>
+    Public Sub CumulativeDaysLabelEveryZonesThresholdsAsTheyAreCounted()
+        Dim tsd = WriteResults("a.tsd")
+        Dim allDay As New pnlTSDFrequency.ScheduleItem("All day", False) With {.values = Enumerable.Repeat(True, 24).ToArray()}
+        SaveSettings(tsd, "Freq.xml", New FreqXMLItem With {.ParameterInteger = 0, .FreqTypeInteger = 2, .ComparisonTypeInteger = 0, .StartTempOrHum = 18, .EndTempOrHum = 22, .Band = 2, .StartDay = 1, .EndDay = 365,
+            .FreqZoneItemList = New List(Of pnlTSDFrequency.ZoneItem) From {New pnlTSDFrequency.ZoneItem With {.guid = Bedroom}, New pnlTSDFrequency.ZoneItem With {.guid = Living}},
+            .ScheduleList = New List(Of pnlTSDFrequency.ScheduleItem) From {allDay},
+            .DayScheduleList = {"Weekday", "Weekend"}.Select(Function(d) New DayScheduleXML With {.DayType = d, .Schedule = "All day"}).ToList()})
+        Dim host As New frmHost()
+        UsePanelWithSavedSettings(New pnlTSDFrequency(), ReportType.Frequency, tsd)
+
+        Dim bands = Rows(ReportType.Frequency, OutputType.PDF, "CYDAFEN_ReportGenerator_objFrequency", tsd)
+
+        Assert.Equal({"Bedroom 365 365 365 x ≥ 18.0 x ≥ 20.0 x ≥ 22.0", "Living room/Kitchen 365 0 0 x ≥ 18.0 x ≥ 20.0 x ≥ 22.0"},
+                     bands.Select(Function(r) String.Join(" ", {r(0), r(3), r(4), r(5), r(53), r(54), r(55)})))
     End Sub
 
     ''' <summary>
