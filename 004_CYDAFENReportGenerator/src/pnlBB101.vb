@@ -125,9 +125,9 @@ Public Class pnlBB101
 
     Public Function Populate(tsdfiles As List(Of String)) As Boolean
 
+        Dim tsdDoc As TSDDocument
+        Dim tbdDoc As TBDDocument
         Try
-            Dim tsdDoc As TSDDocument
-            Dim tbdDoc As TBDDocument
 
             model.Clear()
             zonesModel.Nodes.Clear()
@@ -153,6 +153,8 @@ Public Class pnlBB101
                                           tsdDoc = New TSDDocument
                                       End Sub, 5, 100)
                     If Not tsdDoc.openReadOnly(tsdfile) Then
+                        FileAccess.ClearCOMObject(tsdDoc)
+                        tsdDoc = Nothing
                         Throw New Exception(reportGlobals.FmtStr("TSDOpenError", tsdfile))
                     End If
                 End If
@@ -160,14 +162,14 @@ Public Class pnlBB101
                 ' check TBD location
                 If Dir(tsdDoc.SimulationData.buildingPath) = "" Then
                     MsgBox("The TBD file associated with this TSD has been moved or deleted.")
-                    FileAccess.ClearCOMObject(tsdDoc)
+                    If tsdDoc IsNot reportGlobals.tsdDoc Then FileAccess.ClearCOMObject(tsdDoc)
                     tsdDoc = Nothing
                     Return False
                 End If
                 ' check TBD open
                 If FileAccess.IsFileOpenReadOnly(tsdDoc.SimulationData.buildingPath) Then
                     MsgBox("The TBD file associated with this TSD is already open.")
-                    FileAccess.ClearCOMObject(tsdDoc)
+                    If tsdDoc IsNot reportGlobals.tsdDoc Then FileAccess.ClearCOMObject(tsdDoc)
                     tsdDoc = Nothing
                     Return False
                 End If
@@ -184,7 +186,7 @@ Public Class pnlBB101
                     MsgBox("Selected file does not use the 'standard' calendar")
                     FileAccess.ClearCOMObject(tbdDoc)
                     tbdDoc = Nothing
-                    FileAccess.ClearCOMObject(tsdDoc)
+                    If tsdDoc IsNot reportGlobals.tsdDoc Then FileAccess.ClearCOMObject(tsdDoc)
                     tsdDoc = Nothing
                     Return False
                 End If
@@ -192,7 +194,7 @@ Public Class pnlBB101
                     MsgBox("Selected file does not use a 'TRY' weather year")
                     FileAccess.ClearCOMObject(tbdDoc)
                     tbdDoc = Nothing
-                    FileAccess.ClearCOMObject(tsdDoc)
+                    If tsdDoc IsNot reportGlobals.tsdDoc Then FileAccess.ClearCOMObject(tsdDoc)
                     tsdDoc = Nothing
                     Return False
                 End If
@@ -204,13 +206,13 @@ Public Class pnlBB101
                 ' of 365 passes; a first day of 150 fails.
                 If (tsdDoc.SimulationData).firstDay > 121 Or (tsdDoc.SimulationData).lastDay < 273 Then
                     MsgBox("Simulation results do not contain all required days (121 - 273).")
+                    If tsdDoc IsNot reportGlobals.tsdDoc Then FileAccess.ClearCOMObject(tsdDoc)
                     Return False
                 End If
 
                 ' now we have the tsd
                 Dim tsdEntry As TSDItem = New TSDItem
-                ' Only the file name is kept. "C:/proj/b.tsd" becomes "b.tsd". filterTreeView
-                ' matches zones to their file by this name.
+                ' Only the file name is kept, for the tree labels. "C:/proj/b.tsd" becomes "b.tsd".
                 tsdEntry.name = tsdfile.Replace("/", "\").Split("\"c).Last
                 model.Add(tsdEntry)
 
@@ -326,8 +328,8 @@ Public Class pnlBB101
 
             Try
                 'Import the settings to the dialog
-                Dim findcharacter As Integer = tsdfiles.First.LastIndexOf("\")
-                Dim tsdpath = tsdfiles.First.Substring(0, findcharacter)
+                Dim findcharacter As Integer = tsdfiles.First.Replace("/", "\").LastIndexOf("\")
+                Dim tsdpath = tsdfiles.First.Replace("/", "\").Substring(0, findcharacter)
                 Dim XMLpath = tsdpath.Insert(findcharacter, ("\Report XMLs"))
                 Dim tsdname = tsdfiles.First.Replace("\", "/").Split("/"c).LastOrDefault.Replace(".tsd", "BB101.xml")
 
@@ -335,8 +337,12 @@ Public Class pnlBB101
                 If File.Exists(XMLpath.Insert(XMLpath.Length, "\" + tsdname)) Then
                     Dim fileReader As StreamReader = New StreamReader(XMLpath.Insert(XMLpath.Length, "\" + tsdname))
                     Dim ser As XmlSerializer = New XmlSerializer(GetType(BB101ZoneItemXmlList))
-                    Dim reader As BB101ZoneItemXmlList = DirectCast(ser.Deserialize(fileReader), BB101ZoneItemXmlList)
-                    fileReader.Close()
+                    Dim reader As BB101ZoneItemXmlList
+                    Try
+                        reader = DirectCast(ser.Deserialize(fileReader), BB101ZoneItemXmlList)
+                    Finally
+                        fileReader.Close()
+                    End Try
 
                     Dim zoneitemTSD As Dictionary(Of String, pnlBB101.ZoneItem) = New Dictionary(Of String, pnlBB101.ZoneItem)()
 
@@ -407,6 +413,8 @@ Public Class pnlBB101
             Return True
 
         Catch ex As Exception
+            FileAccess.ClearCOMObject(tbdDoc)
+            If tsdDoc IsNot reportGlobals.tsdDoc Then FileAccess.ClearCOMObject(tsdDoc)
             MessageBox.Show(ex.Message.ToString, reportGlobals.RM.GetString("Error_Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -514,6 +522,7 @@ Public Class pnlBB101
     Private Sub tvwZones_ItemDrag(sender As Object, e As ItemDragEventArgs) Handles tvwZones.ItemDrag
         dragSource = tvwZones
         tvwZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
     Private Sub tvwReportZones_DragDrop(sender As Object, e As DragEventArgs) Handles tvwReportZones.DragDrop
         ' drop on report zones tree view
@@ -594,6 +603,7 @@ Public Class pnlBB101
     Private Sub tvwReportZones_ItemDrag(sender As Object, e As ItemDragEventArgs) Handles tvwReportZones.ItemDrag
         dragSource = tvwReportZones
         tvwReportZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
 
 #End Region
@@ -651,7 +661,6 @@ Public Class pnlBB101
 
         'Add the filtered nodes to the appropriate Filtered Model
         For Each tsdEntry As TSDItem In model
-            Dim parentName As String = tsdEntry.name.Replace("/", "\").Split("\"c).Last
             ' ImageList key lookup ignores case, so "TSDDoc" and "Zone" find the "tsddoc" and
             ' "zone" images.
             Dim ParentTSD As TreeItem = New TreeItem(tsdEntry.name, imgs.Images.Item("TSDDoc"), tsdEntry)
@@ -661,8 +670,8 @@ Public Class pnlBB101
                 Dim zone As ZoneItem = DirectCast(itm, ZoneItem)
                 Dim ZoneNode As TreeItem = New TreeItem(zone.name, imgs.Images.Item("Zone"), zone)
 
-                ' Zones are assigned to a file node by file name, not by reference.
-                If zone.tsd.name = parentName Then
+                ' Zones are assigned to a file node by reference, not by file name.
+                If zone.tsd Is tsdEntry Then
                     If zone.export = True Then
                         ParentTSD2.Nodes.Add(ZoneNode)
                     Else

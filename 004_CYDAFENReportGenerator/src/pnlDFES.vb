@@ -52,13 +52,13 @@ Public Class pnlDFES
         tvwReportZones.Columns(2).Header = String.Format("Wind Speed ({0})", convUnit.GetUnitString)
         tvwReportZones.Columns(2).IsVisible = False
 
+        Dim tsd As TSDDocument = Nothing
         Try
 
             model.Clear()
             zonesModel.Nodes.Clear()
             reportModel.Nodes.Clear()
 
-            Dim tsd As TSDDocument
             tsd = reportGlobals.tsdDoc
 
             ' An empty list falls back to FilePath. This adds it to the caller's list.
@@ -83,7 +83,7 @@ Public Class pnlDFES
                 ' If the simulation's building file cannot be opened read-only, the load stops and
                 ' returns False.
                 If CYDAFEN.Controls.FileAccess.TryOpenFileReadOnly(tsd.SimulationData.buildingPath, False) = False Then
-                    CYDAFEN.Controls.FileAccess.ClearCOMObject(tsd)
+                    If tsd IsNot reportGlobals.tsdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tsd)
                     tsd = Nothing
                     Return False
                 End If
@@ -93,7 +93,7 @@ Public Class pnlDFES
                 ' Populate returns False.
                 If tsd.SimulationData.firstDay > 121 Or tsd.SimulationData.lastDay < 273 Then
                     MsgBox("Simulation results do not contain all required days (121 - 273).")
-                    CYDAFEN.Controls.FileAccess.ClearCOMObject(tsd)
+                    If tsd IsNot reportGlobals.tsdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tsd)
                     tsd = Nothing
                     Return False
                 End If
@@ -217,18 +217,20 @@ Public Class pnlDFES
             'Try to load an xml containing information for reports using our format.
             Try
                 ' The saved selection comes only from the first file. For "C:\p\x.tsd" the path is
-                ' "C:\p\Report XMLs\xDFES.xml". A path with no backslash makes Substring throw,
-                ' and that is reported below as an XML error.
-                Dim index As Integer = tsdfiles.First.LastIndexOf("\")
-                Dim tsdfolder As String = tsdfiles.First.Substring(0, index).Insert(index, "\Report XMLs")
+                ' "C:\p\Report XMLs\xDFES.xml".
+                Dim index As Integer = tsdfiles.First.Replace("/", "\").LastIndexOf("\")
+                Dim tsdfolder As String = tsdfiles.First.Replace("/", "\").Substring(0, index).Insert(index, "\Report XMLs")
                 Dim xmlname As String = tsdfiles.First.Replace("\", "/").Split("/").Last.Replace(".tsd", "DFES.xml")
                 If IO.File.Exists(tsdfolder.Insert(tsdfolder.Length, String.Format("\{0}", xmlname))) = True Then
 
                     Dim sr As StreamReader = New StreamReader(tsdfolder.Insert(tsdfolder.Length, String.Format("\{0}", xmlname)))
                     Dim xs As XmlSerializer = New XmlSerializer(GetType(DFESXMLItem))
-                    Dim xmlIn As DFESXMLItem = xs.Deserialize(CType(sr, TextReader))
-
-                    sr.Close()
+                    Dim xmlIn As DFESXMLItem = Nothing
+                    Try
+                        xmlIn = xs.Deserialize(CType(sr, TextReader))
+                    Finally
+                        sr.Close()
+                    End Try
                     'Saving the items that were selected before.
                     Dim zonedict As New Dictionary(Of String, ZoneItem)
                     For Each z As ZoneItem In xmlIn.DFESZoneItemList
@@ -309,6 +311,10 @@ Public Class pnlDFES
 
             Return True
         Catch ex As Exception
+            If tsd IsNot Nothing AndAlso tsd IsNot reportGlobals.tsdDoc Then
+                CYDAFEN.Controls.FileAccess.ClearCOMObject(tsd)
+            End If
+            tsd = Nothing
             MessageBox.Show(ex.Message.ToString, RM.GetString("Error_Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -569,7 +575,6 @@ Public Class pnlDFES
         'When filtering, we create another model based on the two to avoid losing the model items.
 
         For Each tsditm In model
-            Dim tsdname As String = tsditm.name.Replace("/", "\").Split("\").Last
             ' ImageList key lookup ignores case, so "TSDDoc" finds the "tsddoc" image.
             Dim tree As New TreeItem(tsditm.name, imgs.Images("TSDDoc"), tsditm)
             Dim tree2 As New TreeItem(tsditm.name, imgs.Images("TSDDoc"), tsditm)
@@ -577,9 +582,8 @@ Public Class pnlDFES
             For Each fzn In foundZoneNodes
                 Dim z As ZoneItem = fzn
                 Dim zitem As New TreeItemZone(z.name, imgs.Images("Zone"), z)
-                ' tsditm.name is already the bare file name, so this comparison matches zones to
-                ' their own document.
-                If z.tsd.name = tsdname Then
+                ' Zones are matched to their own document by reference, not by file name.
+                If z.tsd Is tsditm Then
                     If z.export = True Then
                         tree2.Nodes.Add(zitem)
                     Else

@@ -90,7 +90,7 @@ Partial Public Class pnlDomOverheat
                     ' to 10 bounds are in the user's chosen unit, not in metres per second.
                     convWindSpeed.SetDisplayVal(number)
                     WindSpeedField = convWindSpeed.GetSIVal()
-                    DirectCast(ModelItem, ZoneItem).windspeed = WindSpeedField
+                    If Me.ModelItem IsNot Nothing AndAlso Me.ModelItem.Type = ModelItemType.Zone Then DirectCast(ModelItem, ZoneItem).windspeed = WindSpeedField
 
                 End If
             End Set
@@ -361,11 +361,14 @@ Partial Public Class pnlDomOverheat
                     tsdDoc = Nothing
                     'opens the tsd file for this loop using the tas API
                     CYDAFEN.Controls.Retry.RetryAction(Sub() tsdDoc = New TSD.TSDDocumentClass, 5, 100)
-                    If Not tsdDoc.openReadOnly(file) Then Throw New Exception(reportGlobals.FmtStr("TSDOpenError", file))
+                    If Not tsdDoc.openReadOnly(file) Then
+                        CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
+                        Throw New Exception(reportGlobals.FmtStr("TSDOpenError", file))
+                    End If
                 End If
 
                 If CYDAFEN.Controls.FileAccess.TryOpenFileReadOnly(tsdDoc.SimulationData.buildingPath, False) = False Then
-                    CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
+                    If tsdDoc IsNot reportGlobals.tsdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
                     tsdDoc = Nothing
                     Return False
                 End If
@@ -377,7 +380,7 @@ Partial Public Class pnlDomOverheat
                     ' The report needs a whole-year simulation: day 1 through day 365. Anything
                     ' shorter stops loading.
                     MessageBox.Show(reportGlobals.FmtStr("DomOverheat_TSDNotWholeYearError", tsdDoc.SimulationData.firstDay.ToString, tsdDoc.SimulationData.lastDay.ToString), reportGlobals.RM.GetString("Error1"), MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
+                    If tsdDoc IsNot reportGlobals.tsdDoc Then CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
                     tsdDoc = Nothing
                     Return False
                 End If
@@ -517,10 +520,9 @@ Partial Public Class pnlDomOverheat
             ' even though both trees have already been built.
             Try
                 'We need to check if there is and Report XMLs folder. For the case where there are multiple tsd files, we use only the first one
-                Dim locationTSD = tsdfiles(0).LastIndexOf("\")
+                Dim locationTSD = tsdfiles(0).Replace("/", "\").LastIndexOf("\")
                 ' For example, "C:\proj\run.tsd" gives "C:\proj\Report XMLs" and "runDomOv2.xml".
-                ' A path with no backslash makes Substring throw, which lands in the catch below.
-                Dim path = tsdfiles(0).Substring(0, locationTSD).Insert(locationTSD, "\Report XMLs")
+                Dim path = tsdfiles(0).Replace("/", "\").Substring(0, locationTSD).Insert(locationTSD, "\Report XMLs")
                 Dim xmlfilename = tsdfiles(0).Replace("\", "/").Split("/"c).Last.Replace(".tsd", "DomOv2.xml")
                 Dim fileExists = File.Exists(path.Insert(path.Length, "\" + xmlfilename))
                 ' The DomOv2 file name is tried first. The DomOv name is used only when that file
@@ -530,10 +532,12 @@ Partial Public Class pnlDomOverheat
                     fileExists = File.Exists(path.Insert(path.Length, "\" + xmlfilename))
                 End If
                 If fileExists Then
-                    Dim reader As New StreamReader(path.Insert(path.Length, "\" + xmlfilename))
-                    Dim xmlserializer1 As New XmlSerializer(GetType(DomOverheatXMLItem))
-                    Dim result1 As DomOverheatXMLItem = xmlserializer1.Deserialize(reader)
-                    reader.Close()
+                    Dim result1 As DomOverheatXMLItem
+                    Using reader As New StreamReader(path.Insert(path.Length, "\" + xmlfilename))
+                        Dim xmlserializer1 As New XmlSerializer(GetType(DomOverheatXMLItem))
+                        result1 = xmlserializer1.Deserialize(reader)
+                        reader.Close()
+                    End Using
                     Dim dictionary1 As New Dictionary(Of String, ZoneItem)
                     For Each item As ZoneItem In result1.DomOverheatZoneList
                         ' A GUID repeated in the saved file makes Add throw, and loading then
@@ -565,6 +569,7 @@ Partial Public Class pnlDomOverheat
                                 zoneItem.roomUse = dictionary1.Item(zoneItem.guid).roomUse
                                 zoneItem.systemType = dictionary1.Item(zoneItem.guid).systemType
                                 zoneItem.windspeed = dictionary1.Item(zoneItem.guid).windspeed
+                                zoneItem.CeilingFanSpeed = dictionary1.Item(zoneItem.guid).CeilingFanSpeed
                                 selectedZones.Add(zoneItem)
                             End If
                         End If
@@ -782,6 +787,7 @@ Partial Public Class pnlDomOverheat
     Private Sub tvwZones_ItemDrag(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemDragEventArgs) Handles tvwZones.ItemDrag
         dragSource = Me.tvwZones
         Me.tvwZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
 
     End Sub
 
@@ -895,6 +901,7 @@ Partial Public Class pnlDomOverheat
     Private Sub tvwReportZones_ItemDrag(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemDragEventArgs) Handles tvwReportZones.ItemDrag
         dragSource = Me.tvwReportZones
         Me.tvwReportZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
 
     ''' <summary>
@@ -949,15 +956,13 @@ Partial Public Class pnlDomOverheat
 
 
         For Each nss In model
-            ' Names were already stripped of their path in Populate, so this equals nss.name.
-            Dim tsdNameSimplifier = nss.name.Replace("/", "\").Split("\"c).Last
             ' ImageList key lookup ignores case, so "TSDDoc" and "Zone" find the same images as
             ' "tsddoc" and "zone".
             Dim tsdNode As New TreeItem(nss.name, imgs.Images("TSDDoc"), nss)
             Dim tsdNode2 As New TreeItem(nss.name, imgs.Images("TSDDoc"), nss)
             For Each zoneItem As ZoneItem In foundZoneNodes
                 Dim zoneNode As New TreeItem(zoneItem.name, imgs.Images("Zone"), zoneItem)
-                If zoneItem.tsd.name = tsdNameSimplifier Then
+                If zoneItem.tsd Is nss Then
                     If zoneItem.export Then
                         tsdNode2.Nodes.Add(zoneNode)
                     Else

@@ -125,6 +125,7 @@ Public Class pnlTSDAnnualLoads
                 tsdfiles.Add(FilePath)
             End If
             For Each tsdfile As String In tsdfiles
+                Try
                 If _tsdDoc Is Nothing Then
                     _tsdDoc = Nothing
                     Retry.RetryAction(Sub() _tsdDoc = New TSDDocumentClass(), 5, 100)
@@ -208,12 +209,14 @@ Public Class pnlTSDAnnualLoads
                 If zoneGroupItem.zones.Count > 0 Then
                     theTsdItem.groups.Add(zoneGroupItem.name, zoneGroupItem)
                 End If
+                Finally
                 ' Only a document opened in this loop is released. The shared tsdDoc is left
                 ' alone.
-                If _tsdDoc IsNot tsdDoc Then
+                If _tsdDoc IsNot Nothing AndAlso _tsdDoc IsNot tsdDoc Then
                     CYDAFEN.Controls.FileAccess.ClearCOMObject(_tsdDoc)
                 End If
                 _tsdDoc = Nothing
+                End Try
             Next
             For Each theTsdItem In model
 
@@ -245,12 +248,11 @@ Public Class pnlTSDAnnualLoads
                 For Each tsdEntry As TSDItem In model
                     Dim idx As Integer
 
-                    idx = tsdEntry.filepath.LastIndexOf("\")
+                    idx = tsdEntry.filepath.Replace("/", "\").LastIndexOf("\")
 
                     ' Example: "C:\p\b.tsd" is looked up as "C:\p\Report XMLs\bAL.xml", or
-                    ' "bALC.xml" for the comparison report. A path with no backslash gives idx -1,
-                    ' so Substring throws and the inner catch handles it.
-                    Dim xmlDirectory As String = tsdEntry.filepath.Substring(0, idx).Insert(idx, "\Report XMLs")
+                    ' "bALC.xml" for the comparison report.
+                    Dim xmlDirectory As String = tsdEntry.filepath.Replace("/", "\").Substring(0, idx).Insert(idx, "\Report XMLs")
                     Dim xmlFile As String
                     If TypeField = ReportType.AnnualLoads Then
                         xmlFile = tsdEntry.filepath.Replace("\", "/").Split("/"c).Last.Replace(".tsd", "AL.xml")
@@ -263,9 +265,13 @@ Public Class pnlTSDAnnualLoads
                         'intialize item serializer
                         Dim alFileSerializer As New XmlSerializer(GetType(ALXMLItem))
                         'get things from serializer, cast as an item
-                        Dim alItem As ALXMLItem = CType(alFileSerializer.Deserialize(alFileStream), ALXMLItem)
-                        'close filestream
-                        alFileStream.Close()
+                        Dim alItem As ALXMLItem
+                        Try
+                            alItem = CType(alFileSerializer.Deserialize(alFileStream), ALXMLItem)
+                        Finally
+                            'close filestream
+                            alFileStream.Close()
+                        End Try
                         'extract key values
                         Dim GUIDAndFactors As New Dictionary(Of String, ZoneItem)
                         ' GUIDAndFactors is keyed by GUID alone. A GUID listed twice in the XML
@@ -461,6 +467,7 @@ Public Class pnlTSDAnnualLoads
     Private Sub tvwZones_ItemDrag(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemDragEventArgs) Handles tvwZones.ItemDrag
         dragSource = tvwZones
         tvwZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
 
     ''' <summary>
@@ -548,6 +555,7 @@ Public Class pnlTSDAnnualLoads
     Private Sub tvwReportZones_ItemDrag(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemDragEventArgs) Handles tvwReportZones.ItemDrag
         dragSource = tvwReportZones
         tvwReportZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
 
     ''' <summary>
@@ -755,13 +763,12 @@ Public Class pnlTSDAnnualLoads
         filteredReportModel.Nodes.Clear()
         filteredZonesModel.Nodes.Clear()
         For Each tsdEntry As TSDItem In model
-            Dim tsdName As String = tsdEntry.name.Replace("/", "\").Split("\"c).Last
             Dim tsdZoneItemNode As New TreeItem(tsdEntry.name, imgs.Images.Item("TSDDoc"), tsdEntry)
             Dim tsdZoneItemNode2 As New TreeItem(tsdEntry.name, imgs.Images.Item("TSDDoc"), tsdEntry)
 
             For Each zoneEntry As ZoneItem In foundZoneNodes
                 Dim zoneNode As New TreeItem(zoneEntry.name, imgs.Images.Item("Zone"), zoneEntry)
-                If zoneEntry.tsd.name = tsdName Then
+                If zoneEntry.tsd Is tsdEntry Then
                     If zoneEntry.export Then
                         tsdZoneItemNode2.Nodes.Add(zoneNode)
                     Else

@@ -151,6 +151,7 @@ Public Class pnlTSDFrequency
                     ' An open failure throws; the outer Catch shows the message and Populate
                     ' returns False.
                     If Not (tsdDoc.openReadOnly(tsdfile)) Then
+                        FileAccess.ClearCOMObject(tsdDoc)
                         Throw New Exception(reportGlobals.FmtStr("TSDOpenError", tsdfile))
                     End If
                 End If
@@ -373,13 +374,14 @@ Public Class pnlTSDFrequency
             ' repeated GUID, schedule name or day type, since Dictionary.Add throws on a repeat.
             Try
                 'pull in xml config (only 1)
-                Dim startPos As Integer = tsdfiles.First.LastIndexOf("\")
-                Dim xmlDirectory As String = tsdfiles.First.Substring(0, startPos).Insert(startPos, "\Report XMLs")
+                Dim startPos As Integer = tsdfiles.First.Replace("/", "\").LastIndexOf("\")
+                Dim xmlDirectory As String = tsdfiles.First.Replace("/", "\").Substring(0, startPos).Insert(startPos, "\Report XMLs")
                 Dim xmlFile As String = tsdfiles.First.Replace("\", "/").Split("/"c).Last.Replace(".tsd", "Freq.xml") 'only reading file for one TSD
                 If System.IO.File.Exists(xmlDirectory.Insert(xmlDirectory.Length, "\" + xmlFile)) Then
-                    Dim reader As New System.IO.StreamReader(xmlDirectory.Insert(xmlDirectory.Length, "\" + xmlFile))
-                    Dim freqXML As FreqXMLItem = CType((New System.Xml.Serialization.XmlSerializer(GetType(FreqXMLItem))).Deserialize(reader), FreqXMLItem)
-                    reader.Close()
+                    Dim freqXML As FreqXMLItem
+                    Using reader As New System.IO.StreamReader(xmlDirectory.Insert(xmlDirectory.Length, "\" + xmlFile))
+                        freqXML = CType((New System.Xml.Serialization.XmlSerializer(GetType(FreqXMLItem))).Deserialize(reader), FreqXMLItem)
+                    End Using
                     Dim xmlZones As New Dictionary(Of String, ZoneItem)             'Make dictionary for zones-->use lookups instead of loop
                     For Each trueZone In freqXML.FreqZoneItemList
                         xmlZones.Add(trueZone.guid, trueZone)
@@ -804,6 +806,7 @@ Public Class pnlTSDFrequency
     Private Sub tvwZones_ItemDrag(sender As Object, e As System.Windows.Forms.ItemDragEventArgs) Handles tvwZones.ItemDrag
         dragSource = tvwZones
         tvwZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
     End Sub
 
     ''' <summary>
@@ -887,6 +890,7 @@ Public Class pnlTSDFrequency
     Private Sub tvwReportZones_ItemDrag(sender As Object, e As System.Windows.Forms.ItemDragEventArgs) Handles tvwReportZones.ItemDrag
         dragSource = tvwReportZones
         tvwReportZones.DoDragDropSelectedNodes(DragDropEffects.Move)
+        dragSource = Nothing
 
     End Sub
 
@@ -1215,12 +1219,11 @@ Public Class pnlTSDFrequency
         filteredZonesModel.Nodes.Clear()
 
         For Each t As TSDItem In model
-            Dim tsdName As String = t.name.Replace("/", "\").Split("\"c).Last
             Dim tsdNode As New TreeItem(t.name, imgs.Images("TSDDoc"), t)
             Dim tsdNode2 As New TreeItem(t.name, imgs.Images("TSDDoc"), t)
             For Each zn As ZoneItem In foundZoneNodes
                 Dim zoneNode As New TreeItem(zn.name, imgs.Images("Zone"), zn)
-                If zn.tsd.name = tsdName Then
+                If zn.tsd Is t Then
                     If zn.export Then
                         tsdNode2.Nodes.Add(zoneNode)
                     Else
