@@ -57,9 +57,6 @@ namespace CYDAFEN.Controls.TasDrawZones
                     }
                 }
 
-                // Raised on every read, including reads made through GetLightResult and
-                // SetLightResult.
-                raiseDataChangedEvent();
                 return lightResults;
             }
         }
@@ -130,12 +127,12 @@ namespace CYDAFEN.Controls.TasDrawZones
         }
 
         /// <summary>
-        /// SetLightResult raises DataChanged through the getter before the new grid is stored, so
-        /// handlers run before the change.
+        /// SetLightResult raises DataChanged once the new grid is stored.
         /// </summary>
         public void SetLightResult(ZoneResultDisplays disp, LightResult[,] result)
         {
             LightResults[disp] = result;
+            raiseDataChangedEvent();
         }
 
         /// <summary>

@@ -48,6 +48,21 @@ namespace CYDAFEN.Tests.Controls
         }
 
         [Fact]
+        public void DataChangedIsRaisedOnceANewGridIsStoredAndNotOnReads()
+        {
+            var data = new ZoneData();
+            var grid = new LightResult[1, 1];
+            int raised = 0;
+            LightResult[,] seen = null;
+            data.DataChanged += () => { if (raised++ == 0) seen = data.GetLightResult(ZoneResultDisplays.Lux); };
+
+            data.SetLightResult(ZoneResultDisplays.Lux, grid);
+
+            Assert.Same(grid, seen);
+            Assert.Equal(1, raised);
+        }
+
+        [Fact]
         public void ColourMapsRunFromLowToHigh()
         {
             int[,] jet = new ColourMap(64).Jet();
