@@ -1619,7 +1619,7 @@ Partial Class SystemsComponentMethods
                 _obj(i) = RM.GetString("System_MinAirFlowRate")
                 setDoubleValue(dc.MinAirFlowRate, _obj, i, TasConv.UnitType.typeVolumeFlowRate)
                 i = i + 1
-            ElseIf (dc.MaxFlowRate.Type = TPD.tpdSizedVariable.tpdSizedVariableextractoractiveheatingload) Or (dc.MaxFlowRate.Type = TPD.tpdSizedVariable.tpdSizedVariableextractoractiveheatingload) Then
+            ElseIf (dc.MaxFlowRate.Type = TPD.tpdSizedVariable.tpdSizedVariableextractoractiveheatingload) Or (dc.MaxFlowRate.Type = TPD.tpdSizedVariable.tpdSizedVariableRatio) Then
                 ' A sized maximum air flow shows the hyphen-free sized text as its value.
                 _obj.ComponentPropertySet(i) = RM.GetString("System_Sized").Replace("-", "")
                 i = i + 1

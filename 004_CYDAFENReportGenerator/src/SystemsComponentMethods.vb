@@ -324,11 +324,11 @@ Partial Class SystemsComponentMethods
         ' If ScheduleMode matches none of the three modes, the label is written with no value, but
         ' the row is still counted.
         If component.ScheduleMode = TPD.tpdOptimiserScheduleMode.tpdOptimiserScheduleRecirc Then
-          _obj.ComponentPropertySet(lngcol) = reportGlobals.RM.GetString("System_NoMinimumFreshAir")
-        ElseIf component.ScheduleMode = TPD.tpdOptimiserScheduleMode.tpdOptimiserScheduleThrough Then
           _obj.ComponentPropertySet(lngcol) = reportGlobals.RM.GetString("System_RecircOnly")
-        ElseIf component.ScheduleMode = TPD.tpdOptimiserScheduleMode.tpdOptimiserScheduleNoMinimum Then
+        ElseIf component.ScheduleMode = TPD.tpdOptimiserScheduleMode.tpdOptimiserScheduleThrough Then
           _obj.ComponentPropertySet(lngcol) = reportGlobals.RM.GetString("System_FreshAirOnly")
+        ElseIf component.ScheduleMode = TPD.tpdOptimiserScheduleMode.tpdOptimiserScheduleNoMinimum Then
+          _obj.ComponentPropertySet(lngcol) = reportGlobals.RM.GetString("System_NoMinimumFreshAir")
         End If
         lngcol += 1
       End If
@@ -399,11 +399,11 @@ Partial Class SystemsComponentMethods
       lngcol += 1
 
       _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_Load")
-      getResults(component, _obj, resObjectISteamHumidifier.HumidifierMoistureIdx, True, TasConv.UnitType.typeThermalPower, lngResultsCol)
+      getResults(component, _obj, resObjectISteamHumidifier.ElectricTrackingIdx, True, TasConv.UnitType.typeThermalPower, lngResultsCol)
       lngResultsCol += 1
 
       _obj.ComponentResultsHeaderSet(lngResultsCol) = reportGlobals.RM.GetString("System_WaterUse")
-      getResults(component, _obj, resObjectISteamHumidifier.ElectricTrackingIdx, False, TasConv.UnitType.typeMass, lngResultsCol)
+      getResults(component, _obj, resObjectISteamHumidifier.HumidifierMoistureIdx, False, TasConv.UnitType.typeMass, lngResultsCol)
       lngResultsCol += 1
 
     ElseIf ttyp = TypeOf (_component) Is TPD.SprayHumidifier Then
