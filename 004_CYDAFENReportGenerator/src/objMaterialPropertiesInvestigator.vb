@@ -306,7 +306,7 @@ Public Class objMaterialPropertiesInvestigator
                 result.Add(New Guid(shd.horizfinsGUID), shadeDcProps)
             End If
 
-            If tdoc.DaylightGetMaterialSpec(DaylightMaterialType.tShadeFins, shd, 0, shadeRSI, shadeTtSI, tSI, rtSI) Then
+            If tdoc.DaylightGetMaterialSpec(DaylightMaterialType.tShadeFins, shd, 1, shadeRSI, shadeTtSI, tSI, rtSI) Then
                 shadeDcProps = New objRefTransProperties
                 shadeDcProps.ReflectanceInner = tSI
                 shadeDcProps.ReflectanceOuter = shadeRSI
@@ -321,7 +321,7 @@ Public Class objMaterialPropertiesInvestigator
                 shadeDcProps.ReflectanceOuter = shadeRSI
                 shadeDcProps.TransmittanceInner = rtSI
                 shadeDcProps.TransmittanceOuter = shadeTtSI
-                result.Add(New Guid(shd.vertfinsGUID), shadeDcProps)
+                result(New Guid(shd.vertfinsGUID)) = shadeDcProps
             End If
         Next
 

@@ -189,7 +189,8 @@ Public Class ModelDaylightTests
 
     ''' <summary>
     ''' One zone "Office" of a 3 m x 2 m room with a grid of four points under 10000 lux, its surfaces and elements
-    ''' for the export to a building model, and a climate-based calculation of two points.
+    ''' for the export to a building model, a shade whose horizontal and vertical fins have specs of their own, and a
+    ''' climate-based calculation of two points.
     ''' </summary>
     Private Function DaylightModel() As XElement
         Return <t3d><building name="b">
@@ -205,6 +206,7 @@ Public Class ModelDaylightTests
                         <buildingElement name="Pane" GUID=<%= Pane %> BEType="12"/>
                         <element GUID=<%= Wall %> spec0="0.5 0 0.25 0"/>
                         <window name="W" paneGUID=<%= Pane %> frameGUID=<%= Frame %> width="1" height="1.5" spec0="0.125 0.75 0.25 0.5"/>
+                        <shade horizfinsGUID="00000000-0000-4000-8000-000000000021" vertfinsGUID="00000000-0000-4000-8000-000000000022" spec0="0.3 0 0.3 0" spec1="0.6 0 0.6 0"/>
                     </building>
                     <calculationGroup name="Daylight">
                         <daylightCalculation name="Overcast" groundlux="10000">
