@@ -666,8 +666,8 @@ Public Class pnlCBDM
 
     Private Sub ReleaseT3D()
         If Not curT3D Is Nothing Then
-            ' curT3D keeps its reference after the release.
             ClearCOMObject(curT3D)
+            curT3D = Nothing
         End If
     End Sub
 End Class
