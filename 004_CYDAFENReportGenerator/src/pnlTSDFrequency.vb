@@ -421,16 +421,16 @@ Public Class pnlTSDFrequency
                         Case 0, 1, 2, 4, 5
                             tempTU.SetSIVal(freqXML.StartTempOrHum)
                             txtStart.Text = System.Math.Round(tempTU.GetDisplayVal, 2)
-                            startTemp = System.Math.Round(tempTU.GetDisplayVal, 2)
+                            startTemp = freqXML.StartTempOrHum
                             tempTU.SetSIVal(freqXML.EndTempOrHum)
                             txtEnd.Text = System.Math.Round(tempTU.GetDisplayVal, 2)
-                            endTemp = System.Math.Round(tempTU.GetDisplayVal, 2)
+                            endTemp = freqXML.EndTempOrHum
                             txtBand.Text = tempTUBand.GetDisplayVal
-                            bandTemp = tempTUBand.GetDisplayVal
+                            bandTemp = freqXML.Band
                             ' tempTUBand is reused for x once the band has been read.
                             tempTUBand.SetSIVal(freqXML.XTemp)
                             txtX.Text = tempTUBand.GetDisplayVal
-                            xTemp = tempTUBand.GetDisplayVal
+                            xTemp = freqXML.XTemp
                         ' Relative humidity is not converted.
                         Case 3
                             txtStart.Text = freqXML.StartTempOrHum
@@ -443,13 +443,13 @@ Public Class pnlTSDFrequency
                             Dim pollutionTU As New TasConv.TasUnit
                             pollutionTU.Init(freqXML.StartTempOrHum, TasConv.UnitType.typePollutantLevel)
                             txtStart.Text = System.Math.Round(pollutionTU.GetDisplayVal, 2)
-                            startPoll = System.Math.Round(pollutionTU.GetDisplayVal, 2)
+                            startPoll = freqXML.StartTempOrHum
                             pollutionTU.SetSIVal(freqXML.EndTempOrHum)
                             txtEnd.Text = System.Math.Round(pollutionTU.GetDisplayVal, 2)
-                            endPoll = System.Math.Round(pollutionTU.GetDisplayVal, 2)
+                            endPoll = freqXML.EndTempOrHum
                             pollutionTU.SetSIVal(freqXML.Band)
                             txtBand.Text = System.Math.Round(pollutionTU.GetDisplayVal, 2)
-                            bandPoll = System.Math.Round(pollutionTU.GetDisplayVal, 2)
+                            bandPoll = freqXML.Band
                     End Select
                     'create variables to hold extracted data for treeview population
                     Dim x As New List(Of ZoneItem)
