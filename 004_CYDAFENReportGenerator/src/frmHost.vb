@@ -833,10 +833,11 @@ Public Class frmHost
                 If TypeField = reportEnums.ReportType.AnnualLoads Or TypeField = reportEnums.ReportType.PeakLoads Then
                     'special check - for annual loads and peak loads, no tsd file may have the same zone twice.
                     Dim zones As New List(Of String)
+                    Dim tsdDoc As TSD.TSDDocument = Nothing
                     Try
                         For Each lvi As ListViewItem In lvwFiles.Items
                             If lvi.SubItems(1).Text <> reportGlobals.RM.GetString("Misc_Unspecified") Then
-                                Dim tsdDoc As TSD.TSDDocument = New TSD.TSDDocument
+                                tsdDoc = New TSD.TSDDocument
                                 ' Each file is opened read-only and released before the next one
                                 ' is opened.
                                 If Not tsdDoc.openReadOnly(lvi.SubItems(1).Text) Then
@@ -871,8 +872,8 @@ Public Class frmHost
                     Catch ex As Exception
                         ' Any failure to open or read a file cancels the step after the message.
                         MessageBox.Show(ex.Message.ToString, reportGlobals.RM.GetString("Error_Error"), MessageBoxButtons.OK, MessageBoxIcon.Error)
-                        CYDAFEN.Controls.FileAccess.ClearCOMObject(reportGlobals.tsdDoc)
-                        reportGlobals.tsdDoc = Nothing
+                        CYDAFEN.Controls.FileAccess.ClearCOMObject(tsdDoc)
+                        tsdDoc = Nothing
                         e.Step = 0
                     End Try
                 ElseIf TypeField = reportEnums.ReportType.AnnualLoadsComparison Then

@@ -60,6 +60,34 @@ Public Class HostFlowTests
         host.Close()
     End Sub
 
+    ''' <summary>
+    ''' Launched by the results viewer at the files page of the annual loads, a file that cannot be
+    ''' opened is refused, and the viewer's own document stays handed over.
+    ''' </summary>
+    <Fact>
+    Public Sub HostLaunchedFilesPageKeepsTheHostsDocumentWhenAFileCannotBeOpened()
+        Dim active As New TSD.TSDDocument()
+        reportGlobals.tsdDoc = active
+        Dim host As New frmHost()
+        Dim shown = 0
+        Dim onPage As New Timer With {.Interval = 100}
+        AddHandler onPage.Tick, Sub()
+                                    onPage.Stop()
+                                    shown = ClickNext(host)
+                                    host.Close()
+                                End Sub
+        onPage.Start()
+        Try
+            host.LaunchReport(LaunchClient.ResultsViewer, ReportType.AnnualLoads)
+
+            Assert.Equal(1, shown)
+            Assert.Same(active, reportGlobals.tsdDoc)
+        Finally
+            reportGlobals.tsdDoc = Nothing
+            reportGlobals.ClientField = LaunchClient.TasManager
+        End Try
+    End Sub
+
     ''' <summary>The wizard shown, on the files page of the given report.</summary>
     Private Shared Function FilesPage(type As ReportType) As frmHost
         Dim host As New frmHost()
