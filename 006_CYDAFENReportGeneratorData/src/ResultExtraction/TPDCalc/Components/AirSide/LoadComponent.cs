@@ -60,14 +60,24 @@ namespace CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSi
         }
 
         /// <summary>
-        /// Only Load is accepted here, even though AvailableResults also lists the air-side
-        /// results; asking for those throws ArgumentException.
+        /// The eight shared air-side results take their columns from the common air-side mapping;
+        /// Load is read from column 1.
         /// </summary>
         public override double[] GetResultsData(SystemsResultType result, tpdResultsPeriod period, tpdCombinerType combiner)
         {
             int id;
             switch (result)
             {
+                case SystemsResultType.FlowRate:
+                case SystemsResultType.Pressure:
+                case SystemsResultType.Temperature:
+                case SystemsResultType.HumidityRatio:
+                case SystemsResultType.RelativeHumidity:
+                case SystemsResultType.Wetbulb:
+                case SystemsResultType.Enthalpy:
+                case SystemsResultType.Pollutant:
+                    id = GetAirSideBaseColumnIndex(result);
+                    break;
                 case SystemsResultType.Load:
                     // Column 1 of the systems results is used for the load value.
                     id = 1;
