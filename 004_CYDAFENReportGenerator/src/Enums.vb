@@ -193,7 +193,7 @@ Public Enum resObjectISprayhumidifier As Integer
 End Enum
 
 Public Enum resObjectILoad As Integer
-    LoadLoadIdx = 1
+    LoadLoadIdx = 9
 End Enum
 
 Public Enum resObjectIRadiator As Integer

@@ -61,7 +61,7 @@ namespace CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSi
 
         /// <summary>
         /// The eight shared air-side results take their columns from the common air-side mapping;
-        /// Load is read from column 1.
+        /// Load follows them in column 9, as a fan's load does.
         /// </summary>
         public override double[] GetResultsData(SystemsResultType result, tpdResultsPeriod period, tpdCombinerType combiner)
         {
@@ -79,8 +79,7 @@ namespace CYDAFEN.ReportGenerator.Data.ResultExtraction.TPDCalc.Components.AirSi
                     id = GetAirSideBaseColumnIndex(result);
                     break;
                 case SystemsResultType.Load:
-                    // Column 1 of the systems results is used for the load value.
-                    id = 1;
+                    id = 9;
                     break;
                 default:
                     throw new ArgumentException($"{result.ToFullString()} is not listed as a result for a {Type.ToFullString()}");
