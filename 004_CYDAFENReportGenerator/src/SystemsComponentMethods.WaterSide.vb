@@ -2137,7 +2137,7 @@ Partial Class SystemsComponentMethods
             modifierCheck(rg.PipeLength, _obj, i, TasConv.UnitType.typeDistance)
             i = i + 1
 
-            _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_DHWDemand") '4th parameter boolean showElectrical
+            _obj.ComponentResultsHeaderSet(resultsHeader) = RM.GetString("System_HeatingDemand") '4th parameter boolean showElectrical
             getResults(rg, _obj, 2, True, TasConv.UnitType.typeThermalPower, resultsHeader)
             resultsHeader = resultsHeader + 1
 

@@ -502,7 +502,7 @@ Partial Class SystemsComponentMethods
 
       lngcol += 1
       _obj(lngcol) = reportGlobals.RM.GetString("System_Load")
-      modifierCheck(component.Load, _obj, lngcol, TasConv.UnitType.typeHumidityRatio)
+      modifierCheck(component.Load, _obj, lngcol, TasConv.UnitType.typeThermalPower)
 
       lngcol += 1
 
