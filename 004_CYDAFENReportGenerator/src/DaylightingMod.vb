@@ -26,7 +26,9 @@ Module DaylightingMod
             'every subsequent instantiation puts the earliest out of memory or something similar, 16th at times, but definitely doesn't leak now.
             doc = Nothing
             Call Controls.Retry.RetryAction(Sub() doc = New T3DDocument(), 5, 100)
-            doc.Open(ReportGlobals.FilesList.First)
+            If Not doc.Open(ReportGlobals.FilesList.First) Then
+                Throw New Exception($"Failed to open T3D document at {ReportGlobals.FilesList.First}")
+            End If
         End If
 
         Dim calculations As List(Of ILW_Calculation) = doc.GetAllDaylightCalculations.ToList

@@ -217,9 +217,9 @@ Public Class pnlDaylightReport
     End Sub
 
     Private Function _populate(t3dfiles As Generic.List(Of String)) As Boolean
-        ' The box shows 0 here, but currentBaseDF keeps its previous value until the box is left
+        ' The box shows currentBaseDF, the value that Set applies. It changes when the box is left
         ' with a valid entry.
-        txtBaseDF.Text = "0"
+        txtBaseDF.Text = currentBaseDF.ToString
         model.Clear()
         zonesModel.Nodes.Clear()
         reportModel.Nodes.Clear()

@@ -152,7 +152,9 @@ Partial Public Module reportGlobals ' Purposefully not an object
                                               t3dDoc = New TAS3D.T3DDocumentClass
                                           End Sub, 5, 100)
 
-                        t3dDoc.Open(FilePath)
+                        If Not t3dDoc.Open(FilePath) Then
+                            Throw New Exception(RM.GetString("CouldNotOpenFile") + " " + FilePath)
+                        End If
                     End If
 
                     DaylightingMod.CreateDaylightRangeReport(FilePath, genThread)

@@ -98,7 +98,7 @@ Public Class ModelDaylightTests
 
     ''' <summary>
     ''' Under 10000 lux the four points of 100, 250, 350 and 600 lux are daylight factors 1, 2.5, 3.5 and 6 %:
-    ''' 3 above the base of 2 %, 2 above 3 %, 1 above 4, 5 and none above 6.
+    ''' 3 above the base of 2 %, 2 above 3 %, 1 above 4, 5 and none above 6. A file that is no model gives no report.
     ''' </summary>
     <Fact>
     Public Sub DaylightFactorRangesCountTheGridPointsAboveEachBand()
@@ -112,6 +112,12 @@ Public Class ModelDaylightTests
         Dim rows = Lines(Run(ReportType.DaylightFactorRanges, t3d))
 
         Assert.Equal(Row("Overcast : Office", 2, 1, "System.Single[]", 4, 3, 2, 1, 1, 0, 0, 0, 0, 0, 0, 0), rows.Last())
+
+        ' A file that can be read but holds no model stops the report with the open error.
+        Write("model.t3d", <t3d/>)
+        Call New frmHost().ForceGenerate(ReportType.DaylightFactorRanges, t3d & ".pdf", OutputType.PDF)
+        Threading.SpinWait.SpinUntil(Function() shown IsNot Nothing, 20000)
+        Assert.Equal(reportGlobals.RM.GetString("CouldNotOpenFile") & " " & t3d, shown)
     End Sub
 
     ''' <summary>
@@ -130,8 +136,14 @@ Public Class ModelDaylightTests
         Assert.True(panel.Populate(New List(Of String) From {t3d}), shown)
         For Each zone In panel.model.Single().calculations.Single().groups.Single().zones
             zone.export = True
-            zone.baseDF = 2
         Next
+        ' Opened again, the page puts the saved zones in the report tree; Set gives the zones of the selected file the factor the box shows.
+        panel.SaveDaylightReportInputs()
+        Assert.True(panel.Populate(New List(Of String) From {t3d}), shown)
+        Dim tree = CType(panel.Controls.Find("tvwReportZones", True).Single(), CYDAFEN.Controls.Tree.TreeViewAdv)
+        tree.SelectedNode = tree.AllNodes.First()
+        CType(panel.Controls.Find("btnMulti", True).Single(), Button).PerformClick()
+        Assert.Equal("2", panel.Controls.Find("txtBaseDF", True).Single().Text)
         reportGlobals.args = New pnlDaylightReportArgsClass(New pnlDaylightReport.DaylightReportModelData With {.T3DItems = panel.model})
 
         Dim rows = Lines(Run(ReportType.DaylightReport, t3d)).Where(Function(r) r.StartsWith("Office" & vbTab)).ToList()
